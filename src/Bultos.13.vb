@@ -479,7 +479,7 @@ Partial Public Class Bultos
                 Dim s_i As Long = cnx.ultimo_id("uploads")
 
                 Dim clienteSftp As SftpClient
-                clienteSftp = New SftpClient("203.0.113.10", 222, "sftpuser", "<SFTP_PASSWORD>")
+                clienteSftp = New SftpClient(My.Settings.Servidor, 222, "sftpuser", "<SFTP_PASSWORD>")
                 clienteSftp.Connect()
 
                 clienteSftp.ChangeDirectory("/var/www/html/portalSolvirel/uploads/portes/")

@@ -77,23 +77,23 @@ Partial Public Class Bultos
             ' gives (300-50)/10 = 25 and (300-200)/50 = 2.
             If pesotnt > 200 Then
                 pesobase = 50
-                nadicional = Redondeo((pesotnt - 50) / 10, 0)
+                nadicional = funciones.Redondeo((pesotnt - 50) / 10, 0)
                 pesobase2 = 200
-                nadicional2 = Redondeo((pesotnt - 200) / 50, 0)
+                nadicional2 = funciones.Redondeo((pesotnt - 200) / 50, 0)
             ElseIf pesotnt > 50 Then
                 pesobase = 50
-                nadicional = Redondeo((pesotnt - 50) / 10, 0)
+                nadicional = funciones.Redondeo((pesotnt - 50) / 10, 0)
                 ' From 51 to 200 kg the E_Concert row is looked up at the weight rounded to tens,
                 ' e.g. 120 kg uses peso 120, and nadicional2 stays 0.
-                pesobase2 = Redondeo(pesotnt / 10, 0) * 10
+                pesobase2 = funciones.Redondeo(pesotnt / 10, 0) * 10
             ElseIf pesotnt > 10 Then
-                pesobase = Redondeo(pesotnt / 5, 0) * 5
-                pesobase2 = Redondeo(pesotnt / 5, 0) * 5
+                pesobase = funciones.Redondeo(pesotnt / 5, 0) * 5
+                pesobase2 = funciones.Redondeo(pesotnt / 5, 0) * 5
             Else
                 ' Up to 10 kg the other services use the exact weight, while E_Concert uses the
                 ' weight rounded to a multiple of 5.
                 pesobase = pesotnt
-                pesobase2 = Redondeo(pesotnt / 5, 0) * 5
+                pesobase2 = funciones.Redondeo(pesotnt / 5, 0) * 5
             End If
 
             ' E_Concert prices come from the DOMESTIC EXPRESS rows, using the pesobase2 and 50 kg
@@ -101,7 +101,7 @@ Partial Public Class Bultos
             If l.Text = "19:00 E_Concert" Then
                 Dim sql As String
                 sql = "SELECT precio FROM prts_preciario WHERE agencia= @agencia and tarifa= @tarifa and denominacion= 'DOMESTIC EXPRESS' and servicio='19:00' and adicional IS NULL and  peso=@peso and zona=@zona"
-                lect = consultaParametros(sql, "@agencia", agen, "@tarifa", tari, "@peso", pesobase2.ToString(), "@zona", zona_envio_tnt)
+                lect = consultaParametrosNombrados(sql, "@agencia", agen, "@tarifa", tari, "@peso", pesobase2.ToString(), "@zona", zona_envio_tnt)
                 ' If no row matches, the base price stays 0. If several rows match, the last one
                 ' read wins.
                 While lect.Read
@@ -110,7 +110,7 @@ Partial Public Class Bultos
                 lect.Close()
                 Dim sql2 As String
                 sql2 = "SELECT precio FROM prts_preciario WHERE agencia= @agencia and tarifa= @tarifa and denominacion= 'DOMESTIC EXPRESS' and servicio='19:00' and adicional= 'ADICIONAL' and  peso=" & 50 & " and zona=@zona"
-                lect = consultaParametros(sql2, "@agencia", agen, "@tarifa", tari, "@zona", zona_envio_tnt)
+                lect = consultaParametrosNombrados(sql2, "@agencia", agen, "@tarifa", tari, "@zona", zona_envio_tnt)
                 While lect.Read
                     precio_adicional = lect("precio") * nadicional2
                 End While
@@ -119,14 +119,14 @@ Partial Public Class Bultos
             Else
                 Dim sql As String
                 sql = "SELECT precio FROM prts_preciario WHERE agencia= @agencia and tarifa= @tarifa and denominacion<> 'DOMESTIC EXPRESS' and servicio=@servicio  and adicional IS NULL and  peso=@peso and zona=@zona"
-                lect = consultaParametros(sql, "@agencia", agen, "@tarifa", tari, "@servicio", servi, "@peso", pesobase.ToString(), "@zona", zona_envio_tnt)
+                lect = consultaParametrosNombrados(sql, "@agencia", agen, "@tarifa", tari, "@servicio", servi, "@peso", pesobase.ToString(), "@zona", zona_envio_tnt)
                 While lect.Read
                     precio_base = lect("precio")
                 End While
                 lect.Close()
                 Dim sql2 As String
                 sql2 = "SELECT precio FROM prts_preciario WHERE  agencia= @agencia and tarifa= @tarifa and denominacion<> 'DOMESTIC EXPRESS' and servicio=@servicio and adicional= 'ADICIONAL' and  peso=" & 10 & " and zona=@zona"
-                lect = consultaParametros(sql2, "@agencia", agen, "@tarifa", tari, "@servicio", servi, "@zona", zona_envio_tnt)
+                lect = consultaParametrosNombrados(sql2, "@agencia", agen, "@tarifa", tari, "@servicio", servi, "@zona", zona_envio_tnt)
                 While lect.Read
                     precio_adicional = lect("precio") * nadicional
                 End While
@@ -143,7 +143,7 @@ Partial Public Class Bultos
             cnx.cerrarConexion()
         End Try
     End Function
-    Private Function consultaParametros(sql As String, ParamArray valores() As Object) As MySqlDataReader
+    Private Function consultaParametrosNombrados(sql As String, ParamArray valores() As Object) As MySqlDataReader
         Dim cmd As New MySqlCommand(sql, cnx.conexion)
         ' Arguments come in name/value pairs, e.g. "@id", 5. A trailing name with no value is
         ' ignored because the loop stops at Length - 2.
@@ -187,7 +187,7 @@ LEFT JOIN prts_direcciones_envio AS de ON de.provincia=p.provincia
 WHERE de.id_direccionDelegacion= @id"
             ' ComboBox1 supplies the origin province and ComboBox2 the destination. The
             ' destination decides the fixed fields and the origin decides the percentage fields.
-            lect = consultaParametros(sql, "@id", ComboBox1.SelectedValue)
+            lect = consultaParametrosNombrados(sql, "@id", ComboBox1.SelectedValue)
             While lect.Read
                 auxpais1 = lect("cod_prov")
             End While
@@ -196,7 +196,7 @@ WHERE de.id_direccionDelegacion= @id"
             sql2 = "SELECT p.cod_prov FROM provincias AS p
 LEFT JOIN prts_direcciones_envio AS de ON de.provincia=p.provincia
 WHERE de.id_direccionDelegacion= @id"
-            lect = consultaParametros(sql2, "@id", ComboBox2.SelectedValue)
+            lect = consultaParametrosNombrados(sql2, "@id", ComboBox2.SelectedValue)
             While lect.Read
                 auxpais2 = lect("cod_prov")
             End While

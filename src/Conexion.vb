@@ -7,7 +7,7 @@ Imports System.Data
 ''' holds at build time.
 ''' </summary>
 Public Class Conexion
-    Public conexion As New MySqlConnection With {.ConnectionString = "server=203.0.113.10;port=23306;user id=app_user;password=<password>;database=intranet;SslMode = Required"}
+    Public conexion As New MySqlConnection With {.ConnectionString = "server=" & My.Settings.Servidor & ";port=23306;user id=app_user;password=<password>;database=intranet;SslMode = Required"}
 
     Public conectionString As String = conexion.ConnectionString
     Public mytrans As MySqlTransaction

@@ -13,6 +13,7 @@ Public Class Funciones
     Dim lect As MySqlDataReader
     Dim adjuntos As ArrayList
     Dim rel_nombres As Hashtable
+    Shared ReadOnly tmp_portes As String = Path.Combine(Path.GetTempPath(), "tmp_portes")
 
 
     Public Sub New(adjuntos As ArrayList, rel_nombres As Hashtable, img As Integer)
@@ -71,7 +72,7 @@ Public Class Funciones
 
         '' Creating an instance of Sftpclient with host,
         '' port, username and password
-        Dim client As SftpClient = New SftpClient("203.0.113.10", 222, "usuario_sftp", "<SFTP_PASSWORD>")
+        Dim client As SftpClient = New SftpClient(My.Settings.Servidor, 222, "usuario_sftp", "<SFTP_PASSWORD>")
 
 
         '' Connecting to the server
@@ -90,7 +91,7 @@ Public Class Funciones
             ' A failed download only shows its message; that file is left out and the mail is
             ' still sent.
             Try
-                Dim tmp_file As String = "C:\tmp_portes\" & rel_nombres(idFile)
+                Dim tmp_file As String = Path.Combine(tmp_portes, rel_nombres(idFile))
                 '' Downloading the file from the server
                 Using fs = File.OpenWrite(tmp_file)
                     client.DownloadFile(fichero, fs)
@@ -113,7 +114,7 @@ Public Class Funciones
         mISMTP.EnableSsl = True
 
 
-        '' Mandamos todos los archivos que esten en C:/tmp_portes
+        '' Mandamos todos los archivos que esten en tmp_portes
         If adj_doraemon.Count > 0 Then
             For Each archivo As String In adj_doraemon
                 Dim cAdj As Attachment = New Attachment(archivo)
@@ -125,7 +126,7 @@ Public Class Funciones
         Try
             mISMTP.Send(mensaje)
             ' Disposing the attachments releases the open downloaded files, so the loop below can
-            ' delete them from C:\tmp_portes.
+            ' delete them from tmp_portes.
             mensaje.Attachments.Dispose()
             mensaje = Nothing
             mISMTP = Nothing
@@ -139,14 +140,14 @@ Public Class Funciones
 
 
         ' This empties the whole folder, including files that earlier calls left behind.
-        Dim CopyTo As String = "C:\tmp_portes\"
+        Dim CopyTo As String = tmp_portes
         For Each archivo As String In System.IO.Directory.GetFiles(CopyTo, "*")
             System.IO.File.Delete(archivo)
         Next
     End Function
 
     Private Sub crear_directorio()
-        Dim dirPath As String = "C:\tmp_portes"
+        Dim dirPath As String = tmp_portes
 
         If Not Directory.Exists(dirPath) Then
             Directory.CreateDirectory(dirPath)

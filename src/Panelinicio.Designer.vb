@@ -80,7 +80,7 @@ Partial Class Panelinicio
         Me.btn_gestor.TabIndex = 4
         Me.btn_gestor.Text = "Gestor de Portes"
         Me.btn_gestor.UseVisualStyleBackColor = True
-        Me.btn_gestor.Visible = False
+        Me.btn_gestor.Visible = True
         '
         'Panelinicio
         '

@@ -85,7 +85,7 @@ Public Class Panelinicio
                 ' Only users holding the ver_gestiones slug reach the shipment manager; anyone
                 ' else has both fields cleared.
                 If permisos.Contains("ver_gestiones") Then
-                    Dim portes As New FormPortes
+                    Dim portes As FormPortes = FormPortes
                     portes._auth_id = auth.id_empleado_auth
                     portes._permisos = permisos
                     'guardar credenciales

@@ -9,7 +9,6 @@ Imports Microsoft.VisualBasic.ApplicationServices
 Partial Public Class SolicitudPorteBasica
     Inherits System.Windows.Forms.Form
 
-    Private incr_posicion As Integer
 
     ''' <summary>
     ''' Synchronous GET through the COM ServerXMLHTTP object. Any 4xx or 5xx status gives an empty

@@ -12,6 +12,7 @@ Partial Public Class SolicitudPorteBasica
         Dim avw As System.Net.Mail.AlternateView = Nothing
         Dim codigoporte As String = TextBox45.Text
         Dim cambioscirculatorio As String = Nothing
+        Dim consulta As String
         If modificado = 1 Then
             cambioscirculatorio = " DIRECCIÓN Y/O FECHAS MODIFICADAS "
         End If

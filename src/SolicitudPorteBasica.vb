@@ -25,6 +25,7 @@ Partial Public Class SolicitudPorteBasica
     Public adjuntos As New ArrayList
     Public rel_nombre As New Hashtable
     Dim tipo_estado As New Hashtable
+    Dim hora_entrega As String
 
     Public Sub New()
         InitializeComponent()

@@ -221,7 +221,7 @@ Public Class SubirArchivos
                             ' is named by its new id plus extension, e.g. id 57 gives "57.pdf".
                             id_upload_nuevo = cnx.ultimo_id("uploads")
 
-                            Dim sftp As New SftpClient("203.0.113.10", 222, "usuario_sftp", "<SFTP_PASSWORD>")
+                            Dim sftp As New SftpClient(My.Settings.Servidor, 222, "usuario_sftp", "<SFTP_PASSWORD>")
                             sftp.Connect()
                             sftp.ChangeDirectory("/var/www/html/portalSolvirel/uploads/cursos/")
                             ' The file read is the original one: folder, then column 0, then
@@ -248,7 +248,7 @@ Public Class SubirArchivos
                                     cnx.manipuladorDatos(consulta)
                                     id_upload_nuevo = cnx.ultimo_id("uploads")
 
-                                    Dim sftp As New SftpClient("203.0.113.10", 222, "usuario_sftp", "<SFTP_PASSWORD>")
+                                    Dim sftp As New SftpClient(My.Settings.Servidor, 222, "usuario_sftp", "<SFTP_PASSWORD>")
                                     sftp.Connect()
                                     sftp.ChangeDirectory("/var/www/html/portalSolvirel/uploads/cursos/")
                                     Dim pdf As New FileStream(path_file & nombre_archivo, FileMode.Open)
@@ -281,7 +281,7 @@ Public Class SubirArchivos
                                         cnx.manipuladorDatos(consulta)
                                         id_upload_nuevo = cnx.ultimo_id("uploads")
 
-                                        Dim sftp As New SftpClient("203.0.113.10", 222, "usuario_sftp", "<SFTP_PASSWORD>")
+                                        Dim sftp As New SftpClient(My.Settings.Servidor, 222, "usuario_sftp", "<SFTP_PASSWORD>")
                                         sftp.Connect()
                                         sftp.ChangeDirectory("/var/www/html/portalSolvirel/uploads/cursos/")
                                         Dim pdf As New FileStream(path_file & nombre_archivo, FileMode.Open)
@@ -308,7 +308,7 @@ Public Class SubirArchivos
                                         cnx.manipuladorDatos(consulta)
                                         id_upload_nuevo = cnx.ultimo_id("uploads")
 
-                                        Dim sftp As New SftpClient("203.0.113.10", 222, "usuario_sftp", "<SFTP_PASSWORD>")
+                                        Dim sftp As New SftpClient(My.Settings.Servidor, 222, "usuario_sftp", "<SFTP_PASSWORD>")
                                         sftp.Connect()
                                         sftp.ChangeDirectory("/var/www/html/portalSolvirel/uploads/cursos/")
                                         Dim pdf As New FileStream(path_file & nombre_archivo, FileMode.Open)

@@ -27,9 +27,9 @@ Public Class autenticarLDAP
         Dim entrada As DirectoryEntry = New DirectoryEntry(("LDAP://" + dominio),
         usuario, contrasena, AuthenticationTypes.None)
         Try
-            ' Reading NativeObject forces the bind, so wrong credentials throw and end up in the
-            ' Catch.
-            Dim nativeObject As Object = entrada.NativeObject
+            ' RefreshCache forces the bind (under Mono too, where NativeObject always throws), so
+            ' wrong credentials throw and end up in the Catch.
+            entrada.RefreshCache()
             Me.validado = True
             Dim is_empleado_activo As Integer = 0
             lect = cnx.consulta("SELECT cod_empleado, IFNULL(is_activo_doraemon, 0) AS is_activo_doraemon FROM empleados WHERE email = '" + MySqlConnector.MySqlHelper.EscapeString(email) + "'")

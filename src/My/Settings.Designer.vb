@@ -87,6 +87,15 @@ Namespace My
                 Me("ChkPass") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("203.0.113.10")>  _
+        Public ReadOnly Property Servidor() As String
+            Get
+                Return CType(Me("Servidor"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
