@@ -23,6 +23,7 @@ Public Class LoginTests
         ' The password is remembered protected, and the next start shows it again.
         Assert.NotEqual("Solicitante1", WindowsApp3.My.MySettings.Default.StrPass)
         CerrarTodo()
+        WindowsApp3.My.MySettings.Default.Reload()
         Assert.Equal("Solicitante1", Login().password.Text)
     End Sub
 
