@@ -133,6 +133,9 @@ Public Class Bulto_en_Espera
             table.Clear()
             table2.Clear()
             Me.Close()
+            Bultos.idportebl = idportebl_es
+            Bultos.revisionbl = revisionbl_es
+            Bultos.rutabl = rutabl_es
             Bultos.Show()
             cnx.cerrarConexion()
         Catch ex As MySqlException

@@ -357,7 +357,7 @@ WHERE de.id_direccionDelegacion= @id"
                 CheckBox3.Enabled = False
                 CheckBox4.Enabled = False
             End If
-            AddHandler TextBox8.LostFocus, AddressOf ejecutar_sumas
+            ejecutar_sumas(sender, e)
         End If
     End Sub
 

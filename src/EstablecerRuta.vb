@@ -1028,7 +1028,7 @@ WHERE prts_de.id_direccionDelegacion= " & direccionid
         TextBox7.Text = idrutanueva
 
         FormPortes.idrutafp = idrutanueva
-        Bultos.idportebl = idrutanueva
+        Bultos.rutabl = idrutanueva
 
     End Sub
 

@@ -1,0 +1,95 @@
+' Bultos and Bulto_en_Espera: packages priced per carrier, waiting packages, shipments and attachments.
+Imports System.Reflection
+Imports WindowsApp3
+
+Public Class BultosTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CerrarTodo()
+        WindowsApp3.My.MyProject.Forms.Bultos = Nothing
+        WindowsApp3.My.MyProject.Forms.Bulto_en_Espera = Nothing
+    End Sub
+
+    ' The manager's board, reached from the login window.
+    Private Function Gestor() As FormPortes
+        Dim p = Login()
+        p.email.Text = "gestor@empresa.example"
+        p.password.Text = "Gestor1"
+        Using d As New Dialogos
+            p.btn_gestor.PerformClick()
+        End Using
+        Return Abierto(Of FormPortes)()
+    End Function
+
+    ' FormPortes Button9, the transport type chosen in its small window, Aceptar.
+    Private Function NuevoBultoEnEspera(tipo As String) As Bultos
+        Dim g = Gestor()
+        Using d As New Dialogos
+            g.Button9.PerformClick()
+            Dim f = Application.OpenForms.Cast(Of Form)().First(Function(x) x.Controls.ContainsKey("botontr"))
+            f.Controls.OfType(Of ComboBox)().First().Text = tipo
+            CType(f.Controls("botontr"), Button).PerformClick()
+        End Using
+        Return Abierto(Of Bultos)()
+    End Function
+
+    Private Shared Sub Disparar(c As Control, metodo As String)
+        c.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ' Dimensions (mm) and weight (kg) typed in, then the weight box is left: prices and totals.
+    Private Shared Sub Medidas(b As Bultos, largo As String, alto As String, ancho As String, peso As String)
+        b.TextBox4.Text = largo
+        b.TextBox5.Text = alto
+        b.TextBox6.Text = ancho
+        b.TextBox8.Text = peso
+        Disparar(b.TextBox8, "OnLeave")
+        Disparar(b.TextBox8, "OnLostFocus")
+    End Sub
+
+    Private Shared Function Num(t As TextBox) As Double
+        Return If(t.Text = "", 0, CDbl(t.Text))
+    End Function
+
+    <Fact>
+    Public Sub Button9_abre_Bultos_para_un_bulto_en_espera()
+        Dim b = NuevoBultoEnEspera("Agencia")
+        Assert.NotNull(b)
+        Assert.Equal(1, b.bulto_espera)
+        Assert.Equal("Agencia", b.Label46.Text)
+        Assert.Equal("1002", b._auth_id)
+        Assert.True(b.ComboBox1.Items.Count >= 5)
+        Assert.True(b.ComboBoxAsuntoDatosGenerales.Items.Count >= 3)
+    End Sub
+
+    ' The price rows of tools/sample.sql, Madrid (28) to Coruña (15): MRW by size bracket and
+    ' 5 kg steps with the 40-60 kg surcharge, SEUR by zone with 5% fuel, NACEX by zone with the
+    ' oversize charge above 1000 mm, TNT by zone.
+    <Fact>
+    Public Sub Precios_por_agencia_tramos_y_recargos()
+        Dim b = NuevoBultoEnEspera("Agencia")
+        b.ComboBox1.SelectedValue = 1
+        b.ComboBox2.SelectedValue = 2
+        Using d As New Dialogos
+            Medidas(b, "400", "300", "200", "10")
+            Assert.Empty(d.Textos)
+        End Using
+        Assert.Equal("900,00", b.TextBox1.Text)
+        Assert.Equal({8.5, 8.5}, {Num(b.TextBox15), Num(b.TextBox37)})       ' MRW 19:00: 6 + 10 * 0,25, bracket 100
+        Assert.Equal({16.5, 16.5}, {Num(b.TextBox11), Num(b.TextBox41)})     ' MRW 08:30
+        Assert.Equal({10.5, 11.03}, {Num(b.TextBox69), Math.Round(Num(b.TextBox42), 2)}) ' SEUR 19:00 + 5%
+        Assert.Equal({11.3, 11.3}, {Num(b.TextBox107), Num(b.TextBox115)})   ' NACEX 19:00, no oversize
+        Assert.Equal({12.7, 12.7}, {Num(b.TextBox111), Num(b.TextBox110)})   ' TNT 19:00
+        Using d As New Dialogos
+            Medidas(b, "1200", "800", "600", "45")
+            Assert.Empty(d.Textos)
+        End Using
+        ' MRW: 2600 mm is bracket 300; 40 kg row + one 5 kg step (1,60) + 9,00 for 40-60 kg.
+        Assert.Equal({23.6, 9.0, 32.6}, {Num(b.TextBox15), Num(b.TextBox16), Num(b.TextBox37)})
+        Assert.Equal({21.0, 1.05, 22.05}, {Num(b.TextBox69), Num(b.TextBox82), Num(b.TextBox42)})
+        ' NACEX: 40 kg row + one 5 kg step, and the 6,00 oversize of zone 2.
+        Assert.Equal({21.3, 6.0, 27.3}, {Num(b.TextBox107), Num(b.TextBox125), Num(b.TextBox115)})
+        Assert.True(b.CheckBox3.Enabled)
+    End Sub
+End Class
