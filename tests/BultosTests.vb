@@ -69,8 +69,8 @@ Public Class BultosTests
     <Fact>
     Public Sub Precios_por_agencia_tramos_y_recargos()
         Dim b = NuevoBultoEnEspera("Agencia")
-        b.ComboBox1.SelectedValue = 1
-        b.ComboBox2.SelectedValue = 2
+        b.ComboBox1.Text = "Delegación Madrid"
+        b.ComboBox2.Text = "Delegación Coruña"
         Using d As New Dialogos
             Medidas(b, "400", "300", "200", "10")
             Assert.Empty(d.Textos)
@@ -91,5 +91,36 @@ Public Class BultosTests
         ' NACEX: 40 kg row + one 5 kg step, and the 6,00 oversize of zone 2.
         Assert.Equal({21.3, 6.0, 27.3}, {Num(b.TextBox107), Num(b.TextBox125), Num(b.TextBox115)})
         Assert.True(b.CheckBox3.Enabled)
+    End Sub
+
+    ' A package typed in and saved as an independent waiting package (Button16, answer No),
+    ' then listed in Bulto_en_Espera from the manager's Button10.
+    <Fact>
+    Public Sub Button16_guarda_un_bulto_en_espera_y_se_lista()
+        Dim b = NuevoBultoEnEspera("Agencia")
+        Dim marca = "carga " & Guid.NewGuid().ToString("N")
+        b.ComboBox1.Text = "Delegación Madrid"
+        b.ComboBox2.Text = "Delegación Coruña"
+        b.ComboBox3.Text = "Pedro López Castro"
+        b.ComboBoxAsuntoDatosGenerales.SelectedValue = 2
+        b.RadioButtonPaqueteBultos.Checked = True
+        b.RadioButton3.Checked = True
+        b.RadioButton5.Checked = True
+        b.RadioButtonMaterialesDatosGenerales.Checked = True
+        b.DateTimePicker1.Value = New Date(2031, 3, 4)
+        Using d As New Dialogos
+            Medidas(b, "400", "300", "200", "10")
+            b.TextBox9.Text = marca
+            d.Respuesta = DialogResult.No
+            b.Button16.PerformClick()
+            Assert.Equal("Este paquete será enviado como un bulto independiente", d.Textos.Last())
+        End Using
+        Dim id = CInt(Consulta("SELECT id_bulto_espera FROM prts_bulto_espera WHERE medios_carga = @p0", marca))
+        Assert.Equal("1|2|400|300|200|10|900.00|Paquete|Sí|Sí|1002|1004|2|2031-03-04|SI|Materiales|" & marca,
+                     CStr(Consulta("SELECT CONCAT_WS('|', origen, destino, largo, alto, ancho, peso, dimensiones, tipo_bulto, apilable, fragil, persona_contacto_origen, persona_contacto_destino, asunto, fecha_entrega, bulto_independiente, clasificacion, medios_descarga) FROM prts_bulto_espera WHERE id_bulto_espera = @p0", id)))
+        Abierto(Of FormPortes)().Button10.PerformClick()
+        Dim be = Abierto(Of Bulto_en_Espera)()
+        Dim fila = be.DataGridView1.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = CStr(id))
+        Assert.Equal({"Obra Hospital Norte", "Delegación Madrid", "Delegación Coruña", "SI"}, {fila.Cells(1).Value, fila.Cells(2).Value, fila.Cells(3).Value, fila.Cells(5).Value})
     End Sub
 End Class
