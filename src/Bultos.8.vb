@@ -140,7 +140,7 @@ FROM prts_bultos WHERE id_porte_cabecera=" & TextBox45.Text
             Dim instruciones_bultos_espera As String
             instruciones_bultos_espera = "SELECT bl_es.*
 FROM prts_bulto_espera As bl_es
-WHERE id_porte_propio = @id_porte_propio AND revision = @revision"
+WHERE id_porte_propio = @id_porte_propio AND revision = @revision AND id_bulto IS NULL"
             Dim adaptador_bultos_espera As New MySqlDataAdapter(instruciones_bultos_espera, cnx.conexion)
             adaptador_bultos_espera.SelectCommand.Parameters.AddWithValue("@id_porte_propio", TextBox45.Text)
             adaptador_bultos_espera.SelectCommand.Parameters.AddWithValue("@revision", TextBox46.Text)

@@ -123,4 +123,53 @@ Public Class BultosTests
         Dim fila = be.DataGridView1.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = CStr(id))
         Assert.Equal({"Obra Hospital Norte", "Delegación Madrid", "Delegación Coruña", "SI"}, {fila.Cells(1).Value, fila.Cells(2).Value, fila.Cells(3).Value, fila.Cells(5).Value})
     End Sub
+
+    ' A shipment of its own, Madrid -> Coruña by agency, open (state 1): {porte, route}.
+    Private Shared Function NuevoPorte() As Integer()
+        Dim porte = CInt(Consulta("SELECT GREATEST(COALESCE(MAX(id_propio), 0), 700000) + 1 + FLOOR(RAND() * 1000) FROM prts_cabecera_portes"))
+        Consulta("INSERT INTO prts_cabecera_portes (id_propio, revision_porte, id_asunto, solicitante, fecha, palabra_clave, clasificacion_envio) VALUES (@p0, 0, 2, 1001, NOW(), 'Prueba bultos', 'Materiales')", porte)
+        Dim ruta = CInt(Consulta("INSERT INTO prts_ruta (id_porte_cabecera, Creado_por, Fecha_creacion, Origen, Destino, Fecha_salida, Fecha_entrada) VALUES (@p0, 1002, CURDATE(), 1, 2, CURDATE() + INTERVAL 1 DAY, CURDATE() + INTERVAL 3 DAY); SELECT LAST_INSERT_ID()", porte))
+        Consulta("INSERT INTO prts_datos_porte (id_porte_cabecera, revision_porte, id_ruta, transporte) VALUES (@p0, 0, @p1, 'Agencia')", porte, ruta)
+        Consulta("INSERT INTO prts_elementos_ruta (id_ruta, odp, id_direccionDelegacion, Persona_contacto, Fecha_llegada) VALUES (@p0, 'Origen', 1, 1001, CURDATE() + INTERVAL 1 DAY), (@p0, 'Destino', 2, 1004, CURDATE() + INTERVAL 3 DAY)", ruta)
+        Consulta("INSERT INTO prts_estados_porte (id_propio, id_tipo_estado, fecha_inicio, revision, cod_empleado) VALUES (@p0, 1, NOW(), 0, 1002)", porte)
+        Return {porte, ruta}
+    End Function
+
+    Private Shared Function BultoEnEspera(marca As String, independiente As String) As Integer
+        Return CInt(Consulta("INSERT INTO prts_bulto_espera (origen, destino, largo, alto, ancho, peso, tipo_bulto, apilable, fragil, persona_contacto_origen, persona_contacto_destino, asunto, fecha_entrega, bulto_independiente, clasificacion, medios_carga, medios_descarga) VALUES (1, 2, 500, 400, 300, 20, 'Caja', 'No', 'No', 1002, 1004, 3, CURDATE() + INTERVAL 5 DAY, @p1, 'Materiales', @p0, 'Sin especificar'); SELECT LAST_INSERT_ID()", marca, independiente))
+    End Function
+
+    ' Bulto_en_Espera as the route editor leaves it for the shipment; the waiting packages are
+    ' ticked and "Incluir" opens Bultos on the shipment.
+    Private Function Incluir(p As Integer(), ParamArray ids() As Integer) As Bultos
+        Gestor()
+        Dim be = WindowsApp3.My.MyProject.Forms.Bulto_en_Espera
+        be.idportebl_es = p(0) : be.revisionbl_es = 0 : be.rutabl_es = p(1)
+        be.origenbl_es = "Delegación Madrid" : be.destinobl_es = "Delegación Coruña"
+        be.fechabl_es = Date.Today.AddDays(1) : be.totalbl_es = ids.Length
+        be.Show()
+        For Each r As DataGridViewRow In be.DataGridView2.Rows
+            If ids.Contains(CInt(If(r.Cells(3).Value, 0))) Then r.Cells(0).Value = True
+        Next
+        Using d As New Dialogos
+            be.Button1.PerformClick()
+            Assert.Equal({"Su mensaje de correo ha sido enviado."}, d.Textos)
+        End Using
+        Return Abierto(Of Bultos)()
+    End Function
+
+    <Fact>
+    Public Sub Incluir_abre_Bultos_con_el_porte_del_bulto_en_espera()
+        Dim p = NuevoPorte()
+        Dim marca = "incluir " & Guid.NewGuid().ToString("N")
+        Dim id = BultoEnEspera(marca, "NO")
+        Dim antes = CuantosCorreos()
+        Dim b = Incluir(p, id)
+        Assert.Equal({CStr(p(0)), "0", CStr(p(1)), "Agencia"}, {b.TextBox45.Text, b.TextBox46.Text, b.TextBox86.Text, b.Label46.Text})
+        Assert.True(b.Button1.Enabled)
+        Assert.Equal("Delegación Madrid", b.ComboBox1.Text)
+        Assert.Equal(p(0) & "|0|" & p(1), CStr(Consulta("SELECT CONCAT_WS('|', id_porte_propio, revision, id_ruta) FROM prts_bulto_espera WHERE id_bulto_espera = @p0", id)))
+        Assert.Equal(CStr(id), CStr(Consulta("SELECT incluye_BEE FROM prts_datos_porte WHERE id_porte_cabecera = @p0", p(0))))
+        Assert.Contains(CorreosNuevos(antes), Function(m) m.Contains("Subject: Bulto en espera") AndAlso m.Contains("gestor@empresa.example") AndAlso m.Contains("porte numero " & p(0)))
+    End Sub
 End Class
