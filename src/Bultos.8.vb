@@ -261,6 +261,7 @@ WHERE id_porte_propio = @id_porte_propio AND revision = @revision AND id_bulto I
                     coste_bultos(GroupBox14)
                     coste_bultos(GroupBox6)
                     coste_bultos(GroupBox15)
+                    If cnx.isOpen = False Then cnx.abrirConexion()
 
                     Dim numero_bulto_consulta_2 As String = "SELECT orden_bulto, COUNT(orden_bulto)
 FROM prts_bultos WHERE id_porte_cabecera=" & TextBox45.Text

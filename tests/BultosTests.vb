@@ -172,4 +172,35 @@ Public Class BultosTests
         Assert.Equal(CStr(id), CStr(Consulta("SELECT incluye_BEE FROM prts_datos_porte WHERE id_porte_cabecera = @p0", p(0))))
         Assert.Contains(CorreosNuevos(antes), Function(m) m.Contains("Subject: Bulto en espera") AndAlso m.Contains("gestor@empresa.example") AndAlso m.Contains("porte numero " & p(0)))
     End Sub
+
+    ' Button1 adds the package with its costs per agency and concept and its split, and the
+    ' independent waiting package of the shipment once; a second package does not add it again.
+    <Fact>
+    Public Sub Button1_anade_el_bulto_sus_costes_y_el_bulto_en_espera()
+        Dim p = NuevoPorte()
+        Dim marca = "anadir " & Guid.NewGuid().ToString("N")
+        Dim espera = BultoEnEspera(marca, "SI")
+        Dim b = Incluir(p, espera)
+        b.RadioButtonPaqueteBultos.Checked = True
+        b.RadioButton3.Checked = True
+        b.RadioButton5.Checked = True
+        Using d As New Dialogos
+            Medidas(b, "400", "300", "200", "10")
+            b.Button1.PerformClick()
+            Assert.Empty(d.Textos)
+        End Using
+        Dim primero = CInt(Consulta("SELECT MIN(id_bulto) FROM prts_bultos WHERE id_porte_cabecera = @p0", p(0)))
+        Assert.Equal("1|2|400|300|200|10|8.50|1", CStr(Consulta("SELECT CONCAT_WS('|', origen, destino, largo, alto, ancho, peso, MRW_1900pb, orden_bulto) FROM prts_bultos WHERE id_bulto = @p0", primero)))
+        Assert.Equal("8.5|11.3|0.53", CStr(Consulta("SELECT CONCAT_WS('|', (SELECT importe FROM prts_coste_bulto_ag WHERE id_bulto = @p0 AND id_agencia = 1 AND servicio = '19:00' AND concepto = 'Total'), (SELECT importe FROM prts_coste_bulto_ag WHERE id_bulto = @p0 AND id_agencia = 4 AND servicio = '19:00' AND concepto = 'Total'), (SELECT importe FROM prts_coste_bulto_ag WHERE id_bulto = @p0 AND id_agencia = 2 AND servicio = '19:00' AND concepto = 'Combustible'))", primero)))
+        Assert.Equal("2|100", CStr(Consulta("SELECT CONCAT_WS('|', id_asunto, porcentaje) FROM prts_porcentajecostebulto WHERE id_bulto = @p0", primero)))
+        ' The waiting package went in as the second package, with its own measures.
+        Assert.Equal("500|400|300|20", CStr(Consulta("SELECT CONCAT_WS('|', b.largo, b.alto, b.ancho, b.peso) FROM prts_bulto_espera e JOIN prts_bultos b ON b.id_bulto = e.id_bulto WHERE e.id_bulto_espera = @p0", espera)))
+        Using d As New Dialogos
+            Medidas(b, "1200", "800", "600", "45")
+            b.Button1.PerformClick()
+            Assert.Empty(d.Textos)
+        End Using
+        Assert.Equal(3, CInt(Consulta("SELECT COUNT(*) FROM prts_bultos WHERE id_porte_cabecera = @p0", p(0))))
+        Assert.Equal(1, CInt(Consulta("SELECT COUNT(*) FROM prts_bultos WHERE id_porte_cabecera = @p0 AND peso = 45", p(0))))
+    End Sub
 End Class
