@@ -221,9 +221,10 @@ WHERE up.id_propio = @idPorte"
             Dim dauploads As New MySqlDataAdapter(qryuploads, cnx.conexion)
             dauploads.SelectCommand.Parameters.AddWithValue("@idPorte", TextBox45.Text)
             dauploads.Fill(tablaupload)
-            ' Hashtable.Add throws on a repeated key, so the id-to-name map is emptied before this
-            ' order's uploads are loaded.
+            ' Hashtable.Add throws on a repeated key, so the id-to-name map and the list of files are
+            ' emptied before this order's uploads are loaded.
             rel_nombre.Clear()
+            adjuntos.Clear()
             For Each filaupload In tablaupload.Rows
                 ' The file is referenced by its stored name, id_upload plus extension. For
                 ' example, 57 and "pdf" give ".../portes/57.pdf", and rel_nombre maps "57" back to

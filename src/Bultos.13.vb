@@ -493,6 +493,7 @@ Partial Public Class Bultos
                 MsgBox("Los archivos seleccionados han sido subidos")
             Next
             cnx.mytrans.Commit()
+            cnx.mytrans = Nothing
             cnx.cerrarConexion()
         Catch ex As Exception
             cnx.mytrans.Rollback()

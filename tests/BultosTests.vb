@@ -203,4 +203,31 @@ Public Class BultosTests
         Assert.Equal(3, CInt(Consulta("SELECT COUNT(*) FROM prts_bultos WHERE id_porte_cabecera = @p0", p(0))))
         Assert.Equal(1, CInt(Consulta("SELECT COUNT(*) FROM prts_bultos WHERE id_porte_cabecera = @p0 AND peso = 45", p(0))))
     End Sub
+
+    ' ButtonSubir uploads the listed file by SFTP and records it for the shipment; the form's
+    ' later queries still work (a package is added after it).
+    <Fact>
+    Public Sub ButtonSubir_sube_y_registra_el_adjunto()
+        Dim p = NuevoPorte()
+        Dim nombre = "adjunto_" & Guid.NewGuid().ToString("N")
+        Dim b = Incluir(p, BultoEnEspera(nombre, "NO"))
+        Dim ruta = IO.Path.Combine(IO.Path.GetTempPath(), nombre & ".txt")
+        IO.File.WriteAllText(ruta, "contenido " & nombre)
+        b.ListBox1.Items.Add(ruta)
+        Using d As New Dialogos
+            b.ButtonSubir.PerformClick()
+            Assert.Equal({"Los archivos seleccionados han sido subidos"}, d.Textos)
+        End Using
+        Dim id = CInt(Consulta("SELECT u.id_upload FROM uploads u JOIN prts_uploads_portes pu ON pu.id_upload = u.id_upload WHERE pu.id_propio = @p0 AND u.extension = 'txt'", p(0)))
+        Assert.Equal("contenido " & nombre, IO.File.ReadAllText("/var/www/html/portalSolvirel/uploads/portes/" & id & ".txt"))
+        b.RadioButtonPaqueteBultos.Checked = True
+        b.RadioButton3.Checked = True
+        b.RadioButton5.Checked = True
+        Using d As New Dialogos
+            Medidas(b, "400", "300", "200", "10")
+            b.Button1.PerformClick()
+            Assert.Empty(d.Textos)
+        End Using
+        Assert.Equal(1, CInt(Consulta("SELECT COUNT(*) FROM prts_bultos WHERE id_porte_cabecera = @p0", p(0))))
+    End Sub
 End Class
