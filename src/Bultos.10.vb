@@ -246,7 +246,7 @@ WHERE
             ' Cleared first so Fill does not append onto the previous package's rows.
             tabla4.Clear()
 
-            For Each ctlgroupbox As Control In GroupBox1.Controls
+            For Each ctlgroupbox As Control In GroupBox1.Controls.OfType(Of Control)().ToList()
 
                 If TypeOf (ctlgroupbox) Is GroupBox Then
                     Dim grb = TryCast(ctlgroupbox, GroupBox)
@@ -367,7 +367,7 @@ WHERE
             ' Cleared first because Fill appends to existing rows.
             tabla5.Clear()
 
-            For Each ctlgroupbox As Control In GroupBox1.Controls
+            For Each ctlgroupbox As Control In GroupBox1.Controls.OfType(Of Control)().ToList()
 
                 If TypeOf (ctlgroupbox) Is GroupBox Then
                     Dim grb = TryCast(ctlgroupbox, GroupBox)
