@@ -8,6 +8,7 @@ Public Class EstablecerRuta
     Dim posicionlabelGB3 As Integer = 0
     Dim incr_posicion As Integer = 30
     Dim nombre_check_arrastrado As String
+    Dim persona_arrastrada As String
     Dim groupbox_origen As String
     Dim orden As Integer = 100
     Dim tabla As New DataTable
@@ -423,6 +424,7 @@ WHERE
 
     Private Sub Check_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs)
         nombre_check_arrastrado = sender.text
+        persona_arrastrada = If(sender.Name.Contains("-"), Mid(sender.Name, InStr(sender.Name, "-")), "")
         groupbox_origen = sender.parent.name
         checking(sender)
         DoDragDrop(sender, DragDropEffects.Move)
@@ -440,7 +442,7 @@ WHERE
             Dim Check As New CheckBox
             If GroupBox1.Controls.Count <= 4 Then
                 GroupBox1.Controls.Add(Check)
-                Check.Name = "Checkbox_origen"
+                Check.Name = "Checkbox_origen" & persona_arrastrada
                 Check.Text = nombre_check_arrastrado
                 Check.AutoSize = True
                 Check.Location = New System.Drawing.Point(12, 20)
@@ -489,7 +491,7 @@ WHERE
             Dim Check As New CheckBox()
             If GroupBox2.Controls.Count <= 4 Then
                 GroupBox2.Controls.Add(Check)
-                Check.Name = "Checkbox_destino"
+                Check.Name = "Checkbox_destino" & persona_arrastrada
                 Check.Text = nombre_check_arrastrado
                 Check.AutoSize = True
                 Check.Location = New System.Drawing.Point(12, 20)
@@ -541,7 +543,7 @@ WHERE
             Dim horario_tx As New TextBox
 
             GroupBox3.Controls.Add(Check)
-            Check.Name = "Checkbox_intermedio" & orden
+            Check.Name = "Checkbox_intermedio" & orden & persona_arrastrada
             Check.Text = nombre_check_arrastrado
             Check.AutoSize = True
             Check.Location = New System.Drawing.Point(12, 20)
@@ -610,7 +612,7 @@ WHERE
         Else
             Dim Check As New CheckBox
             GroupBox4.Controls.Add(Check)
-            Check.Name = "Checkbox_origen2"
+            Check.Name = "Checkbox_origen2" & persona_arrastrada
             Check.Text = nombre_check_arrastrado
             Check.AutoSize = True
             Check.Location = New System.Drawing.Point(6, posicionlabelGB4 + 30)
@@ -686,7 +688,7 @@ WHERE prts_de.id_direccionDelegacion= " & direccionid
 
             Else
                 TextBox11.Text = columna("pais").ToString
-                TextBox12.Text = columna("calle").ToString & ", " & columna("numero").ToString & " " & columna("escalera").ToString & " " & columna("puerta").ToString
+                TextBox12.Text = columna("calle").ToString & "," & columna("numero").ToString & "," & columna("escalera").ToString & "," & columna("puerta").ToString
                 TextBox13.Text = columna("localidad").ToString
                 TextBox14.Text = columna("cod_postal").ToString
                 ComboBox6.Text = columna("provincia").ToString
@@ -924,7 +926,7 @@ WHERE prts_de.id_direccionDelegacion= " & direccionid
                 Dim horariotx As String
                 horariotx = IIf(ComboBox7.Text = "", "", ComboBox7.Text)
 
-                Dim check_cod_empleado1 As Long = Split(control.Name, "-")(1)
+                Dim check_cod_empleado1 As Long = Val(Split(control.Name & "-", "-")(1))
                 Dim check_cod_empleado As String = check_cod_empleado1
 
 
@@ -955,7 +957,7 @@ WHERE prts_de.id_direccionDelegacion= " & direccionid
                 Dim horariotx As String
                 horariotx = IIf(ComboBox8.Text = "", "", ComboBox8.Text)
 
-                Dim check_cod_empleado1 As Long = Split(control.Name, "-")(1)
+                Dim check_cod_empleado1 As Long = Val(Split(control.Name & "-", "-")(1))
                 Dim check_cod_empleado As String = check_cod_empleado1
 
 
@@ -985,16 +987,16 @@ WHERE prts_de.id_direccionDelegacion= " & direccionid
 
                 horariotx = "0"
 
-                Dim check_cod_empleado As String
+                Dim check_cod_empleado As String = Val(Split(control.Name & "-", "-")(1))
 
-
-                For Each control_2 As Control In GroupBox4.Controls
-                    If TypeOf control_2 Is TextBox Then
-                        If control_2.Name = nombre_texto.Item(contratext) Then
+                ' The date and slot boxes stand in the same row of GroupBox3 as the checkbox.
+                For Each control_2 As Control In GroupBox3.Controls
+                    If TypeOf control_2 Is TextBox And control_2.Location.Y = control.Location.Y Then
+                        If control_2.Name.StartsWith("textbox") Then
                             fechallegada = control_2.Text
                         End If
-                        If control_2.Name = "texto" & control.Text Then
-                            check_cod_empleado = control_2.Text
+                        If control_2.Name.StartsWith("xtextbox") Then
+                            horariotx = control_2.Text
                         End If
                     End If
 
@@ -1028,7 +1030,7 @@ WHERE prts_de.id_direccionDelegacion= " & direccionid
         TextBox7.Text = idrutanueva
 
         FormPortes.idrutafp = idrutanueva
-        Bultos.idportebl = idrutanueva
+        Bultos.rutabl = idrutanueva
 
     End Sub
 
@@ -1186,7 +1188,7 @@ WHERE er.id_ruta= @p0 And er.odp LIKE 'Puntos Intermedios%'"
         Form4.paisrt = TextBox11.Text
         Form4.direccionrt = TextBox12.Text
         Form4.id_delegacionrt = ComboBox4.SelectedValue
-        Form4.tiport = ComboBox9.SelectedValue
+        Form4.tiport = ComboBox9.Text
         Form4.Show()
     End Sub
 
@@ -1260,6 +1262,8 @@ hle.id_empleado = '" & idempleado & "' And (hle.f_fin Is NULL OR hle.f_fin= 0)"
         If TextBox1.Text = "" Or TextBox2.Text = "" Then
             Exit Sub
         End If
+        DataGridView1.Rows.Clear()
+        TextBox5.Text = "0"
 
         If Not cnx.isOpen Then
             cnx.abrirConexion()
@@ -1335,6 +1339,8 @@ hle.id_empleado = '" & idempleado & "' And (hle.f_fin Is NULL OR hle.f_fin= 0)"
         If TextBox1.Text = "" Or TextBox2.Text = "" Then
             Exit Sub
         End If
+        DataGridView1.Rows.Clear()
+        TextBox5.Text = "0"
 
         If Not cnx.isOpen Then
             cnx.abrirConexion()

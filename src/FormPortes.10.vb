@@ -89,7 +89,7 @@ Partial Public Class FormPortes
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         Dim id_porte As Integer = TextBox45.Text
         Dim responsable As String = ComboBox5.SelectedValue
-        Dim estado As String = ComboBox7.SelectedValue
+        Dim estado As String = ComboBox1.SelectedValue
         Dim observaciones As String = MySqlConnector.MySqlHelper.EscapeString(TextBox47.Text)
         Dim fechainicio As Date = DateTimePicker1.Value
         Dim id_incidencia_A_Cerrar As Integer
@@ -221,6 +221,11 @@ Partial Public Class FormPortes
     Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
         'Paso a bultos, si no existe creamos
         Bultos.bulto_espera = 1
+        ' Closing the helper form disposes it with its combo, so the next click builds new ones.
+        If frmtransporte.IsDisposed Then
+            frmtransporte = New Form
+            combotransp = New ComboBox
+        End If
         Dim botontr As New Button
         ' The combo and the button are placed on frmtransporte at runtime, and aceptar_ reads the
         ' chosen transport type.
@@ -322,6 +327,9 @@ WHERE
                     Dim sql1 As String = "UPDATE prts_estados_porte SET fecha_fin= STR_TO_DATE('" & fechaCierre.ToShortDateString() & "', '%d/%m/%Y') WHERE id_propio= " & id_propio & " and fecha_fin is null"
                     ' Writes go through cnx2 because the reader on cnx is still open while these
                     ' rows are read.
+                    If Not cnx2.isOpen Then
+                        cnx2.abrirConexion()
+                    End If
                     cnx2.manipuladorDatos(sql1)
                     Dim sql2 As String = "INSERT INTO prts_estados_porte (id_propio, id_tipo_estado, fecha_inicio, revision, cod_empleado) VALUES(" & id_propio & ", " & estado & ", " & "STR_TO_DATE('" & fechaCierre.ToShortDateString() & "', '%d/%m/%Y'), '" & revision & "', " & "NULL" & ")"
                     cnx2.manipuladorDatos(sql2)

@@ -481,12 +481,11 @@ ORDER BY
         ' prts_estados_porte below.
         porte_seleccionado = CStr(DataGridView4.Rows(e.RowIndex).Cells.Item(6).Value)   'esta es la revision
         TextBox45.Text = porte_seleccionado
-        TextBox46.Text = "0"
         ' A double-click writes a status only when TextBox44 reads "solicitado". Otherwise it just
         ' fills TextBox45 and TextBox46.
         If TextBox44.Text = "solicitado" Then
             Dim num_porte As Integer = CInt(TextBox45.Text)
-            ' The revision written is always 0, taken from TextBox46 as set just above.
+            ' The revision written is the latest one, loaded into TextBox46 just above.
             Dim revision As Integer = CInt(TextBox46.Text)
             Dim id_estado As Integer = 4
             ' Year-month-day with 24-hour time, the layout MySQL accepts as a DATETIME literal.

@@ -386,6 +386,7 @@ WHERE up.id_propio = @id_propio"
             ' Cleared because Hashtable.Add throws on a key that already exists. Keys are the
             ' upload id as text.
             rel_nombre.Clear()
+            adjuntos.Clear()
 
             For Each w In dgv_email_uploads.Rows
 

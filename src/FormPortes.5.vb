@@ -232,6 +232,19 @@ FROM
             'recuperamos los datos
             adaptador.Fill(tabla3)
 
+            ' Prices of the route's packages per courier and slot: base price, surcharges and total.
+            Dim mrw() As String = {"s40_60", "s60_80", "sa_m", "sotros"}
+            Dim seur() As String = {"sfijo", "scomb", "sa_m", "sotros", "ssabado", "s3000", "snpal"}
+            mrw0830pb = suma_columnas("MRW_0830", "pb") : mrw0830spl = suma_columnas("MRW_0830", mrw) : mrw0830 = mrw0830pb + mrw0830spl
+            mrw1000pb = suma_columnas("MRW_1000", "pb") : mrw1000spl = suma_columnas("MRW_1000", mrw) : mrw1000 = mrw1000pb + mrw1000spl
+            mrw1200pb = suma_columnas("MRW_1200", "pb") : mrw1200spl = suma_columnas("MRW_1200", mrw) : mrw1200 = mrw1200pb + mrw1200spl
+            mrw1400pb = suma_columnas("MRW_1400", "pb") : mrw1400spl = suma_columnas("MRW_1400", mrw) : mrw1400 = mrw1400pb + mrw1400spl
+            mrw1900pb = suma_columnas("MRW_1900", "pb") : mrw1900spl = suma_columnas("MRW_1900", mrw) : mrw1900 = mrw1900pb + mrw1900spl
+            seur0830pb = suma_columnas("SEUR_0830", "pb") : seur0830spl = suma_columnas("SEUR_0830", seur) : seur0830 = seur0830pb + seur0830spl
+            seur1000pb = suma_columnas("SEUR_1000", "pb") : seur1000spl = suma_columnas("SEUR_1000", seur) : seur1000 = seur1000pb + seur1000spl
+            seur1330pb = suma_columnas("SEUR_1330", "pb") : seur1330spl = suma_columnas("SEUR_1330", seur) : seur1330 = seur1330pb + seur1330spl
+            seur1900pb = suma_columnas("SEUR_1900", "pb") : seur1900spl = suma_columnas("SEUR_1900", seur) : seur1900 = seur1900pb + seur1900spl
+
             Dim columna_odp As String
             Dim columna_bulto As String
             Dim columna_origen As String
@@ -364,6 +377,14 @@ FROM
         End If
         ' DEJANDO LAS COSAS COMO ESTABAN la conexión
         cnx.cerrarConexion()
+    End Function
+
+    Private Function suma_columnas(prefijo As String, ParamArray columnas() As String) As Decimal
+        For Each fila As DataRow In tabla3.Rows
+            For Each columna As String In columnas
+                If Not IsDBNull(fila(prefijo & columna)) Then suma_columnas += fila(prefijo & columna)
+            Next
+        Next
     End Function
 
 End Class

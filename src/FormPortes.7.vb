@@ -228,8 +228,21 @@ WHERE
         TextBox11.Text = idrutafp
     End Sub
 
+    ' The route editor for the loaded shipment; on closing, the manager shows the route it set.
+    Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
+        idrutafp = Val(TextBox11.Text)
+        EstablecerRuta.idportert = Val(TextBox45.Text)
+        EstablecerRuta.revisionrt = Val(TextBox46.Text)
+        EstablecerRuta.rutart = Val(TextBox11.Text)
+        EstablecerRuta._auth_id = _auth_id
+        AddHandler EstablecerRuta.FormClosed, AddressOf FormPortes_GotFocus
+        EstablecerRuta.Show()
+    End Sub
+
 
     Private Sub Button4_Click_1(sender As Object, e As EventArgs) Handles Button4.Click
+        DestinatariosAdicionales.id_propio_ = TextBox45.Text
+        DestinatariosAdicionales.revision_ = TextBox46.Text
         DestinatariosAdicionales.Show()
         AddHandler DestinatariosAdicionales.FormClosed, New FormClosedEventHandler(AddressOf ChildFormClosed)
     End Sub
