@@ -253,10 +253,9 @@ FROM
             columna_odp = tabla3.Columns(0).ColumnName
             ' Index 21 is a prts_bultos column, read as the parcel count.
             columna_bulto = tabla3.Columns(21).ColumnName
-            ' bl.* fills indexes 0 to 84, so origen is 85 and destino is 86 only while prts_bultos
-            ' has exactly 85 columns; adding or removing a column there shifts these indexes.
-            columna_origen = tabla3.Columns(85).ColumnName
-            columna_destino = tabla3.Columns(86).ColumnName
+            ' origen and destino are the last columns but one and two, after bl.*.
+            columna_origen = tabla3.Columns(tabla3.Columns.Count - 3).ColumnName
+            columna_destino = tabla3.Columns(tabla3.Columns.Count - 2).ColumnName
 
             'RECORREMOS LOS REGISTROS OBTENIDOS EN LA CONSULTA MYSQL Y LOS AÑADIMOS AL DATAGRIDVIEW
             Dim xImporte As Decimal
