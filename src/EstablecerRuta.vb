@@ -752,16 +752,16 @@ WHERE prts_de.id_direccionDelegacion= " & direccionid
                 Bulto_en_Espera.totalbl_es = IIf(TextBox5.Text = "", 0, TextBox5.Text)
                 MessageBox.Show("Por favor proceda a seleccionar los bultos a incluir de la siguiente lista", "Bulto en Espera")
 
-                ActiveForm.Close()
+                Me.Close()
                 Bulto_en_Espera.Show()
             ElseIf msgboxconfirm = MsgBoxResult.No Then
                 MessageBox.Show("No se incluye ningún bulto adicional a los que usted va a enviar." & vbCr & "Durante el proceso _" & vbCrLf &
                     "                de generación del porte podra cambiar de opinión para contribuir a reducir costes", "Bulto en Espera")
-                ActiveForm.Close()
+                Me.Close()
 
             Else
                 MessageBox.Show("La ruta no se ha generado", "Bulto en Espera")
-                ActiveForm.Close()
+                Me.Close()
             End If
 
         End If

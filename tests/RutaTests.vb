@@ -1,0 +1,67 @@
+' EstablecerRuta (the route editor) opened from the manager for an open shipment with no route yet.
+Imports System.Reflection
+
+Public Class RutaTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CerrarTodo()
+    End Sub
+
+    Private Shared Sub Elegir(r As WindowsApp3.EstablecerRuta, direccion As Integer, contacto As Integer)
+        ' The user runs down the list to the address (the first one is already selected, unshown).
+        r.ComboBox1.SelectedValue = 5
+        r.ComboBox1.SelectedValue = direccion
+        r.ComboBox2.SelectedValue = contacto
+    End Sub
+
+    <Fact>
+    Public Sub Generar_ruta_con_origen_destino_e_intermedio()
+        Dim id = GestorTests.NuevoPorte(1)
+        Consulta("DELETE FROM prts_ruta WHERE id_porte_cabecera = @p0", id)
+        Dim espera = Consulta("INSERT INTO prts_bulto_espera (origen, destino, persona_contacto_origen, fecha_entrega) VALUES (1, 2, 1001, CURDATE() + INTERVAL 9 DAY); SELECT LAST_INSERT_ID()")
+        Dim g = GestorTests.Cargado(id)
+        g.Button8.PerformClick()
+        Dim r = Abierto(Of WindowsApp3.EstablecerRuta)()
+        Assert.False(r.Button2.Enabled)
+
+        Elegir(r, 1, 1003)
+        r.Button7.PerformClick()
+        Elegir(r, 2, 1004)
+        r.Button6.PerformClick()
+        Assert.Contains(r.DataGridView1.Rows.Cast(Of DataGridViewRow), Function(f) CStr(f.Cells(3).Value) = CStr(espera))
+        Assert.True(Val(r.TextBox5.Text) >= 1)
+        ' Setting the origin again lists the waiting packages once, not twice.
+        Dim cuantos = r.TextBox5.Text
+        r.TextBox1.Text = "" : r.TextBox1.Text = "Delegación Madrid"
+        Assert.Equal(cuantos, r.TextBox5.Text)
+
+        ' Almacén Sevilla is added to the addresses and dragged into the intermediate points.
+        Elegir(r, 3, 1003)
+        r.Button3.PerformClick()
+        Dim campo = Function(n As String) GetType(WindowsApp3.EstablecerRuta).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance)
+        campo("nombre_check_arrastrado").SetValue(r, "Almacén Sevilla")
+        campo("persona_arrastrada").SetValue(r, "-1003")
+        campo("groupbox_origen").SetValue(r, "GroupBox4")
+        GestorTests.Lanzar(r.GroupBox3, "OnDragDrop", New DragEventArgs(Nothing, 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move))
+        r.GroupBox3.Controls.OfType(Of TextBox).Single(Function(t) t.Name.StartsWith("textbox")).Text = "20/12/2030"
+        r.GroupBox3.Controls.OfType(Of TextBox).Single(Function(t) t.Name.StartsWith("xtextbox")).Text = "10:00"
+        r.RadioButton2.Checked = True
+        r.ComboBox5.Text = "Gonzalo Gestor Díaz"
+
+        Using d As New Dialogos With {.Respuesta = DialogResult.Yes}
+            r.Button2.PerformClick()
+        End Using
+        Dim ruta = Consulta("SELECT id_ruta FROM prts_datos_porte WHERE id_porte_cabecera = @p0", id)
+        Assert.Equal(CStr(ruta), r.TextBox7.Text)
+        Assert.Equal(r.RadioButton2.Text, Consulta("SELECT transporte FROM prts_datos_porte WHERE id_porte_cabecera = @p0", id))
+        Assert.Equal("1 1003", Consulta("SELECT CONCAT(id_direccionDelegacion, ' ', Persona_contacto) FROM prts_elementos_ruta WHERE id_ruta = @p0 AND odp = 'Origen'", ruta))
+        Assert.Equal("2 1004", Consulta("SELECT CONCAT(id_direccionDelegacion, ' ', Persona_contacto) FROM prts_elementos_ruta WHERE id_ruta = @p0 AND odp = 'Destino'", ruta))
+        Assert.Equal("3 1003 2030-12-20 10:00", Consulta("SELECT CONCAT_WS(' ', id_direccionDelegacion, Persona_contacto, Fecha_llegada, Horario) FROM prts_elementos_ruta WHERE id_ruta = @p0 AND odp = 'Puntos Intermedios1'", ruta))
+        Dim b = Abierto(Of WindowsApp3.Bulto_en_Espera)()
+        Assert.Equal(CStr(ruta), CStr(b.rutabl_es))
+        Assert.Equal("Delegación Coruña", b.destinobl_es)
+        r.Close()
+        Assert.Equal(CStr(ruta), g.TextBox11.Text)
+    End Sub
+End Class
