@@ -685,7 +685,7 @@ GROUP BY c.id_porte_cabecera"
                 MsgBox("El porte está casado, no se puede modificar")
                 Continue For
             End If
-            If row.cells(0).value = "" Or IsDBNull(row.cells(0).value) Then
+            If IsDBNull(row.cells(0).value) OrElse row.cells(0).value = "" Then
                 Continue For
             End If
             Dim importe_f_dec As Decimal = Decimal.Parse(row.cells(16).value.ToString())
@@ -699,7 +699,7 @@ GROUP BY c.id_porte_cabecera"
         For Each row As Object In DataGridView2.Rows
             ' Cell 0 of the carrier grid is id_linea_factura_agencia, the key of the stored line.
             Dim primera_columna As Integer = row.cells(0).value
-            If row.cells(8).value = "" Or IsDBNull(row.cells(8).value) Then
+            If IsDBNull(row.cells(8).value) OrElse row.cells(8).value = "" Then
                 Continue For
             End If
             ' Cell 8 holds the own shipment number written there by the cross. It must be numeric
