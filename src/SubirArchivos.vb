@@ -124,7 +124,7 @@ Public Class SubirArchivos
         Dim fecha_inicio_bis As String
 
         Dim path_file As String
-        path_file = TextBox1.Text & "\"
+        path_file = TextBox1.Text & Path.DirectorySeparatorChar
 
         fecha_inicio = DateTimePicker1.Value
         ' The short date string is parsed on the server as day/month/year, so this matches only
@@ -167,9 +167,7 @@ Public Class SubirArchivos
                 For Each var_row As DataGridViewRow In DataGridView1.Rows
                     nombrefichero = DataGridView1.Item(1, var_row.Index).Value.ToString
                     cod_empleado = DataGridView1.Item(10, var_row.Index).Value
-                    ' Column 2 here is the status text filled by consulta_datos_subir, not the
-                    ' dni_sf column.
-                    dni_sf = DataGridView1.Item(2, var_row.Index).Value
+                    dni_sf = DataGridView1.Item(3, var_row.Index).Value.ToString
                     cod_curso = DataGridView1.Item(11, var_row.Index).Value
                     fecha_realizacion = DataGridView1.Item(12, var_row.Index).Value
                     nombre_archivo = DataGridView1.Item(0, var_row.Index).Value.ToString & ".pdf"
@@ -189,7 +187,7 @@ Public Class SubirArchivos
                     id_tipo_curso = -1
 
                     ' Only rows whose status is "Correcto" reach the database or the server.
-                    If dni_sf = "Correcto" Then
+                    If DataGridView1.Item(2, var_row.Index).Value = "Correcto" Then
                         ' Picks this employee's latest record for the course, the one with the
                         ' highest f_realizacion. If several rows share that date, the loop below
                         ' keeps the last one read.
@@ -526,7 +524,7 @@ ORDER BY id_tipo_curso DESC"
                     id = 0
 
                     For Each File As String In My.Computer.FileSystem.GetFiles(TextBox1.Text, FileIO.SearchOption.SearchTopLevelOnly, "*.pdf")
-                        ruta_inicial = File.Replace(carpeta_archivos & "\", "")
+                        ruta_inicial = File.Replace(carpeta_archivos & Path.DirectorySeparatorChar, "")
                         ' The base name before the first dot is the ID number matched to
                         ' empleados.dni_num.
                         archivo_a_subir = ruta_inicial.Split(".")(0)
