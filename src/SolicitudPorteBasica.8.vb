@@ -152,7 +152,7 @@ WHERE
 
         TextBox41.Text = otros_destinatarios
 
-        TextBox44.Text = nombre_completo
+        TextBox44.Text = tipo_estado
 
         TextBox20.Text = numero_seguimiento
 
