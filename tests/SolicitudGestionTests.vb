@@ -1,0 +1,138 @@
+' SolicitudPorteBasica, manager side: agency, states and tracking, offers, export, route change
+' and the dialogs the form opens. Each test makes its own shipment in the database.
+Imports System.IO
+Imports System.Text.RegularExpressions
+
+Public Class SolicitudGestionTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CerrarTodo()
+    End Sub
+
+    ' The manager's login through "Entrar": the requests form with ver_gestiones.
+    Private Function AbrirGestor() As WindowsApp3.SolicitudPorteBasica
+        Dim p = Login()
+        p.email.Text = "gestor@empresa.example"
+        p.password.Text = "Gestor1"
+        Using d As New Dialogos
+            p.btn_autenticar.PerformClick()
+        End Using
+        Return Abierto(Of WindowsApp3.SolicitudPorteBasica)()
+    End Function
+
+    ' A shipment of the requester (1001), Madrid -> Coruña, one package, in state "estado" and
+    ' with agency "agencia" (agencias_de_transporte id). Returns its number.
+    Private Function NuevoPorte(estado As Integer, agencia As Integer) As Integer
+        Dim id As Integer = CInt(Consulta("INSERT INTO prts_cabecera_portes (id_propio, revision_porte, id_asunto, solicitante, fecha, palabra_clave, clasificacion_envio, observaciones)
+            SELECT MAX(id_propio) + 1, 0, 2, 1001, NOW(), @p0, 'Materiales', 'prueba i9' FROM prts_cabecera_portes;
+            SELECT id_propio FROM prts_cabecera_portes WHERE id_porte_cabecera = LAST_INSERT_ID()", "i9-" & Guid.NewGuid().ToString("N")))
+        Dim ruta As Integer = CInt(Consulta("INSERT INTO prts_ruta (id_porte_cabecera, Creado_por, Fecha_creacion, Origen, Destino, Fecha_salida, Fecha_entrada, Camion, Observaciones)
+            VALUES (@p0, 1001, CURDATE(), 1, 2, CURDATE() + INTERVAL 1 DAY, CURDATE() + INTERVAL 3 DAY, '', 'prueba i9'); SELECT LAST_INSERT_ID()", id))
+        Consulta("INSERT INTO prts_datos_porte (id_porte_cabecera, revision_porte, id_ruta, transporte, entrega_agencia, entrega_servicio, codigo_agencia, prioridad_entrega, otros_destinatarios, numero_seguimiento)
+            SELECT @p0, 0, @p1, 'Agencia', agencia, '19:00', id_agencia, '19:00 de 08:00 a 14:00', '', '' FROM agencias_de_transporte WHERE id_agencia = @p2", id, ruta, agencia)
+        Consulta("INSERT INTO prts_elementos_ruta (id_ruta, odp, id_direccionDelegacion, Persona_contacto, Fecha_llegada, Horario, de_o, a_o, de_d, a_d) VALUES
+            (@p0, 'Origen', 1, 1001, CURDATE() + INTERVAL 1 DAY, 'de 08:00 a 14:00 y de  a ', '08:00', '14:00', NULL, NULL),
+            (@p0, 'Destino', 2, 1004, CURDATE() + INTERVAL 3 DAY, 'de 08:00 a 14:00 y de  a ', '08:00', '14:00', NULL, NULL)", ruta)
+        Consulta("INSERT INTO prts_bultos (id_porte_cabecera, revision_porte, id_ruta, origen, destino, largo, alto, ancho, peso, dimensiones, volumen, tipo_bulto, apilable, fragil, documentacion, medios_carga, medios_descarga, aereo_maritimo, paletizado, tipo_contenedor, orden_bulto, clasificacion, PersonaDestino, empleado_crear, fecha_crear)
+            VALUES (@p0, 0, @p1, 1, 2, 600, 400, 400, 12, 1400, 0.096, 'Paquete', 'Sí', 'No', 'No', '', '', 'No aplica', 'Correcto', 'No aplica', 1, 'Materiales', 'Pedro López Castro', 1001, NOW())", id, ruta)
+        Consulta("INSERT INTO prts_estados_porte (id_propio, id_tipo_estado, fecha_inicio, revision, cod_empleado) VALUES (@p0, @p1, NOW() - INTERVAL 1 HOUR, 0, 1001)", id, estado)
+        Return id
+    End Function
+
+    ' Types the number into the form and leaves the box, as a user does: the form loads it.
+    Private Sub Cargar(s As WindowsApp3.SolicitudPorteBasica, id As Integer)
+        s.TextBox45.Focus()
+        s.TextBox45.Text = id.ToString()
+        s.TextBox18.Focus()
+    End Sub
+
+    Private Function Estados(id As Integer) As String
+        Return CStr(Consulta("SELECT GROUP_CONCAT(id_tipo_estado ORDER BY id_estado_porte) FROM prts_estados_porte WHERE id_propio = @p0", id))
+    End Function
+
+    ' The subjects of the mails saved since "antes" (the count before), decoded.
+    Private Function Asuntos(antes As Integer) As String()
+        Return CorreosNuevos(antes).Select(Function(c) Regex.Replace(Regex.Match(c, "^Subject: (.*(\r?\n[ \t].*)*)", RegexOptions.Multiline).Groups(1).Value,
+            "=\?utf-8\?Q\?(.*?)\?=\s*", Function(m) Text.Encoding.UTF8.GetString(Regex.Replace(m.Groups(1).Value, "=([0-9A-F]{2})|_", Function(q) If(q.Value = "_", " ", ChrW(Convert.ToInt32(q.Groups(1).Value, 16)))).Select(Function(ch) CByte(AscW(ch))).ToArray()), RegexOptions.IgnoreCase)).ToArray()
+    End Function
+
+    Private Function Correo(antes As Integer, texto As String) As String
+        Dim todos = CorreosNuevos(antes)
+        Dim asu = Asuntos(antes)
+        Return Enumerable.Range(0, todos.Length).Where(Function(k) asu(k).Contains(texto)).Select(Function(k) todos(k)).FirstOrDefault()
+    End Function
+
+    <Fact>
+    Public Sub Agencia_nueva_y_sus_datos()
+        Dim s = AbrirGestor()
+        Dim nombre = "Agencia i9 " & Guid.NewGuid().ToString("N").Substring(0, 8)
+        ' A name typed in the list is a new agency.
+        s.ComboBox15.SelectedIndex = -1
+        s.ComboBox15.Text = nombre
+        s.TextBox37.Text = "911000111"
+        s.TextBox36.Text = "i9@agencias.example"
+        Using d As New Dialogos
+            s.Button3.PerformClick()
+        End Using
+        Dim id = Consulta("SELECT id_agencia FROM agencias_de_transporte WHERE agencia = @p0 AND telefono = '911000111' AND email_agencia = 'i9@agencias.example'", nombre)
+        Assert.NotNull(id)
+        ' Choosing it shows its phone and mail; a change is saved on the same row.
+        s.ComboBox15.SelectedValue = CInt(id)
+        Assert.Equal({"911000111", "i9@agencias.example"}, {s.TextBox37.Text, s.TextBox36.Text})
+        s.TextBox37.Text = "911000222"
+        Using d As New Dialogos
+            s.Button3.PerformClick()
+        End Using
+        Assert.Equal("911000222", Consulta("SELECT GROUP_CONCAT(telefono) FROM agencias_de_transporte WHERE agencia = @p0", nombre))
+        Consulta("DELETE FROM agencias_de_transporte WHERE id_agencia = @p0", id)
+    End Sub
+
+    <Fact>
+    Public Sub Cambio_de_estado_con_agencia_y_servicio()
+        Dim s = AbrirGestor()
+        Dim id = NuevoPorte(4, 2)
+        Cargar(s, id)
+        Assert.Equal("en gestión", s.TextBox44.Text)
+        s.ComboBox18.SelectedValue = 5
+        s.ComboBox15.SelectedValue = 1
+        s.ComboBox19.SelectedValue = 2
+        s.RadioButton12.Checked = True
+        Dim antes = CuantosCorreos()
+        Using d As New Dialogos
+            s.Button24.PerformClick()
+            Assert.Equal({"Su mensaje de correo ha sido enviado."}, d.Textos)
+        End Using
+        Assert.Equal("4,5", Estados(id))
+        Assert.Equal(1002, CInt(Consulta("SELECT cod_empleado FROM prts_estados_porte WHERE id_propio = @p0 AND fecha_fin IS NULL AND id_tipo_estado = 5", id)))
+        Assert.Equal(s.RadioButton12.Text & "/MRW/10:00/1", Consulta("SELECT CONCAT_WS('/', transporte, entrega_agencia, TRIM(entrega_servicio), codigo_agencia) FROM prts_datos_porte WHERE id_porte_cabecera = @p0", id))
+        Assert.Equal("comunicado agencia", s.TextBox44.Text)
+        Assert.Equal("recogido", s.ComboBox18.Text)
+        ' The status mail goes to the agency too.
+        Dim m = Correo(antes, "CODIGO PORTE: " & id & " (comunicado agencia) MRW SERVICIO SOLICITADO 10:00")
+        Assert.NotNull(m)
+        Assert.Contains("mrw@agencias.example", m)
+    End Sub
+
+    <Fact>
+    Public Sub Recogido_seguimiento_y_entregado()
+        Dim s = AbrirGestor()
+        Dim id = NuevoPorte(5, 2)
+        Cargar(s, id)
+        Dim antes = CuantosCorreos()
+        Using d As New Dialogos
+            s.Button18.PerformClick()
+            Assert.Equal({"El porte indicado no esta en seguimiento"}, d.Textos)
+            s.Button17.PerformClick()
+            s.TextBox20.Focus()
+            s.TextBox20.Text = "TRK" & id
+            s.TextBox18.Focus()
+            s.Button18.PerformClick()
+        End Using
+        Assert.Equal("5,6,7,8", Estados(id))
+        Assert.Equal("TRK" & id, Consulta("SELECT numero_seguimiento FROM prts_datos_porte WHERE id_porte_cabecera = @p0", id))
+        For Each estado In {"recogido", "seguimiento", "entregado"}
+            Assert.NotNull(Correo(antes, "CODIGO PORTE: " & id & " (" & estado & ")"))
+        Next
+    End Sub
+End Class
