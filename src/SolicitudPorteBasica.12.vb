@@ -103,8 +103,8 @@ ErrorHandler:
         Dim Fila_eliminar As String
         For Each C1 As Control In Panel2.Controls
 
-            If (C1.Name.Contains("_") & sender.name.split("_")(1) & "_") Then
-                Fila_eliminar = sender.name.split("_")(2)
+            If C1 Is sender.Parent Then
+                Fila_eliminar = C1.Name.Split("_")(2)
             End If
         Next
 
@@ -211,7 +211,6 @@ ErrorHandler:
                                         End If
                                     End If
                                 Next
-                            End If
 
                             'inserto en la base de datos
                             'si id_presupuesto=""
@@ -263,14 +262,15 @@ ErrorHandler:
 
                                 cnx.cerrarConexion()
                             End If
-                            ' Reloads the offers from the database after each saved row.
-                            consulta_presupuestos()
+                            End If
                         End If
 
                     End If
                 Next
             End If
         Next
+        ' Reloads the offers from the database once every ticked row is saved.
+        consulta_presupuestos()
     End Sub
     ''' <summary>
     ''' Starts at 75, the same top offset Button21 uses. It stores the next free position in
@@ -334,6 +334,11 @@ ErrorHandler:
             ' TextBox45 must hold a numeric shipment id. Non-numeric text throws on this
             ' conversion.
             Dim id_porte_cabecera As Integer = TextBox45.Text
+            ' The panels shown before are replaced by the ones read now.
+            For Each C1 As Control In Panel2.Controls.OfType(Of Panel)().ToList()
+                Panel2.Controls.Remove(C1)
+            Next
+            posicion = 75
 
             If cnx.isOpen() = False Then
                 cnx.abrirConexion()

@@ -163,4 +163,55 @@ Public Class SolicitudGestionTests
         Next
         Assert.True(File.Exists(pagina & ".abierta"))
     End Sub
+    ' The offer rows on screen, and one control of a row by the start of its name.
+    Private Function Ofertas(s As WindowsApp3.SolicitudPorteBasica) As Panel()
+        Return s.Panel2.Controls.OfType(Of Panel)().ToArray()
+    End Function
+
+    Private Function En(Of T As Control)(fila As Panel, nombre As String) As T
+        Return fila.Controls.OfType(Of T)().First(Function(c) c.Name.StartsWith(nombre))
+    End Function
+
+    Private Function Oferta(id As Integer) As String
+        Return CStr(Consulta("SELECT GROUP_CONCAT(CONCAT_WS('/', id_agencia, importe, plazo_entrega, DATEDIFF(fecha_entrega, CURDATE()), declina, observaciones, fecha_elimina IS NOT NULL) ORDER BY id_presupuesto) FROM prts_presupuesto WHERE id_porte_cabecera = @p0", id))
+    End Function
+
+    <Fact>
+    Public Sub Ofertas_alta_cambio_y_baja()
+        Dim s = AbrirGestor()
+        Dim id = NuevoPorte(4, 2)
+        Cargar(s, id)
+        s.Button21.PerformClick()
+        Assert.True(s.Panel2.Visible)
+        Assert.Empty(Ofertas(s))
+        ' Two new rows, TNT and MRW; only the ticked one (TNT) is saved.
+        s.ComboBox20.SelectedValue = 3
+        s.Button27.PerformClick()
+        s.ComboBox20.SelectedValue = 1
+        s.Button27.PerformClick()
+        Dim tnt = Ofertas(s)(0), mrw = Ofertas(s)(1)
+        En(Of TextBox)(tnt, "Textbox_importe").Text = "125,50"
+        En(Of TextBox)(tnt, "Textbox_plazo").Text = "5"
+        Assert.Equal(Date.Today.AddDays(5), En(Of DateTimePicker)(tnt, "DateTimePicker_fecha").Value.Date)
+        En(Of TextBox)(tnt, "Textbox_observaciones").Text = "urgente"
+        En(Of TextBox)(mrw, "Textbox_importe").Text = "99"
+        En(Of CheckBox)(mrw, "checkbox_agencia").Checked = False
+        En(Of Button)(tnt, "Button_Guardar").PerformClick()
+        Assert.Equal("3/125.50/5/5/0/urgente/0", Oferta(id))
+        Assert.Single(Ofertas(s))
+        ' A change is saved on the same row; opening the offers again shows it once.
+        Dim fila = Ofertas(s)(0)
+        Assert.Equal("125,50", En(Of TextBox)(fila, "Textbox_importe").Text)
+        En(Of TextBox)(fila, "Textbox_importe").Text = "130"
+        En(Of CheckBox)(fila, "checkbox_declina").Checked = True
+        En(Of Button)(fila, "Button_Guardar").PerformClick()
+        Assert.Equal("3/130.00/5/5/1/urgente/0", Oferta(id))
+        s.Button21.PerformClick()
+        Assert.Single(Ofertas(s))
+        ' "-" takes the offer away.
+        En(Of Button)(Ofertas(s)(0), "Button_Eliminar").PerformClick()
+        Assert.Empty(Ofertas(s))
+        Assert.Equal("3/130.00/5/5/1/urgente/1", Oferta(id))
+        Assert.Equal(1002, CInt(Consulta("SELECT id_empleado_elimina FROM prts_presupuesto WHERE id_porte_cabecera = @p0", id)))
+    End Sub
 End Class
