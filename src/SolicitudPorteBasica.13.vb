@@ -41,7 +41,7 @@ LEFT JOIN prts_direcciones_envio as e on e.id_direccionDelegacion=r.Origen
 LEFT JOIN prts_direcciones_envio as e1 on e1.id_direccionDelegacion=r.Destino
 LEFT JOIN prts_bultos as b on b.id_ruta=r.id_ruta
 LEFT JOIN asuntos as s on s.id_asunto=c.id_asunto
-WHERE c.fecha >= '" & deprtmn & "' AND c.fecha<= '" & arrvls & "'
+WHERE c.fecha >= '" & deprtmn & "' AND DATE(c.fecha)<= '" & arrvls & "'
 GROUP BY c.id_porte_cabecera"
         Dim SDA As New MySqlDataAdapter(SQLQuery, cnx.conexion)
         Dim dbDataSet As New DataTable

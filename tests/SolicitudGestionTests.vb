@@ -214,4 +214,26 @@ Public Class SolicitudGestionTests
         Assert.Equal("3/130.00/5/5/1/urgente/1", Oferta(id))
         Assert.Equal(1002, CInt(Consulta("SELECT id_empleado_elimina FROM prts_presupuesto WHERE id_porte_cabecera = @p0", id)))
     End Sub
+    <Fact>
+    Public Sub Exportar_a_excel()
+        Dim s = AbrirGestor()
+        Dim uno = NuevoPorte(4, 2), dos = NuevoPorte(2, 1)
+        Consulta("INSERT INTO prts_bultos (id_porte_cabecera, revision_porte, id_ruta, origen, destino, peso, tipo_bulto, orden_bulto) SELECT id_porte_cabecera, 0, id_ruta, 1, 2, 8, 'Paquete', 2 FROM prts_bultos WHERE id_porte_cabecera = @p0", dos)
+        s.DateTimePicker4.Value = Date.Today
+        s.DateTimePicker5.Value = Date.Today
+        Dim desde = Date.Now.AddSeconds(-1)
+        s.Button26.PerformClick()
+        Dim libro = New DirectoryInfo(Path.Combine(Path.GetTempPath(), "excel")).GetFiles("Libro*.xlsx").Where(Function(f) f.LastWriteTime >= desde).OrderBy(Function(f) f.LastWriteTime).Last()
+        Using paquete As New OfficeOpenXml.ExcelPackage(libro)
+            Dim hoja = paquete.Workbook.Worksheets("Hoja1")
+            Assert.Equal({"asunto", "id_propio", "fecha_solicitud", "palabra_clave", "agencia", "entrega_servicio", "Fecha_salida", "origen", "destino", "Tipo_Bulto", "transporte", "bultos", "peso", "clasificacion_envio", "Observaciones"},
+                         Enumerable.Range(1, 15).Select(Function(c) CStr(hoja.Cells(1, c).Value)))
+            Dim filas = Enumerable.Range(2, hoja.Dimension.End.Row - 1).ToDictionary(Function(f) CInt(If(hoja.Cells(f, 2).Value, 0)) & "-" & f, Function(f) f)
+            Dim fila = Function(id As Integer) filas.Single(Function(k) k.Key.StartsWith(id & "-")).Value
+            Assert.Equal({"Obra Hospital Norte", "SEUR", "Delegación Madrid, 28009, Madrid, Madrid", "1", "12"},
+                         {hoja.Cells(fila(uno), 1).Text, hoja.Cells(fila(uno), 5).Text, hoja.Cells(fila(uno), 8).Text, hoja.Cells(fila(uno), 12).Text, hoja.Cells(fila(uno), 13).Text})
+            Assert.Equal({"MRW", "Delegación Coruña, 15003, A Coruña, A Coruña", "2", "20"},
+                         {hoja.Cells(fila(dos), 5).Text, hoja.Cells(fila(dos), 9).Text, hoja.Cells(fila(dos), 12).Text, hoja.Cells(fila(dos), 13).Text})
+        End Using
+    End Sub
 End Class
