@@ -236,4 +236,28 @@ Public Class SolicitudGestionTests
                          {hoja.Cells(fila(dos), 5).Text, hoja.Cells(fila(dos), 9).Text, hoja.Cells(fila(dos), 12).Text, hoja.Cells(fila(dos), 13).Text})
         End Using
     End Sub
+    <Fact>
+    Public Sub Cambio_de_ruta()
+        Dim s = AbrirGestor()
+        Dim id = NuevoPorte(4, 3)
+        Cargar(s, id)
+        Dim ruta = CInt(s.TextBox28.Text)
+        s.ComboBox5.SelectedValue = 2
+        s.ComboBox14.SelectedValue = 3
+        s.ComboBox2.SelectedValue = 1003
+        s.ComboBox13.SelectedValue = 1001
+        s.DateTimePicker2.Value = Date.Today.AddDays(2)
+        s.DateTimePicker1.Value = Date.Today.AddDays(4)
+        Dim antes = CuantosCorreos()
+        Using d As New Dialogos With {.Respuesta = DialogResult.Yes}
+            s.Button32.PerformClick()
+            Assert.Equal({"ha modificado el porte", "Su mensaje de correo ha sido enviado."}, d.Textos.Where(Function(t) Not t.StartsWith("va a modificar") AndAlso Not t.StartsWith("¿Quieres")))
+        End Using
+        Assert.Equal("2/3/2/4/1002", Consulta("SELECT CONCAT_WS('/', Origen, Destino, DATEDIFF(Fecha_salida, CURDATE()), DATEDIFF(Fecha_entrada, CURDATE()), empleado_modificar) FROM prts_ruta WHERE id_ruta = @p0", ruta))
+        Assert.Equal("Origen/2/1003/2,Destino/3/1001/4", Consulta("SELECT GROUP_CONCAT(CONCAT_WS('/', odp, id_direccionDelegacion, Persona_contacto, DATEDIFF(Fecha_llegada, CURDATE())) ORDER BY id_elemento_ruta) FROM prts_elementos_ruta WHERE id_ruta = @p0", ruta))
+        Assert.Equal("2/3", Consulta("SELECT CONCAT_WS('/', origen, destino) FROM prts_bultos WHERE id_ruta = @p0", ruta))
+        Dim m = Correo(antes, "CODIGO PORTE: " & id & " DIRECCIÓN Y/O FECHAS MODIFICADAS")
+        Assert.NotNull(m)
+        Assert.Contains("tnt@agencias.example", m)
+    End Sub
 End Class
