@@ -260,4 +260,58 @@ Public Class SolicitudGestionTests
         Assert.NotNull(m)
         Assert.Contains("tnt@agencias.example", m)
     End Sub
+    ' Runs "cerrar" on the program's dialog of type T as soon as it is shown (ShowDialog waits).
+    Private Sub AlAbrir(Of T As Form)(cerrar As Action(Of T), accion As Action)
+        Using reloj As New Timer With {.Interval = 50}
+            AddHandler reloj.Tick, Sub()
+                                       Dim f = Abierto(Of T)()
+                                       If f IsNot Nothing AndAlso f.Visible Then
+                                           reloj.Stop()
+                                           cerrar(f)
+                                           f.Close()
+                                       End If
+                                   End Sub
+            reloj.Start()
+            Using d As New Dialogos
+                accion()
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Destinatarios_adicionales()
+        Dim s = AbrirGestor()
+        Dim id = NuevoPorte(4, 2)
+        Cargar(s, id)
+        Dim visto As String = Nothing
+        AlAbrir(Of WindowsApp3.DestinatariosAdicionales)(Sub(f)
+                                                            visto = f.id_propio_ & "/" & f.revision_
+                                                            Consulta("UPDATE prts_datos_porte SET otros_destinatarios = 'otro@i9.example' WHERE id_porte_cabecera = @p0", id)
+                                                        End Sub, Sub() s.Button20.PerformClick())
+        Assert.Equal(id & "/0", visto)
+        Assert.Equal("otro@i9.example", s.TextBox41.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Vista_de_impresion()
+        Dim s = AbrirGestor()
+        Dim id = NuevoPorte(4, 2)
+        Cargar(s, id)
+        Using d As New Dialogos
+            s.Button14.PerformClick()
+        End Using
+        Dim i = Abierto(Of WindowsApp3.Imprimir)()
+        Assert.Equal({id, 0, CInt(s.TextBox28.Text)}, {i.codporteimpr, i.revisionimpr, i.rutaimpr})
+    End Sub
+
+    <Fact>
+    Public Sub Certificar_facturas_de_agencia()
+        Dim s = AbrirGestor()
+        Using d As New Dialogos
+            s.Button25.PerformClick()
+        End Using
+        Dim c = Abierto(Of WindowsApp3.Certificar_Agencia)()
+        Assert.Equal("1002", c._auth_id)
+        Assert.Same(s._permisos, c._permisos)
+    End Sub
 End Class
