@@ -2301,7 +2301,7 @@ Partial Class SolicitudPorteBasica
         Me.Panel1.Controls.Add(Me.Button21)
         Me.Panel1.Controls.Add(Me.Button32)
         Me.Panel1.Controls.Add(Me.Button25)
-        Me.Panel1.Controls.Add(Me.Button29)
+        Me.Controls.Add(Me.Button29)
         Me.Panel1.Location = New System.Drawing.Point(636, 728)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(620, 128)
@@ -2486,7 +2486,7 @@ Partial Class SolicitudPorteBasica
         '
         'Button29
         '
-        Me.Button29.Location = New System.Drawing.Point(472, 99)
+        Me.Button29.Location = New System.Drawing.Point(1108, 827)
         Me.Button29.Name = "Button29"
         Me.Button29.Size = New System.Drawing.Size(148, 27)
         Me.Button29.TabIndex = 5

@@ -314,4 +314,18 @@ Public Class SolicitudGestionTests
         Assert.Equal("1002", c._auth_id)
         Assert.Same(s._permisos, c._permisos)
     End Sub
+    <Fact>
+    Public Sub Subir_archivos()
+        Dim p = Login()
+        p.email.Text = "usuario5647@empresa.example"
+        p.password.Text = "Usuario5647"
+        Using d As New Dialogos
+            p.btn_autenticar.PerformClick()
+        End Using
+        Dim s = Abierto(Of WindowsApp3.SolicitudPorteBasica)()
+        Assert.True(s.Button29.Visible)
+        Dim visto As String = Nothing
+        AlAbrir(Of WindowsApp3.SubirArchivos)(Sub(f) visto = f._auth_id, Sub() s.Button29.PerformClick())
+        Assert.Equal("5647", visto)
+    End Sub
 End Class
