@@ -69,6 +69,8 @@ Public Class Funciones
         mensaje.SubjectEncoding = Encoding.UTF8
         mensaje.Subject = ast
         mensaje.AlternateViews.Add(cp)
+        ' Mono's SmtpClient leaves out the view's inline images when the message has no body.
+        mensaje.Body = ""
 
         '' Creating an instance of Sftpclient with host,
         '' port, username and password

@@ -99,11 +99,11 @@ Partial Public Class SolicitudPorteBasica
 
         array_bultos.Clear()
 
-        ComboBox4.SelectedValue = _auth_id
+        ComboBox4.SelectedValue = CInt(_auth_id)
         ' This assignment runs after ComboBox2's handler is reattached, so it fires
         ' ComboBox2_SelectedIndexChanged. ComboBox2 and ComboBox4 are keyed by cod_empleado, so
         ' _auth_id must be an employee code for the preselection to match.
-        ComboBox2.SelectedValue = _auth_id
+        ComboBox2.SelectedValue = CInt(_auth_id)
 
         ' The date goes through text to drop the time of day. DateTimePicker2 opens on today and
         ' DateTimePicker1 on tomorrow.

@@ -21,7 +21,7 @@ Partial Public Class SolicitudPorteBasica
             Exit Sub
         End If
 
-        Dim tabla_bulto
+        Dim tabla_bulto = "prts_bultos"
         Dim contador As Integer = 0
         Dim revision_anterior As Integer
 
@@ -132,7 +132,7 @@ id_propio= " & CInt(TextBox45.Text)
                 cnx.abrirConexion()
             End If
             Dim creado_por As Integer = _auth_id
-            Dim fecha_creado As String = Date.Now.ToString("yyyy-MM-dd hh:mm:ss")
+            Dim fecha_creado As String = Date.Now.ToString("yyyy-MM-dd HH:mm:ss")
             Dim valor As String
             Dim fecha As Date
             Dim hora As Date
@@ -494,8 +494,8 @@ WHERE
                 Dim SQL_incluidos As String = "SELECT id_bulto FROM prts_bultos as bl WHERE bl.fecha_elimina IS NULL AND bl.id_ruta=" & id_ruta
                 lect = cnx.consulta(SQL_incluidos)
                 Do While lect.Read
-                    If Not array_bultos_incluidos.Contains(lect.Item("id_bulto")) Then
-                        array_bultos_incluidos.Add(lect.Item("id_bulto"))
+                    If Not array_bultos_incluidos.Contains(lect.Item("id_bulto").ToString()) Then
+                        array_bultos_incluidos.Add(lect.Item("id_bulto").ToString())
                     End If
                 Loop
                 lect.Close()
@@ -617,7 +617,7 @@ WHERE
 
             Else
                 '------------------------------------------------------------------------------------------------
-                Dim fecha_cambio_estado As String = Date.Now.ToString("yyyy-MM-dd hh:mm:ss")
+                Dim fecha_cambio_estado As String = Date.Now.ToString("yyyy-MM-dd HH:mm:ss")
                 '------------------------------------------------------------------------------------------------------
 
                 If cnx.isOpen() = False Then

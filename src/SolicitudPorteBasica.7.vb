@@ -491,7 +491,7 @@ WHERE
         DateTimePicker2.Value = CDate(Date.Now.ToString("yyyy/MM/dd"))
         ' This runs after the handlers are back, so setting the value fires
         ' ComboBox2_SelectedIndexChanged and fills phone and e-mail for _auth_id.
-        ComboBox2.SelectedValue = _auth_id
+        ComboBox2.SelectedValue = CInt(_auth_id)
 
     End Sub
 End Class

@@ -7,6 +7,8 @@ Partial Public Class SolicitudPorteBasica
     Inherits System.Windows.Forms.Form
 
     Private Sub TextBox45_LostFocus(sender As Object, e As EventArgs) Handles TextBox45.LostFocus
+        ' An empty number (the form being cleared) has no shipment to load.
+        If TextBox45.Text = "" Then Exit Sub
         If Not cnx.isOpen Then cnx.abrirConexion()
         Dim id_porte As Integer = Val(TextBox45.Text)
         ' ifnull turns "no header rows" into 0 instead of NULL.
@@ -79,7 +81,7 @@ WHERE
         Dim codigo_agencia As Integer
         Dim entrega_servicio As String
         Dim otros_destinatarios As String
-        Dim id_subasunto As String
+        Dim id_subasunto As Integer
         Dim prioridad_entrega As String
 
         ' If several rows come back, the last one wins. -1 marks a NULL column. When no row is
@@ -108,9 +110,9 @@ WHERE
                 Dim auxRadioButton As RadioButton = CType(ctrl, RadioButton)
 
                 ' Only the first five characters of prioridad_entrega are matched against each
-                ' button's text, so the loaded value must have at least five characters; Substring
-                ' throws otherwise.
-                If auxRadioButton.Text.Contains(prioridad_entrega.Substring(0, 5)) Then
+                ' button's text. A shipment without it (none found) leaves the buttons as they are.
+                If prioridad_entrega = "" Then
+                ElseIf auxRadioButton.Text.Contains(prioridad_entrega.Substring(0, 5)) Then
                     auxRadioButton.Checked = True
                 Else
                     auxRadioButton.Checked = False
@@ -152,7 +154,7 @@ WHERE
 
         TextBox41.Text = otros_destinatarios
 
-        TextBox44.Text = nombre_completo
+        TextBox44.Text = tipo_estado
 
         TextBox20.Text = numero_seguimiento
 
