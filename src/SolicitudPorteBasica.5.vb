@@ -454,6 +454,7 @@ WHERE prts_de.id_direccionDelegacion= " & id_laboratorio
                 RemoveHandler ComboBox13.SelectedIndexChanged, AddressOf Me.ComboBox13_SelectedIndexChanged
                 If Not idcontactoexterno = -1 Then
                     ComboBox13.DataSource = tabla
+                    ComboBox13.ValueMember = "id_contacto_externo"
                     ComboBox13.SelectedValue = idcontactoexterno
                 End If
 

@@ -29,10 +29,9 @@ Public Class SolicitudTests
         s.ComboBox3.SelectedValue = 2
         s.ComboBox9.SelectedItem = "Solvirel"
         s.ComboBox5.SelectedValue = 1
-        s.ComboBox10.SelectedItem = "Cliente"
-        ' The client list has one address, already the current row: the user's pick is a change.
-        s.ComboBox14.SelectedIndex = -1
-        s.ComboBox14.SelectedValue = 5
+        s.ComboBox10.SelectedItem = "Solvirel"
+        s.ComboBox14.SelectedValue = 2
+        s.ComboBox13.SelectedValue = 1004
         Using d As New Dialogos
             s.Button13.PerformClick()
             Assert.Empty(d.Textos)
@@ -88,13 +87,13 @@ Public Class SolicitudTests
         Dim mensaje = Mime(correo)
         Assert.Contains("X-Envelope-From: <solicitante@empresa.example>", correo)
         Assert.Contains("solicitante@empresa.example", Cabecera(correo, "From"))
-        For Each a In {"extra" & m & "@empresa.example", "portes@empresa.example", "solicitante@empresa.example"}
+        For Each a In {"extra" & m & "@empresa.example", "portes@empresa.example", "solicitante@empresa.example", "pedro.lopez@empresa.example"}
             Assert.Contains(a, Cabecera(correo, "To"))
         Next
-        Assert.Contains("CODIGO PORTE: " & id, mensaje)
-        Assert.Contains("(solicitado)", mensaje)
+        Assert.Contains("CODIGO PORTE: " & id & ", 19:00 h , Obra Hospital Norte (solicitado) Madrid a A Coruña", Cabecera(correo, "Subject"))
         Assert.Contains("Objeto " & m, mensaje)
-        Assert.Contains("Calle Mayor de Triana", mensaje)
+        Assert.Contains("Rúa Real, 20", Net.WebUtility.HtmlDecode(mensaje))
+        Assert.Contains("Pedro López Castro", Net.WebUtility.HtmlDecode(mensaje))
         Assert.DoesNotContain("{{", mensaje)
         ' The state image (solicitado) and the logo go inline.
         Assert.Contains("content-type: image/gif" & vbCrLf & "content-transfer-encoding: base64" & vbCrLf & "content-id: <img2>", correo.ToLowerInvariant())
@@ -105,19 +104,258 @@ Public Class SolicitudTests
         Assert.Empty(Directory.GetFiles(tmp))
     End Sub
 
-    ' The value of a header line (first occurrence).
-    Private Function Cabecera(correo As String, nombre As String) As String
-        Dim linea = correo.Split({vbCrLf, vbLf}, StringSplitOptions.None).First(Function(l) l.StartsWith(nombre & ":"))
-        Return DecodificarPalabras(linea.Substring(nombre.Length + 1))
+
+    ' Raises a control's event as the user's action does (OnLostFocus, OnDoubleClick...).
+    Private Sub Evento(c As Object, metodo As String, e As EventArgs)
+        Dim t = c.GetType()
+        Dim m As Reflection.MethodInfo = Nothing
+        While m Is Nothing
+            m = t.GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.DeclaredOnly)
+            t = t.BaseType
+        End While
+        m.Invoke(c, {e})
+    End Sub
+
+    ' A new request with two packages saved by the requester; returns its number.
+    Private Function NuevoPorte(m As String) As Integer
+        Dim s = Abrir()
+        Rellenar(s, m)
+        Paquete(s, "1200", "800", "1000", "40")
+        Guardar(s)
+        CerrarTodo()
+        Return CInt(Consulta("SELECT id_propio FROM prts_cabecera_portes WHERE palabra_clave=@p0", "Objeto " & m))
     End Function
 
-    Private Function DecodificarPalabras(t As String) As String
-        Return Text.RegularExpressions.Regex.Replace(t, "=\?utf-8\?B\?([^?]*)\?=", Function(x) Encoding.UTF8.GetString(Convert.FromBase64String(x.Groups(1).Value)), Text.RegularExpressions.RegexOptions.IgnoreCase)
+    Private Sub Cargar(s As SolicitudPorteBasica, id As Integer)
+        s.TextBox45.Text = id.ToString()
+        Evento(s.TextBox45, "OnLostFocus", EventArgs.Empty)
+    End Sub
+
+    <Fact>
+    Public Sub Abrir_muestra_la_lista_del_grupo_y_al_solicitante()
+        Dim id = NuevoPorte(Marca())
+        Dim s = Abrir()
+        Assert.Contains(s.DataGridView2.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("id_propio").Value) = id.ToString() AndAlso CStr(r.Cells("tipo_estado").Value) = "solicitado")
+        Assert.Equal(1001, s.ComboBox4.SelectedValue)
+        Assert.Equal(1001, s.ComboBox2.SelectedValue)
+        Assert.Equal("solicitante@empresa.example", s.TextBox6.Text)
+        Assert.Equal("600100101", s.TextBox17.Text)
+        Assert.True(s.ComboBox3.Items.Count >= 4 AndAlso s.ComboBox15.Items.Count >= 4 AndAlso s.ComboBox1.Items.Count >= 4)
+        ' The timer's refresh reloads the list.
+        Consulta("UPDATE prts_estados_porte SET id_tipo_estado=1 WHERE id_propio=@p0 AND fecha_fin IS NULL", id)
+        Evento(s.Timer1, "OnTick", EventArgs.Empty)
+        s.Timer1.Stop()
+        Assert.Contains(s.DataGridView2.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("id_propio").Value) = id.ToString() AndAlso CStr(r.Cells("tipo_estado").Value) = "abierto")
+    End Sub
+
+    <Fact>
+    Public Sub Filtrar_la_lista_por_columna()
+        Dim id = NuevoPorte(Marca())
+        Consulta("UPDATE prts_cabecera_portes SET id_asunto=3 WHERE id_propio=@p0", id)
+        Dim s = Abrir()
+        Dim todas = s.DataGridView2.Rows.Count
+        s.TextBox40.Text = "almacén central"
+        Dim filas = s.DataGridView2.Rows.Cast(Of DataGridViewRow).ToList()
+        Assert.Contains(id.ToString(), filas.Select(Function(r) CStr(r.Cells("id_propio").Value)))
+        Assert.All(filas, Sub(r) Assert.Equal("Almacén central", CStr(r.Cells("asunto").Value)))
+        Assert.False(s.Timer1.Enabled)
+        s.TextBox40.Text = ""
+        Assert.Equal(todas, s.DataGridView2.Rows.Count)
+        s.Timer1.Stop()
+    End Sub
+
+    <Fact>
+    Public Sub Doble_clic_del_gestor_toma_el_porte_en_gestion()
+        Dim id = NuevoPorte(Marca())
+        Dim s = Abrir("gestor@empresa.example", "Gestor1")
+        Dim fila = s.DataGridView2.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("id_propio").Value) = id.ToString()).Index
+        Using d As New Dialogos
+            Evento(s.DataGridView2, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, fila))
+        End Using
+        Assert.Equal(id.ToString(), s.TextBox45.Text)
+        Assert.Equal("en gestión", s.TextBox44.Text)
+        Assert.Equal(4, CInt(Consulta("SELECT id_tipo_estado FROM prts_estados_porte WHERE id_propio=@p0 AND fecha_fin IS NULL", id)))
+        Assert.Equal(1002, CInt(Consulta("SELECT cod_empleado FROM prts_estados_porte WHERE id_propio=@p0 AND fecha_fin IS NULL", id)))
+    End Sub
+
+    <Fact>
+    Public Sub Cargar_un_porte_por_su_numero()
+        Dim m = Marca()
+        Dim id = NuevoPorte(m)
+        Dim s = Abrir()
+        Using d As New Dialogos
+            Cargar(s, id)
+            Assert.Empty(d.Textos)
+        End Using
+        Assert.Equal("0", s.TextBox46.Text)
+        Assert.Equal("solicitado", s.TextBox44.Text)
+        Assert.Equal("Objeto " & m, s.TextBox18.Text)
+        Assert.Equal(2, s.ComboBox3.SelectedValue)
+        Assert.Equal(1, s.ComboBox5.SelectedValue)
+        Assert.Equal(2, s.ComboBox14.SelectedValue)
+        Assert.Equal("Delegación Coruña", s.ComboBox14.Text)
+        Assert.Equal(1004, s.ComboBox13.SelectedValue)
+        Assert.Equal("08:00", s.TextBox31.Text)
+        Assert.True(s.RadioButton1900.Checked)
+        Assert.Equal({"400", "1200"}, s.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
+        Assert.Equal("2", s.TextBox19.Text)
+        Assert.Contains("solicitado", s.DataGridView3.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+        Assert.Contains("abierto", s.DataGridView3.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+        Assert.True(s.ComboBox18.Items.Count > 0)
+    End Sub
+
+    <Fact>
+    Public Sub Cambiar_el_asunto_de_una_revision()
+        Dim id = NuevoPorte(Marca())
+        Dim s = Abrir()
+        Cargar(s, id)
+        s.ComboBox3.SelectedValue = 3
+        s.ComboBox3.SelectedValue = 2
+        Assert.Equal(2, s.ComboBox21.Items.Count)
+        s.ComboBox3.SelectedValue = 3
+        Using d As New Dialogos
+            Evento(s.Label7, "OnDoubleClick", EventArgs.Empty)
+            Assert.Equal({"El asunto se ha modificado"}, d.Textos)
+        End Using
+        Assert.Equal(3, CInt(Consulta("SELECT id_asunto FROM prts_cabecera_portes WHERE id_propio=@p0 AND revision_porte=0", id)))
+    End Sub
+
+    <Fact>
+    Public Sub Crear_y_actualizar_una_direccion_y_un_contacto_externo()
+        Dim m = Marca()
+        Dim s = Abrir()
+        s.ComboBox10.SelectedItem = "Proveedor"
+        s.ComboBox14.Text = "Proveedor " & m
+        s.ComboBox12.SelectedValue = 4
+        s.TextBox7.Text = "Calle " & m : s.TextBox5.Text = "Sevilla" : s.ComboBox11.Text = "Sevilla" : s.TextBox4.Text = "41001" : s.TextBox2.Text = "España"
+        s.Button8.PerformClick()
+        Dim dir = CInt(Consulta("SELECT id_direccionDelegacion FROM prts_direcciones_envio WHERE nombre_direccion=@p0 AND tipo='Proveedor' AND id_delegacion=4 AND calle=@p1", "Proveedor " & m, "Calle " & m))
+        Assert.Equal(dir, s.ComboBox14.SelectedValue)
+        ' Its data is shown; an update keeps the row.
+        Assert.Equal("41001", s.TextBox4.Text)
+        s.TextBox4.Text = "41002"
+        s.Button8.PerformClick()
+        Assert.Equal("41002", Consulta("SELECT cod_postal FROM prts_direcciones_envio WHERE id_direccionDelegacion=@p0", dir))
+        ' A new external contact at that address.
+        s.ComboBox13.SelectedIndex = -1
+        s.ComboBox13.Text = "Contacto " & m
+        s.TextBox3.Text = "955000000" : s.TextBox1.Text = m & "@proveedor.example"
+        Using d As New Dialogos
+            s.Button4.PerformClick()
+        End Using
+        Dim c = CInt(Consulta("SELECT id_contacto_externo FROM prts_contactos_externos WHERE nombre_completo=@p0 AND id_direccionDelegacion=@p1 AND email=@p2", "Contacto " & m, dir, m & "@proveedor.example"))
+        Assert.Equal(c, s.ComboBox13.SelectedValue)
+    End Sub
+
+    <Fact>
+    Public Sub Tipos_de_bulto_filas_y_franja_horaria()
+        Dim s = Abrir()
+        Rellenar(s, Marca())
+        Using d As New Dialogos
+            s.Button10.PerformClick()
+        End Using
+        Assert.True(s.GroupBox12.Visible And s.GroupBox14.Visible)
+        Paquete(s, "1200", "800", "150", "30")
+        Paquete(s, "1200", "800", "160", "31")
+        Assert.Equal({"1", "2", "3"}, s.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+        Assert.Equal("Palet", CStr(s.DataGridView1.Rows(2).Cells(7).Value))
+        s.DataGridView1.Rows.RemoveAt(0)
+        Assert.Equal({"1", "2"}, s.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+        Assert.Equal("2", s.TextBox19.Text)
+        Using d As New Dialogos
+            s.Button12.PerformClick()
+        End Using
+        s.RadioButton10.Checked = True
+        Assert.True(s.GroupBox11.Visible)
+        s.TextBox24.Text = "antes de las 8"
+        s.RadioButton1400.Checked = True
+        Assert.Equal("", s.TextBox24.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Guardar_un_cambio_crea_una_revision_con_los_bultos_diferenciados()
+        Dim id = NuevoPorte(Marca())
+        Dim s = Abrir("gestor@empresa.example", "Gestor1")
+        Dim fila = s.DataGridView2.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("id_propio").Value) = id.ToString()).Index
+        Using d As New Dialogos
+            Evento(s.DataGridView2, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, fila))
+        End Using
+        Dim primero = CInt(s.DataGridView1.Rows(0).Cells(16).Value)
+        Dim segundo = CInt(s.DataGridView1.Rows(1).Cells(16).Value)
+        ' The first package changes its weight, the second goes, and a new one comes.
+        s.DataGridView1.Rows(0).Cells(4).Value = "9"
+        s.DataGridView1.Rows.RemoveAt(1)
+        Using d As New Dialogos
+            s.Button13.PerformClick()
+            Assert.Empty(d.Textos)
+        End Using
+        Paquete(s, "500", "500", "500", "12")
+        Dim textos = Guardar(s)
+        Assert.DoesNotContain(textos, Function(t) t.StartsWith("Error"))
+        Assert.Equal(1, CInt(Consulta("SELECT MAX(revision_porte) FROM prts_cabecera_portes WHERE id_propio=@p0", id)))
+        Assert.Equal("9|1", CStr(Consulta("SELECT CONCAT(peso,'|',revision_porte) FROM prts_bultos WHERE id_bulto=@p0 AND fecha_elimina IS NULL", primero)))
+        Assert.NotNull(Consulta("SELECT fecha_elimina FROM prts_bultos WHERE id_bulto=@p0", segundo))
+        Assert.Equal("400,500", CStr(Consulta("SELECT GROUP_CONCAT(largo ORDER BY largo) FROM prts_bultos WHERE id_porte_cabecera=@p0 AND fecha_elimina IS NULL", id)))
+        ' The manager's edit of a "en gestión" request passes through solicitado and stays en gestión.
+        Assert.Equal(4, CInt(Consulta("SELECT id_tipo_estado FROM prts_estados_porte WHERE id_propio=@p0 AND fecha_fin IS NULL", id)))
+        Assert.Equal(0L, CLng(Consulta("SELECT COUNT(*) FROM prts_estados_porte WHERE id_propio=@p0 AND fecha_fin < fecha_inicio", id)))
+    End Sub
+
+    <Fact>
+    Public Sub El_solicitante_no_modifica_un_porte_solicitado()
+        Dim id = NuevoPorte(Marca())
+        Dim s = Abrir()
+        Cargar(s, id)
+        Assert.Contains("Solo puede modificar el porte en estado abierto", Guardar(s))
+        Assert.Equal(0, CInt(Consulta("SELECT MAX(revision_porte) FROM prts_cabecera_portes WHERE id_propio=@p0", id)))
+    End Sub
+
+    <Fact>
+    Public Sub Rechaza_sin_bultos_o_sin_objeto()
+        Dim m = Marca()
+        Dim s = Abrir()
+        s.TextBox18.Text = "Objeto " & m
+        Assert.Contains("No ha incluido ningun bulto", Guardar(s))
+        Rellenar(s, m)
+        s.TextBox18.Text = ""
+        Assert.Contains("Es necesario indicar el objeto a transportar", Guardar(s))
+        s.TextBox18.Text = "Objeto " & m
+        s.TextBox22.Text = ""
+        Assert.Contains("Es necesario indicar un horario de recogida y entrega", Guardar(s))
+        Assert.Equal("", s.TextBox45.Text)
+        Assert.Equal(0L, CLng(Consulta("SELECT COUNT(*) FROM prts_cabecera_portes WHERE palabra_clave=@p0", "Objeto " & m)))
+    End Sub
+
+    <Fact>
+    Public Sub Nuevo_vacia_el_formulario()
+        Dim id = NuevoPorte(Marca())
+        Dim s = Abrir()
+        Cargar(s, id)
+        s.Button15.PerformClick()
+        Assert.Equal("", s.TextBox45.Text)
+        Assert.Equal("", s.TextBox18.Text)
+        Assert.Equal(0, s.DataGridView1.Rows.Count)
+        Assert.Equal("", s.ComboBox14.Text)
+        Assert.Equal(1001, s.ComboBox2.SelectedValue)
+        Assert.True(s.RadioButton1900.Checked)
+    End Sub
+
+    ' The value of a header (with its folded lines), its encoded words decoded together.
+    Private Function Cabecera(correo As String, nombre As String) As String
+        Dim lineas = correo.Split({vbCrLf}, StringSplitOptions.None)
+        Dim i = Array.FindIndex(lineas, Function(l) l.StartsWith(nombre & ":"))
+        Dim valor = lineas(i).Substring(nombre.Length + 1)
+        While lineas(i + 1).StartsWith(" ") OrElse lineas(i + 1).StartsWith(vbTab)
+            i += 1 : valor &= lineas(i)
+        End While
+        Dim palabras = Text.RegularExpressions.Regex.Matches(valor, "=\?utf-8\?([BQ])\?([^?]*)\?=", Text.RegularExpressions.RegexOptions.IgnoreCase)
+        If palabras.Count = 0 Then Return valor
+        Return Encoding.UTF8.GetString(palabras.Cast(Of Text.RegularExpressions.Match).SelectMany(Function(x) If(x.Groups(1).Value.ToUpper() = "B", Convert.FromBase64String(x.Groups(2).Value), Qp(x.Groups(2).Value.Replace("_", " ")))).ToArray())
     End Function
 
     ' The whole message with its subject and its base64 and quoted-printable parts decoded.
     Private Function Mime(correo As String) As String
-        Dim sb As New StringBuilder(DecodificarPalabras(correo))
+        Dim sb As New StringBuilder(correo)
         For Each parte In correo.Split({"--"}, StringSplitOptions.None)
             Dim i = parte.IndexOf(vbCrLf & vbCrLf)
             If i < 0 Then Continue For
@@ -128,19 +366,22 @@ Public Class SolicitudTests
                 Catch ex As FormatException
                 End Try
             ElseIf parte.IndexOf("Transfer-Encoding: quoted-printable", StringComparison.OrdinalIgnoreCase) >= 0 Then
-                Dim bytes As New List(Of Byte)
-                Dim t = cuerpo.Replace("=" & vbCrLf, "")
-                Dim k = 0
-                While k < t.Length
-                    If t(k) = "="c AndAlso k + 2 < t.Length Then
-                        bytes.Add(Convert.ToByte(t.Substring(k + 1, 2), 16)) : k += 3
-                    Else
-                        bytes.AddRange(Encoding.UTF8.GetBytes(t(k))) : k += 1
-                    End If
-                End While
-                sb.Append(Encoding.UTF8.GetString(bytes.ToArray()))
+                sb.Append(Encoding.UTF8.GetString(Qp(cuerpo.Replace("=" & vbCrLf, ""))))
             End If
         Next
         Return sb.ToString()
+    End Function
+
+    Private Function Qp(t As String) As Byte()
+        Dim bytes As New List(Of Byte)
+        Dim k = 0
+        While k < t.Length
+            If t(k) = "="c AndAlso k + 2 < t.Length Then
+                bytes.Add(Convert.ToByte(t.Substring(k + 1, 2), 16)) : k += 3
+            Else
+                bytes.AddRange(Encoding.UTF8.GetBytes(t(k))) : k += 1
+            End If
+        End While
+        Return bytes.ToArray()
     End Function
 End Class
