@@ -55,12 +55,39 @@ Public Module Entorno
 
     ' Closes every window the test opened, without running the forms' own closing handlers.
     Public Sub CerrarTodo()
-        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+        Dim formularios As Object = WindowsApp3.My.MyProject.Forms
+        Dim abiertos As List(Of Form) = Application.OpenForms.Cast(Of Form)().ToList()
+        For Each campo As FieldInfo In formularios.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance)
+            Dim f As Form = TryCast(campo.GetValue(formularios), Form)
+            If f IsNot Nothing AndAlso Not abiertos.Contains(f) Then abiertos.Add(f)
+        Next
+        For Each f As Form In abiertos
+            CerrarConexiones(f, 2)
             f.Dispose()
         Next
-        WindowsApp3.My.MyProject.Forms.Panelinicio = Nothing
-        WindowsApp3.My.MyProject.Forms.FormPortes = Nothing
+        For Each p As PropertyInfo In formularios.GetType().GetProperties()
+            If GetType(Form).IsAssignableFrom(p.PropertyType) Then p.SetValue(formularios, Nothing)
+        Next
         Application.DoEvents()
+    End Sub
+
+    ' The program's forms open their connections and never close them; closed here, they go back
+    ' to the pool instead of filling it over a long test run.
+    Private Sub CerrarConexiones(objeto As Object, nivel As Integer)
+        Dim tipo As Type = objeto.GetType()
+        Do While tipo IsNot Nothing AndAlso tipo.Assembly Is GetType(WindowsApp3.Conexion).Assembly
+            For Each campo As FieldInfo In tipo.GetFields(BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.DeclaredOnly)
+                Dim valor As Object = campo.GetValue(objeto)
+                If TypeOf valor Is WindowsApp3.Conexion Then
+                    CType(valor, WindowsApp3.Conexion).conexion.Close()
+                ElseIf TypeOf valor Is MySqlConnection Then
+                    CType(valor, MySqlConnection).Close()
+                ElseIf nivel > 0 AndAlso valor IsNot Nothing AndAlso Not TypeOf valor Is Control AndAlso valor.GetType().Assembly Is tipo.Assembly Then
+                    CerrarConexiones(valor, nivel - 1)
+                End If
+            Next
+            tipo = tipo.BaseType
+        Loop
     End Sub
 
     Public Function Consulta(sql As String, ParamArray valores() As Object) As Object

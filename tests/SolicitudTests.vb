@@ -140,7 +140,9 @@ Public Class SolicitudTests
         Assert.Equal(1001, s.ComboBox2.SelectedValue)
         Assert.Equal("solicitante@empresa.example", s.TextBox6.Text)
         Assert.Equal("600100101", s.TextBox17.Text)
-        Assert.True(s.ComboBox3.Items.Count >= 4 AndAlso s.ComboBox15.Items.Count >= 4 AndAlso s.ComboBox1.Items.Count >= 4)
+        Assert.True(s.ComboBox3.Items.Count >= 4, "ComboBox3")
+        Assert.True(s.ComboBox15.Items.Count >= 4, "ComboBox15")
+        Assert.True(s.ComboBox1.Items.Count >= 4, "ComboBox1")
         ' The timer's refresh reloads the list.
         Consulta("UPDATE prts_estados_porte SET id_tipo_estado=1 WHERE id_propio=@p0 AND fecha_fin IS NULL", id)
         Evento(s.Timer1, "OnTick", EventArgs.Empty)
