@@ -37,7 +37,7 @@ Public Class Form4
         ' The delegations must be bound first, because SelectedValue can only select a value once
         ' the DataSource is set.
         cargardelegacion()
-        ComboBox1.SelectedValue = id_delegacionrt
+        ComboBox1.SelectedValue = CInt(Val(id_delegacionrt))
 
     End Sub
     Private Sub cargardelegacion()
@@ -92,8 +92,7 @@ Public Class Form4
 
                     cnx.manipuladorDatos(enviar)
                     cnx.cerrarConexion()
-                    ' This closes whichever form is active at that moment.
-                    Form.ActiveForm.Close()
+                    Me.Close()
                 End If
             End If
 

@@ -64,4 +64,48 @@ Public Class RutaTests
         r.Close()
         Assert.Equal(CStr(ruta), g.TextBox11.Text)
     End Sub
+
+    Private Shared Function Editor() As WindowsApp3.EstablecerRuta
+        Dim g = GestorTests.Cargado(GestorTests.NuevoPorte(1))
+        g.Button8.PerformClick()
+        Return Abierto(Of WindowsApp3.EstablecerRuta)()
+    End Function
+
+    <Fact>
+    Public Sub Crear_direccion_con_Form4()
+        Dim r = Editor()
+        Dim nombre = "Dirección " & Guid.NewGuid().ToString("N").Substring(0, 10)
+        r.ComboBox9.Text = "Cliente"
+        Elegir(r, 5, 1003)
+        r.ComboBox1.Text = nombre
+        r.TextBox12.Text = "Calle Nueva,12,B,3"
+        r.Button1.PerformClick()
+        Dim f = Abierto(Of WindowsApp3.Form4)()
+        Assert.Equal("Calle Nueva 12 B 3", String.Join(" ", f.TextBox1.Text, f.TextBox2.Text, f.TextBox3.Text, f.TextBox4.Text))
+        Assert.Equal(1, CInt(f.ComboBox1.SelectedValue))
+        Using d As New Dialogos
+            f.Button1.PerformClick()
+        End Using
+        Assert.Equal("1 Calle Nueva 12 B 3 Las Palmas de Gran Canaria Cliente", Consulta("SELECT CONCAT_WS(' ', id_delegacion, calle, numero, escalera, puerta, localidad, tipo) FROM prts_direcciones_envio WHERE nombre_direccion = @p0", nombre))
+    End Sub
+
+    <Fact>
+    Public Sub Contacto_externo_mostrado_y_nuevo()
+        Dim r = Editor()
+        r.ComboBox9.Text = "Cliente"
+        Elegir(r, 5, 1003)
+        r.CheckBox1.Checked = True
+        r.ComboBox2.SelectedValue = 1000002
+        GestorTests.Lanzar(r.ComboBox2, "OnLostFocus", EventArgs.Empty)
+        Assert.Equal("928000002 elena@cliente.example", r.TextBox17.Text & " " & r.TextBox6.Text)
+
+        Dim nombre = "Contacto " & Guid.NewGuid().ToString("N").Substring(0, 10)
+        r.ComboBox2.Text = nombre
+        r.TextBox17.Text = "928111222"
+        r.TextBox6.Text = "nuevo@cliente.example"
+        Using d As New Dialogos
+            r.Button5.PerformClick()
+        End Using
+        Assert.Equal("928111222 nuevo@cliente.example 5", Consulta("SELECT CONCAT_WS(' ', telefono, email, id_direccionDelegacion) FROM prts_contactos_externos WHERE nombre_completo = @p0", nombre))
+    End Sub
 End Class
