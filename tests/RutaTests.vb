@@ -86,6 +86,7 @@ Public Class RutaTests
         Using d As New Dialogos
             f.Button1.PerformClick()
         End Using
+        Assert.False(f.Visible)
         Assert.Equal("1 Calle Nueva 12 B 3 Las Palmas de Gran Canaria Cliente", Consulta("SELECT CONCAT_WS(' ', id_delegacion, calle, numero, escalera, puerta, localidad, tipo) FROM prts_direcciones_envio WHERE nombre_direccion = @p0", nombre))
     End Sub
 
