@@ -10,6 +10,7 @@ Public Class Bulto_en_Espera
     Public destinobl_es As String
     Public fechabl_es As Date
     Public totalbl_es As Integer
+    Public _auth_id As String
     Dim cnx As New Conexion
     Dim lect As MySqlDataReader
     Private Sub Bulto_en_Espera_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -136,6 +137,7 @@ Public Class Bulto_en_Espera
             Bultos.idportebl = idportebl_es
             Bultos.revisionbl = revisionbl_es
             Bultos.rutabl = rutabl_es
+            Bultos._auth_id = _auth_id
             Bultos.Show()
             cnx.cerrarConexion()
         Catch ex As MySqlException

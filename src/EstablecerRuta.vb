@@ -750,6 +750,7 @@ WHERE prts_de.id_direccionDelegacion= " & direccionid
                 Bulto_en_Espera.destinobl_es = TextBox2.Text
                 Bulto_en_Espera.fechabl_es = DateTimePicker2.Text.Trim
                 Bulto_en_Espera.totalbl_es = IIf(TextBox5.Text = "", 0, TextBox5.Text)
+                Bulto_en_Espera._auth_id = _auth_id
                 MessageBox.Show("Por favor proceda a seleccionar los bultos a incluir de la siguiente lista", "Bulto en Espera")
 
                 Me.Close()

@@ -267,6 +267,7 @@ Partial Public Class FormPortes
     Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         ' Formatting and parsing the date drops the time, which leaves today at midnight.
         Bulto_en_Espera.fechabl_es = CDate(Date.Now.ToString("yyyy/MM/dd"))
+        Bulto_en_Espera._auth_id = _auth_id
 
         Bulto_en_Espera.Show()
     End Sub

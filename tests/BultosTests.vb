@@ -146,7 +146,7 @@ Public Class BultosTests
         Dim be = WindowsApp3.My.MyProject.Forms.Bulto_en_Espera
         be.idportebl_es = p(0) : be.revisionbl_es = 0 : be.rutabl_es = p(1)
         be.origenbl_es = "Delegación Madrid" : be.destinobl_es = "Delegación Coruña"
-        be.fechabl_es = Date.Today.AddDays(1) : be.totalbl_es = ids.Length
+        be.fechabl_es = Date.Today.AddDays(1) : be.totalbl_es = ids.Length : be._auth_id = "1002"
         be.Show()
         For Each r As DataGridViewRow In be.DataGridView2.Rows
             If ids.Contains(CInt(If(r.Cells(3).Value, 0))) Then r.Cells(0).Value = True
@@ -229,5 +229,28 @@ Public Class BultosTests
             Assert.Empty(d.Textos)
         End Using
         Assert.Equal(1, CInt(Consulta("SELECT COUNT(*) FROM prts_bultos WHERE id_porte_cabecera = @p0", p(0))))
+    End Sub
+
+    ' Button4 finishes the shipment with the chosen carrier and service: state 1 -> 2 by the
+    ' manager, and the "(Solicitado)" status mail.
+    <Fact>
+    Public Sub Button4_solicita_el_porte_y_manda_el_correo()
+        Dim p = NuevoPorte()
+        Dim b = Incluir(p, BultoEnEspera("solicitar " & Guid.NewGuid().ToString("N"), "NO"))
+        b.RadioButtonPaqueteBultos.Checked = True
+        b.RadioButton3.Checked = True
+        b.RadioButton5.Checked = True
+        Dim antes = CuantosCorreos()
+        Using d As New Dialogos
+            Medidas(b, "400", "300", "200", "10")
+            b.Button1.PerformClick()
+            b.ComboBox4.Text = "MRW"
+            b.ComboBox5.Text = "19:00"
+            b.Button4.PerformClick()
+            Assert.Equal({"Su mensaje de correo ha sido enviado."}, d.Textos)
+        End Using
+        Assert.Equal("MRW|19:00", CStr(Consulta("SELECT CONCAT_WS('|', entrega_agencia, entrega_servicio) FROM prts_datos_porte WHERE id_porte_cabecera = @p0", p(0))))
+        Assert.Equal("2|1002", CStr(Consulta("SELECT CONCAT_WS('|', id_tipo_estado, cod_empleado) FROM prts_estados_porte WHERE id_propio = @p0 AND fecha_fin IS NULL", p(0))))
+        Assert.Contains(CorreosNuevos(antes), Function(m) m.Contains("(Solicitado)") AndAlso m.Contains("portes@"))
     End Sub
 End Class
