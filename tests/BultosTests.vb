@@ -253,4 +253,31 @@ Public Class BultosTests
         Assert.Equal("2|1002", CStr(Consulta("SELECT CONCAT_WS('|', id_tipo_estado, cod_empleado) FROM prts_estados_porte WHERE id_propio = @p0 AND fecha_fin IS NULL", p(0))))
         Assert.Contains(CorreosNuevos(antes), Function(m) m.Contains("(Solicitado)") AndAlso m.Contains("portes@"))
     End Sub
+
+    ' The uploaded file goes with the shipment's status mail (Button4), under its own name.
+    <Fact>
+    Public Sub Button4_adjunta_el_fichero_subido_al_correo()
+        Dim p = NuevoPorte()
+        Dim nombre = "adjunto_" & Guid.NewGuid().ToString("N")
+        Dim b = Incluir(p, BultoEnEspera(nombre, "NO"))
+        Dim ruta = IO.Path.Combine(IO.Path.GetTempPath(), nombre & ".txt")
+        IO.File.WriteAllText(ruta, "contenido " & nombre)
+        b.ListBox1.Items.Add(ruta)
+        b.RadioButtonPaqueteBultos.Checked = True
+        b.RadioButton3.Checked = True
+        b.RadioButton5.Checked = True
+        Dim antes = CuantosCorreos()
+        Using d As New Dialogos
+            b.ButtonSubir.PerformClick()
+            Medidas(b, "400", "300", "200", "10")
+            b.Button1.PerformClick()
+            b.ComboBox4.Text = "MRW"
+            b.ComboBox5.Text = "19:00"
+            b.Button4.PerformClick()
+            Assert.Equal({"Los archivos seleccionados han sido subidos", "Su mensaje de correo ha sido enviado."}, d.Textos)
+        End Using
+        Dim correo = CorreosNuevos(antes).Single(Function(m) m.Contains("(Solicitado)") AndAlso m.Contains(nombre))
+        Assert.Contains("name=" & nombre & ".txt", correo)
+        Assert.Contains(Convert.ToBase64String(Text.Encoding.UTF8.GetBytes("contenido " & nombre)), correo)
+    End Sub
 End Class
