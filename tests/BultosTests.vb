@@ -280,4 +280,34 @@ Public Class BultosTests
         Assert.Contains("name=" & nombre & ".txt", correo)
         Assert.Contains(Convert.ToBase64String(Text.Encoding.UTF8.GetBytes("contenido " & nombre)), correo)
     End Sub
+
+    ' The chosen carrier and service against the cheapest total, and the package's cost split
+    ' between the shipment's subject and a second one added with Button3.
+    <Fact>
+    Public Sub Eleccion_frente_al_mas_barato_y_reparto_por_asuntos()
+        Dim p = NuevoPorte()
+        Dim b = Incluir(p, BultoEnEspera("reparto " & Guid.NewGuid().ToString("N"), "NO"))
+        b.RadioButtonPaqueteBultos.Checked = True
+        b.RadioButton3.Checked = True
+        b.RadioButton5.Checked = True
+        Using d As New Dialogos
+            Medidas(b, "400", "300", "200", "10")
+            ' MRW and 08:30 are the combos' first rows, already selected under the blank text.
+            b.ComboBox5.SelectedIndex = b.ComboBox5.FindStringExact("19:00")
+            b.ComboBox4.SelectedIndex = b.ComboBox4.FindStringExact("SEUR")
+            b.ComboBox4.SelectedIndex = b.ComboBox4.FindStringExact("MRW")
+            b.ComboBox5.SelectedIndex = b.ComboBox5.FindStringExact("08:30")
+            Assert.Equal("MRW 19:00", b.GroupBox11.Text)
+            Assert.Equal({8.0, 94.12}, {Num(b.TextBox87), Num(b.TextBox88)})  ' 16,50 against 8,50
+            b.Button3.PerformClick()
+            Assert.Equal("50", b.TextBox2.Text)
+            Dim linea = b.GroupBox1.Controls.OfType(Of GroupBox)().Last()
+            linea.Controls.OfType(Of ComboBox)().First().SelectedValue = 3
+            linea.Controls.OfType(Of TextBox)().First().Text = "30"
+            Assert.Equal("70", b.TextBox2.Text)
+            b.Button1.PerformClick()
+            Assert.Empty(d.Textos)
+        End Using
+        Assert.Equal("2:70,3:30", CStr(Consulta("SELECT GROUP_CONCAT(CONCAT(c.id_asunto, ':', c.porcentaje) ORDER BY c.id_asunto) FROM prts_porcentajecostebulto c JOIN prts_bultos b ON b.id_bulto = c.id_bulto WHERE b.id_porte_cabecera = @p0", p(0))))
+    End Sub
 End Class
