@@ -310,4 +310,36 @@ Public Class BultosTests
         End Using
         Assert.Equal("2:70,3:30", CStr(Consulta("SELECT GROUP_CONCAT(CONCAT(c.id_asunto, ':', c.porcentaje) ORDER BY c.id_asunto) FROM prts_porcentajecostebulto c JOIN prts_bultos b ON b.id_bulto = c.id_bulto WHERE b.id_porte_cabecera = @p0", p(0))))
     End Sub
+
+    ' Preset "1 Paquete/Caja" (Button9) and a typed package; a grid click shows the first one's
+    ' saved costs, leaving the grid shows the shipment totals, Button5 deletes the ticked one.
+    <Fact>
+    Public Sub Presets_costes_guardados_totales_y_borrado()
+        Dim p = NuevoPorte()
+        Dim b = Incluir(p, BultoEnEspera("preset " & Guid.NewGuid().ToString("N"), "NO"))
+        b.RadioButtonPaqueteBultos.Checked = True
+        b.RadioButton3.Checked = True
+        b.RadioButton5.Checked = True
+        Using d As New Dialogos
+            b.Button9.PerformClick()
+            Medidas(b, "400", "300", "200", "10")
+            b.Button1.PerformClick()
+            Assert.Empty(d.Textos)
+        End Using
+        Const total = "SELECT SUM(c.importe) FROM prts_coste_bulto_ag c JOIN prts_bultos b ON b.id_bulto = c.id_bulto WHERE b.id_porte_cabecera = @p0 AND c.id_agencia = 1 AND c.servicio = '19:00' AND c.concepto = 'Total' AND b.largo = @p1"
+        Assert.Equal("235|175|10|1", CStr(Consulta("SELECT CONCAT_WS('|', largo, alto, ancho, peso) FROM prts_bultos WHERE id_porte_cabecera = @p0 AND orden_bulto = 1", p(0))))
+        b.DataGridView1.CurrentCell = b.DataGridView1.Rows(0).Cells(1)
+        Disparar(b.DataGridView1, "OnClick")
+        Assert.Equal({"235", "175", "10", "1"}, {b.TextBox4.Text, b.TextBox5.Text, b.TextBox6.Text, b.TextBox8.Text})
+        Assert.Equal(CDbl(Consulta(total, p(0), 235)), Num(b.TextBox37))
+        Disparar(b.DataGridView1, "OnLostFocus")
+        Assert.Equal(CDbl(Consulta(total, p(0), 235)) + 8.5, Num(b.TextBox37))
+        b.DataGridView1.Rows(0).Cells(0).Value = True
+        Using d As New Dialogos
+            b.Button5.PerformClick()
+            Assert.Empty(d.Textos)
+        End Using
+        Assert.Equal("400|1", CStr(Consulta("SELECT GROUP_CONCAT(CONCAT_WS('|', largo, orden_bulto)) FROM prts_bultos WHERE id_porte_cabecera = @p0", p(0))))
+        Assert.Equal("1", b.TextBox3.Text)
+    End Sub
 End Class
