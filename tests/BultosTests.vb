@@ -342,4 +342,32 @@ Public Class BultosTests
         Assert.Equal("400|1", CStr(Consulta("SELECT GROUP_CONCAT(CONCAT_WS('|', largo, orden_bulto)) FROM prts_bultos WHERE id_porte_cabecera = @p0", p(0))))
         Assert.Equal("1", b.TextBox3.Text)
     End Sub
+
+    ' A shipment by truck: the carrier's costs (Button8) are saved for the shipment, and only
+    ' then can Button4 request it from that carrier.
+    <Fact>
+    Public Sub Camion_costes_del_transportista_y_solicitud()
+        Dim p = NuevoPorte()
+        Consulta("UPDATE prts_datos_porte SET transporte = 'Camión' WHERE id_porte_cabecera = @p0", p(0))
+        Dim b = Incluir(p, BultoEnEspera("camion " & Guid.NewGuid().ToString("N"), "NO"))
+        Assert.Equal("Camión", b.Label46.Text)
+        b.RadioButtonPaqueteBultos.Checked = True
+        b.RadioButton3.Checked = True
+        b.RadioButton5.Checked = True
+        Using d As New Dialogos
+            Medidas(b, "6000", "2600", "2450", "1000")
+            b.Button1.PerformClick()
+            b.ComboBox4.SelectedIndex = b.ComboBox4.FindStringExact("TNT")
+            b.Button4.PerformClick()
+            b.ComboBox6.SelectedIndex = b.ComboBox6.FindStringExact("TNT")
+            b.TextBox79.Text = "450,5"
+            b.TextBox78.Text = "20"
+            b.TextBox77.Text = "30"
+            b.Button8.PerformClick()
+            b.Button4.PerformClick()
+            Assert.Equal({"grabar primero los costes de transportista", "Su mensaje de correo ha sido enviado."}, d.Textos)
+        End Using
+        Assert.Equal("3|450,50|20,00|30,00", CStr(Consulta("SELECT CONCAT_WS('|', id_agencia, precio_base, disponibilidad, suplemento) FROM prts_coste_transportistas WHERE id_propio = @p0", p(0))))
+        Assert.Equal("TNT|19:00", CStr(Consulta("SELECT CONCAT_WS('|', entrega_agencia, entrega_servicio) FROM prts_datos_porte WHERE id_porte_cabecera = @p0", p(0))))
+    End Sub
 End Class
