@@ -146,7 +146,7 @@ Public Class BultosTests
         Dim be = WindowsApp3.My.MyProject.Forms.Bulto_en_Espera
         be.idportebl_es = p(0) : be.revisionbl_es = 0 : be.rutabl_es = p(1)
         be.origenbl_es = "Delegación Madrid" : be.destinobl_es = "Delegación Coruña"
-        be.fechabl_es = Date.Today.AddDays(1) : be.totalbl_es = ids.Length
+        be.fechabl_es = Date.Today.AddDays(1) : be.totalbl_es = ids.Length : be._auth_id = "1002"
         be.Show()
         For Each r As DataGridViewRow In be.DataGridView2.Rows
             If ids.Contains(CInt(If(r.Cells(3).Value, 0))) Then r.Cells(0).Value = True
@@ -229,5 +229,145 @@ Public Class BultosTests
             Assert.Empty(d.Textos)
         End Using
         Assert.Equal(1, CInt(Consulta("SELECT COUNT(*) FROM prts_bultos WHERE id_porte_cabecera = @p0", p(0))))
+    End Sub
+
+    ' Button4 finishes the shipment with the chosen carrier and service: state 1 -> 2 by the
+    ' manager, and the "(Solicitado)" status mail.
+    <Fact>
+    Public Sub Button4_solicita_el_porte_y_manda_el_correo()
+        Dim p = NuevoPorte()
+        Dim b = Incluir(p, BultoEnEspera("solicitar " & Guid.NewGuid().ToString("N"), "NO"))
+        b.RadioButtonPaqueteBultos.Checked = True
+        b.RadioButton3.Checked = True
+        b.RadioButton5.Checked = True
+        Dim antes = CuantosCorreos()
+        Using d As New Dialogos
+            Medidas(b, "400", "300", "200", "10")
+            b.Button1.PerformClick()
+            b.ComboBox4.Text = "MRW"
+            b.ComboBox5.Text = "19:00"
+            b.Button4.PerformClick()
+            Assert.Equal({"Su mensaje de correo ha sido enviado."}, d.Textos)
+        End Using
+        Assert.Equal("MRW|19:00", CStr(Consulta("SELECT CONCAT_WS('|', entrega_agencia, entrega_servicio) FROM prts_datos_porte WHERE id_porte_cabecera = @p0", p(0))))
+        Assert.Equal("2|1002", CStr(Consulta("SELECT CONCAT_WS('|', id_tipo_estado, cod_empleado) FROM prts_estados_porte WHERE id_propio = @p0 AND fecha_fin IS NULL", p(0))))
+        Assert.Contains(CorreosNuevos(antes), Function(m) m.Contains("(Solicitado)") AndAlso m.Contains("portes@"))
+    End Sub
+
+    ' The uploaded file goes with the shipment's status mail (Button4), under its own name.
+    <Fact>
+    Public Sub Button4_adjunta_el_fichero_subido_al_correo()
+        Dim p = NuevoPorte()
+        Dim nombre = "adjunto_" & Guid.NewGuid().ToString("N")
+        Dim b = Incluir(p, BultoEnEspera(nombre, "NO"))
+        Dim ruta = IO.Path.Combine(IO.Path.GetTempPath(), nombre & ".txt")
+        IO.File.WriteAllText(ruta, "contenido " & nombre)
+        b.ListBox1.Items.Add(ruta)
+        b.RadioButtonPaqueteBultos.Checked = True
+        b.RadioButton3.Checked = True
+        b.RadioButton5.Checked = True
+        Dim antes = CuantosCorreos()
+        Using d As New Dialogos
+            b.ButtonSubir.PerformClick()
+            Medidas(b, "400", "300", "200", "10")
+            b.Button1.PerformClick()
+            b.ComboBox4.Text = "MRW"
+            b.ComboBox5.Text = "19:00"
+            b.Button4.PerformClick()
+            Assert.Equal({"Los archivos seleccionados han sido subidos", "Su mensaje de correo ha sido enviado."}, d.Textos)
+        End Using
+        Dim correo = CorreosNuevos(antes).Single(Function(m) m.Contains("(Solicitado)") AndAlso m.Contains(nombre))
+        Assert.Contains("name=" & nombre & ".txt", correo)
+        Assert.Contains(Convert.ToBase64String(Text.Encoding.UTF8.GetBytes("contenido " & nombre)), correo)
+    End Sub
+
+    ' The chosen carrier and service against the cheapest total, and the package's cost split
+    ' between the shipment's subject and a second one added with Button3.
+    <Fact>
+    Public Sub Eleccion_frente_al_mas_barato_y_reparto_por_asuntos()
+        Dim p = NuevoPorte()
+        Dim b = Incluir(p, BultoEnEspera("reparto " & Guid.NewGuid().ToString("N"), "NO"))
+        b.RadioButtonPaqueteBultos.Checked = True
+        b.RadioButton3.Checked = True
+        b.RadioButton5.Checked = True
+        Using d As New Dialogos
+            Medidas(b, "400", "300", "200", "10")
+            ' MRW and 08:30 are the combos' first rows, already selected under the blank text.
+            b.ComboBox5.SelectedIndex = b.ComboBox5.FindStringExact("19:00")
+            b.ComboBox4.SelectedIndex = b.ComboBox4.FindStringExact("SEUR")
+            b.ComboBox4.SelectedIndex = b.ComboBox4.FindStringExact("MRW")
+            b.ComboBox5.SelectedIndex = b.ComboBox5.FindStringExact("08:30")
+            Assert.Equal("MRW 19:00", b.GroupBox11.Text)
+            Assert.Equal({8.0, 94.12}, {Num(b.TextBox87), Num(b.TextBox88)})  ' 16,50 against 8,50
+            b.Button3.PerformClick()
+            Assert.Equal("50", b.TextBox2.Text)
+            Dim linea = b.GroupBox1.Controls.OfType(Of GroupBox)().Last()
+            linea.Controls.OfType(Of ComboBox)().First().SelectedValue = 3
+            linea.Controls.OfType(Of TextBox)().First().Text = "30"
+            Assert.Equal("70", b.TextBox2.Text)
+            b.Button1.PerformClick()
+            Assert.Empty(d.Textos)
+        End Using
+        Assert.Equal("2:70,3:30", CStr(Consulta("SELECT GROUP_CONCAT(CONCAT(c.id_asunto, ':', c.porcentaje) ORDER BY c.id_asunto) FROM prts_porcentajecostebulto c JOIN prts_bultos b ON b.id_bulto = c.id_bulto WHERE b.id_porte_cabecera = @p0", p(0))))
+    End Sub
+
+    ' Preset "1 Paquete/Caja" (Button9) and a typed package; a grid click shows the first one's
+    ' saved costs, leaving the grid shows the shipment totals, Button5 deletes the ticked one.
+    <Fact>
+    Public Sub Presets_costes_guardados_totales_y_borrado()
+        Dim p = NuevoPorte()
+        Dim b = Incluir(p, BultoEnEspera("preset " & Guid.NewGuid().ToString("N"), "NO"))
+        b.RadioButtonPaqueteBultos.Checked = True
+        b.RadioButton3.Checked = True
+        b.RadioButton5.Checked = True
+        Using d As New Dialogos
+            b.Button9.PerformClick()
+            Medidas(b, "400", "300", "200", "10")
+            b.Button1.PerformClick()
+            Assert.Empty(d.Textos)
+        End Using
+        Const total = "SELECT SUM(c.importe) FROM prts_coste_bulto_ag c JOIN prts_bultos b ON b.id_bulto = c.id_bulto WHERE b.id_porte_cabecera = @p0 AND c.id_agencia = 1 AND c.servicio = '19:00' AND c.concepto = 'Total' AND b.largo = @p1"
+        Assert.Equal("235|175|10|1", CStr(Consulta("SELECT CONCAT_WS('|', largo, alto, ancho, peso) FROM prts_bultos WHERE id_porte_cabecera = @p0 AND orden_bulto = 1", p(0))))
+        b.DataGridView1.CurrentCell = b.DataGridView1.Rows(0).Cells(1)
+        Disparar(b.DataGridView1, "OnClick")
+        Assert.Equal({"235", "175", "10", "1"}, {b.TextBox4.Text, b.TextBox5.Text, b.TextBox6.Text, b.TextBox8.Text})
+        Assert.Equal(CDbl(Consulta(total, p(0), 235)), Num(b.TextBox37))
+        Disparar(b.DataGridView1, "OnLostFocus")
+        Assert.Equal(CDbl(Consulta(total, p(0), 235)) + 8.5, Num(b.TextBox37))
+        b.DataGridView1.Rows(0).Cells(0).Value = True
+        Using d As New Dialogos
+            b.Button5.PerformClick()
+            Assert.Empty(d.Textos)
+        End Using
+        Assert.Equal("400|1", CStr(Consulta("SELECT GROUP_CONCAT(CONCAT_WS('|', largo, orden_bulto)) FROM prts_bultos WHERE id_porte_cabecera = @p0", p(0))))
+        Assert.Equal("1", b.TextBox3.Text)
+    End Sub
+
+    ' A shipment by truck: the carrier's costs (Button8) are saved for the shipment, and only
+    ' then can Button4 request it from that carrier.
+    <Fact>
+    Public Sub Camion_costes_del_transportista_y_solicitud()
+        Dim p = NuevoPorte()
+        Consulta("UPDATE prts_datos_porte SET transporte = 'Camión' WHERE id_porte_cabecera = @p0", p(0))
+        Dim b = Incluir(p, BultoEnEspera("camion " & Guid.NewGuid().ToString("N"), "NO"))
+        Assert.Equal("Camión", b.Label46.Text)
+        b.RadioButtonPaqueteBultos.Checked = True
+        b.RadioButton3.Checked = True
+        b.RadioButton5.Checked = True
+        Using d As New Dialogos
+            Medidas(b, "6000", "2600", "2450", "1000")
+            b.Button1.PerformClick()
+            b.ComboBox4.SelectedIndex = b.ComboBox4.FindStringExact("TNT")
+            b.Button4.PerformClick()
+            b.ComboBox6.SelectedIndex = b.ComboBox6.FindStringExact("TNT")
+            b.TextBox79.Text = "450,5"
+            b.TextBox78.Text = "20"
+            b.TextBox77.Text = "30"
+            b.Button8.PerformClick()
+            b.Button4.PerformClick()
+            Assert.Equal({"grabar primero los costes de transportista", "Su mensaje de correo ha sido enviado."}, d.Textos)
+        End Using
+        Assert.Equal("3|450,50|20,00|30,00", CStr(Consulta("SELECT CONCAT_WS('|', id_agencia, precio_base, disponibilidad, suplemento) FROM prts_coste_transportistas WHERE id_propio = @p0", p(0))))
+        Assert.Equal("TNT|19:00", CStr(Consulta("SELECT CONCAT_WS('|', entrega_agencia, entrega_servicio) FROM prts_datos_porte WHERE id_porte_cabecera = @p0", p(0))))
     End Sub
 End Class
