@@ -12,15 +12,6 @@ Public Class BultosTests
     End Sub
 
     ' The manager's board, reached from the login window.
-    Private Function Gestor() As FormPortes
-        Dim p = Login()
-        p.email.Text = "gestor@empresa.example"
-        p.password.Text = "Gestor1"
-        Using d As New Dialogos
-            p.btn_gestor.PerformClick()
-        End Using
-        Return Abierto(Of FormPortes)()
-    End Function
 
     ' FormPortes Button9, the transport type chosen in its small window, Aceptar.
     Private Function NuevoBultoEnEspera(tipo As String) As Bultos

@@ -11,15 +11,6 @@ Public Class DialogosPequenosTests
         CerrarTodo()
     End Sub
 
-    Private Function Entrar(usuario As String, clave As String) As SolicitudPorteBasica
-        Dim p = Login()
-        p.email.Text = usuario
-        p.password.Text = clave
-        Using d As New Dialogos
-            p.btn_autenticar.PerformClick()
-        End Using
-        Return Abierto(Of SolicitudPorteBasica)()
-    End Function
 
     ' A new shipment with a route Delegación Madrid (contact 1001) -> Delegación Coruña (1004).
     Private Function NuevoPorte(ByRef ruta As Integer) As Integer

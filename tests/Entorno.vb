@@ -49,6 +49,27 @@ Public Module Entorno
         Return p
     End Function
 
+    ' A login through the window's own buttons: the requests form, or the shipment manager.
+    Public Function Entrar(usuario As String, clave As String) As WindowsApp3.SolicitudPorteBasica
+        Dim p = Login()
+        p.email.Text = usuario
+        p.password.Text = clave
+        Using d As New Dialogos
+            p.btn_autenticar.PerformClick()
+        End Using
+        Return Abierto(Of WindowsApp3.SolicitudPorteBasica)()
+    End Function
+
+    Public Function Gestor() As WindowsApp3.FormPortes
+        Dim p = Login()
+        p.email.Text = "gestor@empresa.example"
+        p.password.Text = "Gestor1"
+        Using d As New Dialogos
+            p.btn_gestor.PerformClick()
+        End Using
+        Return Abierto(Of WindowsApp3.FormPortes)()
+    End Function
+
     Public Function Abierto(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T)().FirstOrDefault()
     End Function

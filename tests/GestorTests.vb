@@ -34,15 +34,6 @@ Public Class GestorTests
         Return Consulta("SELECT id_tipo_estado FROM prts_estados_porte WHERE id_propio = @p0 AND fecha_fin IS NULL", id)
     End Function
 
-    Friend Shared Function Gestor() As WindowsApp3.FormPortes
-        Dim p = Login()
-        p.email.Text = "gestor@empresa.example"
-        p.password.Text = "Gestor1"
-        Using d As New Dialogos
-            p.btn_gestor.PerformClick()
-        End Using
-        Return Abierto(Of WindowsApp3.FormPortes)()
-    End Function
 
     ' The manager loads a shipment when its number is written in TextBox45 (as FormBuscar does).
     Friend Shared Function Cargado(id As Integer) As WindowsApp3.FormPortes

@@ -11,15 +11,6 @@ Public Class SolicitudGestionTests
     End Sub
 
     ' The manager's login through "Entrar": the requests form with ver_gestiones.
-    Private Function AbrirGestor() As WindowsApp3.SolicitudPorteBasica
-        Dim p = Login()
-        p.email.Text = "gestor@empresa.example"
-        p.password.Text = "Gestor1"
-        Using d As New Dialogos
-            p.btn_autenticar.PerformClick()
-        End Using
-        Return Abierto(Of WindowsApp3.SolicitudPorteBasica)()
-    End Function
 
     ' A shipment of the requester (1001), Madrid -> Coruña, one package, in state "estado" and
     ' with agency "agencia" (agencias_de_transporte id). Returns its number.
@@ -65,7 +56,7 @@ Public Class SolicitudGestionTests
 
     <Fact>
     Public Sub Agencia_nueva_y_sus_datos()
-        Dim s = AbrirGestor()
+        Dim s = Entrar("gestor@empresa.example", "Gestor1")
         Dim nombre = "Agencia i9 " & Guid.NewGuid().ToString("N").Substring(0, 8)
         ' A name typed in the list is a new agency.
         s.ComboBox15.SelectedIndex = -1
@@ -90,7 +81,7 @@ Public Class SolicitudGestionTests
 
     <Fact>
     Public Sub Cambio_de_estado_con_agencia_y_servicio()
-        Dim s = AbrirGestor()
+        Dim s = Entrar("gestor@empresa.example", "Gestor1")
         Dim id = NuevoPorte(4, 2)
         Cargar(s, id)
         Assert.Equal("en gestión", s.TextBox44.Text)
@@ -116,7 +107,7 @@ Public Class SolicitudGestionTests
 
     <Fact>
     Public Sub Recogido_seguimiento_y_entregado()
-        Dim s = AbrirGestor()
+        Dim s = Entrar("gestor@empresa.example", "Gestor1")
         Dim id = NuevoPorte(5, 2)
         Cargar(s, id)
         Dim antes = CuantosCorreos()
@@ -145,7 +136,7 @@ Public Class SolicitudGestionTests
         Directory.CreateDirectory(Path.GetDirectoryName(pagina))
         File.WriteAllText(pagina, "#!/bin/sh" & vbLf & "touch " & pagina & ".abierta" & vbLf)
         Process.Start("chmod", "+x " & pagina).WaitForExit()
-        Dim s = AbrirGestor()
+        Dim s = Entrar("gestor@empresa.example", "Gestor1")
         Dim id = NuevoPorte(7, 1)
         Consulta("UPDATE prts_datos_porte SET numero_seguimiento = @p1 WHERE id_porte_cabecera = @p0", id, "MRW" & id)
         Cargar(s, id)
@@ -178,7 +169,7 @@ Public Class SolicitudGestionTests
 
     <Fact>
     Public Sub Ofertas_alta_cambio_y_baja()
-        Dim s = AbrirGestor()
+        Dim s = Entrar("gestor@empresa.example", "Gestor1")
         Dim id = NuevoPorte(4, 2)
         Cargar(s, id)
         s.Button21.PerformClick()
@@ -216,7 +207,7 @@ Public Class SolicitudGestionTests
     End Sub
     <Fact>
     Public Sub Exportar_a_excel()
-        Dim s = AbrirGestor()
+        Dim s = Entrar("gestor@empresa.example", "Gestor1")
         Dim uno = NuevoPorte(4, 2), dos = NuevoPorte(2, 1)
         Consulta("INSERT INTO prts_bultos (id_porte_cabecera, revision_porte, id_ruta, origen, destino, peso, tipo_bulto, orden_bulto) SELECT id_porte_cabecera, 0, id_ruta, 1, 2, 8, 'Paquete', 2 FROM prts_bultos WHERE id_porte_cabecera = @p0", dos)
         s.DateTimePicker4.Value = Date.Today
@@ -238,7 +229,7 @@ Public Class SolicitudGestionTests
     End Sub
     <Fact>
     Public Sub Cambio_de_ruta()
-        Dim s = AbrirGestor()
+        Dim s = Entrar("gestor@empresa.example", "Gestor1")
         Dim id = NuevoPorte(4, 3)
         Cargar(s, id)
         Dim ruta = CInt(s.TextBox28.Text)
@@ -280,7 +271,7 @@ Public Class SolicitudGestionTests
 
     <Fact>
     Public Sub Destinatarios_adicionales()
-        Dim s = AbrirGestor()
+        Dim s = Entrar("gestor@empresa.example", "Gestor1")
         Dim id = NuevoPorte(4, 2)
         Cargar(s, id)
         Dim visto As String = Nothing
@@ -294,7 +285,7 @@ Public Class SolicitudGestionTests
 
     <Fact>
     Public Sub Vista_de_impresion()
-        Dim s = AbrirGestor()
+        Dim s = Entrar("gestor@empresa.example", "Gestor1")
         Dim id = NuevoPorte(4, 2)
         Cargar(s, id)
         Using d As New Dialogos
@@ -306,7 +297,7 @@ Public Class SolicitudGestionTests
 
     <Fact>
     Public Sub Certificar_facturas_de_agencia()
-        Dim s = AbrirGestor()
+        Dim s = Entrar("gestor@empresa.example", "Gestor1")
         Using d As New Dialogos
             s.Button25.PerformClick()
         End Using

@@ -12,13 +12,7 @@ Public Class SolicitudTests
 
     ' The requester's login, which opens the requests form.
     Private Function Abrir(Optional usuario As String = "solicitante", Optional clave As String = "Solicitante1") As SolicitudPorteBasica
-        Dim p = Login()
-        p.email.Text = usuario
-        p.password.Text = clave
-        Using d As New Dialogos
-            p.btn_autenticar.PerformClick()
-        End Using
-        Dim s = Abierto(Of SolicitudPorteBasica)()
+        Dim s = Entrar(usuario, clave)
         s.Timer1.Stop()
         Return s
     End Function
