@@ -32,7 +32,7 @@ FROM
 	LEFT JOIN emails_zimbra AS ez ON ez.id_email = em.id_email 
     LEFT JOIN prts_cabecera_portes AS cp ON cp.solicitante=em.cod_empleado
 WHERE
-cp.id_porte_cabecera = @idPorte And hle.f_fin Is NULL"
+cp.id_propio = @idPorte And hle.f_fin Is NULL"
             Dim cmdContacto As New MySqlCommand(contqry, cnx.conexion)
             cmdContacto.Parameters.AddWithValue("@idPorte", TextBox45.Text)
             ' Only the last row's email is kept. The reader must be closed before the next command
@@ -63,7 +63,7 @@ FROM
 	LEFT JOIN emails_zimbra AS ez ON ez.id_email = em.id_email 
 LEFT JOIN prts_cabecera_portes AS cp ON cp.solicitante=em.cod_empleado
 WHERE
-cp.id_porte_cabecera = @idPorte"
+cp.id_propio = @idPorte"
             Dim cmdContacto02 As New MySqlCommand(contqry02, cnx.conexion)
             cmdContacto02.Parameters.AddWithValue("@idPorte", TextBox45.Text)
             lect = cmdContacto02.ExecuteReader()

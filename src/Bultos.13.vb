@@ -465,11 +465,8 @@ Partial Public Class Bultos
 
             For Each it In ListBox1.Items
                 Dim direc = it.ToString
-                Dim cont = direc.Split("\").Count - 1
-                Dim div = direc.Split(".").Count - 1
-                Dim ncarpetas = direc.Split("\")(cont)
-                Dim name = ncarpetas.Split(".")(0)
-                Dim ext = direc.Split(".")(div)
+                Dim name = Path.GetFileNameWithoutExtension(direc)
+                Dim ext = Path.GetExtension(direc).TrimStart(".")
 
                 Dim id_estado As Integer = 1
                 Dim id_empleado_upload As Long = _auth_id

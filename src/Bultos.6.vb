@@ -8,16 +8,14 @@ Partial Public Class Bultos
         Dim tarifa As String
         Dim n1, n2, n3 As Double
         Try
-            ' Nothing is recalculated at or below 1000, and the three fields keep whatever they
-            ' held.
+            ' The fields are zeroed first, so a size at or below 1000, or a zone without EXCESO
+            ' rows, shows 0.00 and not the previous package's values.
+            TextBox125.Text = FormatNumber(0, 2)
+            TextBox126.Text = FormatNumber(0, 2)
+            TextBox127.Text = FormatNumber(0, 2)
             If Double.Parse(TextBox1.Text) > 1000 Then
                 agencia = "NACEX"
                 tarifa = "SOLVIREL"
-                ' The fields are zeroed before the query, so a zone without EXCESO rows shows 0.00
-                ' and not the previous values.
-                TextBox125.Text = FormatNumber(0, 2)
-                TextBox126.Text = FormatNumber(0, 2)
-                TextBox127.Text = FormatNumber(0, 2)
                 If Not cnx.isOpen Then cnx.abrirConexion()
                 Dim sql As String
                 sql = "SELECT servicio, precio FROM prts_preciario WHERE agencia='NACEX' and tarifa=@tarifa and adicional='EXCESO' and zona=@zona"

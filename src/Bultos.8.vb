@@ -172,6 +172,10 @@ WHERE id_porte_propio = @id_porte_propio AND revision = @revision AND id_bulto I
 
                     ComboBoxAsuntoDatosGenerales.SelectedValue = row_bultos_espera("asunto")
 
+                    ' Only its own subject line stays, with the whole cost.
+                    For Each linea As GroupBox In GroupBox1.Controls.OfType(Of GroupBox)().Where(Function(g) g.Name <> "GroupBox9").ToList()
+                        EliminarFiltro(linea.Controls.OfType(Of Button)().First(), Nothing)
+                    Next
                     TextBox2.Text = "100"
 
                     TextBox4.Text = row_bultos_espera("largo")
@@ -232,6 +236,9 @@ WHERE id_porte_propio = @id_porte_propio AND revision = @revision AND id_bulto I
                             End If
                         End If
                     Next
+
+                    ' Priced from its own sizes, as leaving the weight box does.
+                    TextBox8_LostFocus(TextBox8, EventArgs.Empty)
 
                     If cnx.isOpen = False Then
                         cnx.abrirConexion()

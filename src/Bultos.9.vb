@@ -339,6 +339,9 @@ WHERE bl.id_porte_cabecera = @p0"
             Dim Dpctbultos As String = "DELETE FROM prts_porcentajecostebulto WHERE id_bulto IN (" + listaIds + ")"
             comando(Dpctbultos, idsABorrar.ToArray()).ExecuteNonQuery()
 
+            Dim Dcostes As String = "DELETE FROM prts_coste_bulto_ag WHERE id_bulto IN (" + listaIds + ")"
+            comando(Dcostes, idsABorrar.ToArray()).ExecuteNonQuery()
+
             ' Borrar de prts_bultos
             Dim Dprts_bultos As String = "DELETE FROM prts_bultos WHERE id_bulto IN (" + listaIds + ")"
             comando(Dprts_bultos, idsABorrar.ToArray()).ExecuteNonQuery()

@@ -287,7 +287,7 @@ LEFT JOIN prts_direcciones_envio as e on e.id_direccionDelegacion=r.Origen
 LEFT JOIN prts_direcciones_envio as e1 on e1.id_direccionDelegacion=r.Destino
 LEFT JOIN prts_bultos as b on b.id_ruta=r.id_ruta
 LEFT JOIN asuntos as s on s.id_asunto=c.id_asunto
-WHERE c.fecha >= '" & fecha_uno & "' AND c.fecha<= '" & fecha_dos & "' AND d.codigo_agencia = " & agencia & "
+WHERE c.fecha >= '" & fecha_uno & "' AND DATE(c.fecha)<= '" & fecha_dos & "' AND d.codigo_agencia = " & agencia & "
 GROUP BY c.id_porte_cabecera"
         Dim direccion As String = CONN.conectionString
         Dim da As New MySqlDataAdapter
@@ -675,6 +675,7 @@ GROUP BY c.id_porte_cabecera"
 
         'PARA LA TABLA prts_cabecera_portes
         Dim porte_casado As Integer
+        Dim rechazados As New List(Of Integer)
         For Each row As Object In DataGridView1.Rows
             Dim id_pte_ver As Integer = row.cells(1).value
             porte_casado = GetPorteCasado(id_pte_ver)
@@ -683,6 +684,7 @@ GROUP BY c.id_porte_cabecera"
             ' this cross.
             If porte_casado = 1 Then 'Si el porte ya ha sido casado
                 MsgBox("El porte está casado, no se puede modificar")
+                rechazados.Add(id_pte_ver)
                 Continue For
             End If
             If IsDBNull(row.cells(0).value) OrElse row.cells(0).value = "" Then
@@ -705,6 +707,8 @@ GROUP BY c.id_porte_cabecera"
             ' Cell 8 holds the own shipment number written there by the cross. It must be numeric
             ' to fit the Integer.
             Dim id_pte_welveren As Integer = row.cells(8).value
+            ' A line of a shipment refused above is not married.
+            If rechazados.Contains(id_pte_welveren) Then Continue For
             ' The text is split on "_" with clasificacion first and asunto second. A clasificacion
             ' containing "_" would move part of it into the asunto.
             Dim asunto As String = Getasunto_clasificacion(id_pte_welveren).Split("_")(1)

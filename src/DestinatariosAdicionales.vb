@@ -282,7 +282,7 @@ WHERE
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim valor As String
 
-
+        Odestinatarios.Clear()
         For Each ctrl As Control In GroupBox1.Controls
 
             If (TypeOf ctrl Is GroupBox) Then

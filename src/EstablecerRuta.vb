@@ -131,7 +131,7 @@ WHERE
 
         RadioButton4.Checked = True
 
-        ComboBox5.SelectedValue = _auth_id
+        ComboBox5.SelectedValue = CInt(_auth_id)
 
 
         '*** activar botón crear dirección ***
@@ -1043,6 +1043,7 @@ WHERE prts_de.id_direccionDelegacion= " & direccionid
         Dim consulta4 As String = "SELECT
 de.nombre_direccion,
 er.fecha_llegada,
+er.Persona_contacto,
 r.Fecha_creacion,
 e.nombre_completo
 FROM
@@ -1054,11 +1055,13 @@ WHERE er.id_ruta= @p0 And er.odp= 'Origen'"
         lect = consultaSegura(consulta4, TextBox7.Text)
 
         Dim origen As String
+        Dim persona_origen As String
 
 
         While lect.Read()
 
             origen = IIf(IsDBNull(lect("nombre_direccion")) = True, "", lect("nombre_direccion"))
+            persona_origen = lect("Persona_contacto") & ""
             DateTimePicker2.Value = lect("Fecha_llegada")
             DateTimePicker1.Value = lect("Fecha_creacion")
             ComboBox5.Text = IIf(IsDBNull(lect("nombre_completo")), "", lect("nombre_completo"))
@@ -1070,7 +1073,7 @@ WHERE er.id_ruta= @p0 And er.odp= 'Origen'"
 
         If GroupBox1.Controls.Count <= 4 Then
             GroupBox1.Controls.Add(checkbox)
-            checkbox.Name = origen
+            checkbox.Name = "Checkbox_origen-" & persona_origen
             checkbox.Text = origen
             checkbox.AutoSize = True
             checkbox.Location = New System.Drawing.Point(12, 20)
@@ -1079,10 +1082,12 @@ WHERE er.id_ruta= @p0 And er.odp= 'Origen'"
         End If
 
         Dim destino As String
+        Dim persona_destino As String
 
         Dim consulta5 As String = "SELECT
 nombre_direccion,
-fecha_llegada
+fecha_llegada,
+Persona_contacto
 FROM
 prts_elementos_ruta AS er 
 LEFT JOIN
@@ -1092,6 +1097,7 @@ WHERE er.id_ruta= @p0 And er.odp='Destino'"
         While lect.Read()
 
             destino = lect("nombre_direccion")
+            persona_destino = lect("Persona_contacto") & ""
             DateTimePicker3.Value = lect("Fecha_llegada")
 
         End While
@@ -1100,7 +1106,7 @@ WHERE er.id_ruta= @p0 And er.odp='Destino'"
         Dim checkbox2 As New CheckBox
         If GroupBox2.Controls.Count <= 4 Then
             GroupBox2.Controls.Add(checkbox2)
-            checkbox2.Name = destino
+            checkbox2.Name = "Checkbox_destino-" & persona_destino
             checkbox2.Text = destino
             checkbox2.AutoSize = True
             checkbox2.Location = New System.Drawing.Point(12, 20)
@@ -1110,7 +1116,8 @@ WHERE er.id_ruta= @p0 And er.odp='Destino'"
 
         Dim consulta6 As String = "SELECT
 nombre_direccion,
-fecha_llegada
+fecha_llegada,
+Persona_contacto
 FROM
 prts_elementos_ruta AS er 
 LEFT JOIN
@@ -1128,7 +1135,7 @@ WHERE er.id_ruta= @p0 And er.odp LIKE 'Puntos Intermedios%'"
             Dim horario_tx As New TextBox
 
             GroupBox3.Controls.Add(Check)
-            Check.Name = columna(0)
+            Check.Name = "Checkbox_intermedio" & orden & "-" & columna(2)
             Check.Text = columna(0)
             Check.AutoSize = True
             Check.Location = New System.Drawing.Point(12, 20)

@@ -116,12 +116,12 @@ Partial Public Class FormPortes
             ' closed with the new start date before the new one is inserted. A porte id of 0 never
             ' takes this branch.
             If id_incidencia_A_Cerrar Then
-                Dim sql1 As String = "UPDATE prts_incidencias Set fecha_fin= STR_TO_DATE('" & fechainicio & "', '%d/%m/%y') WHERE id_propio= " & id_porte & " and fecha_fin is null"
+                Dim sql1 As String = "UPDATE prts_incidencias Set fecha_fin= STR_TO_DATE('" & fechainicio & "', '%d/%m/%Y') WHERE id_propio= " & id_porte & " and fecha_fin is null"
                 cnx.manipuladorDatos(sql1)
 
 
             End If
-            incidencia = "INSERT INTO prts_incidencias (id_propio, responsable, estado_incidencia, observaciones, fecha_inicio) VALUES (" & id_porte & ",'" & responsable & "', '" & estado & "', '" & observaciones & "', " & "STR_TO_DATE('" & fechainicio.ToShortDateString() & "', '%d/%m/%y'))"
+            incidencia = "INSERT INTO prts_incidencias (id_propio, responsable, estado_incidencia, observaciones, fecha_inicio) VALUES (" & id_porte & ",'" & responsable & "', '" & estado & "', '" & observaciones & "', " & "STR_TO_DATE('" & fechainicio.ToShortDateString() & "', '%d/%m/%Y'))"
             cnx.manipuladorDatos(incidencia)
             cnx.cerrarConexion()
             historico_incidencias()

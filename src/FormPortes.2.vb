@@ -78,7 +78,7 @@ Partial Public Class FormPortes
 
             ' Must follow cargarsolicitante, which binds ComboBox6. _auth_id therefore has to be
             ' set before the form loads and should match a cod_empleado.
-            ComboBox6.SelectedValue = _auth_id
+            ComboBox6.SelectedValue = CInt(_auth_id)
             'selección automático del solicitante (usuario modificador detectado en base a obtener_auth_id_registro(), que devuelve el _auth_id_login=identificador usuario, campos usuario password
             If Not cnx.isOpen Then
                 cnx.abrirConexion()
@@ -262,8 +262,8 @@ Partial Public Class FormPortes
             tabla.Rows.Add(9, tipo_estado(9))
 
         ElseIf TextBox44.Text = "solicitado" Then
-            tabla.Rows.Add(1, tipo_estado(4))
-            tabla.Rows.Add(4, tipo_estado(1))
+            tabla.Rows.Add(4, tipo_estado(4))
+            tabla.Rows.Add(1, tipo_estado(1))
             tabla.Rows.Add(9, tipo_estado(9))
 
         ElseIf TextBox44.Text = "con revisión" Then
@@ -274,14 +274,14 @@ Partial Public Class FormPortes
 
         ElseIf TextBox44.Text = "comunicado agencia" Then
             tabla.Rows.Add(6, tipo_estado(6))
-            tabla.Rows.Add(2, tipo_estado(7))
-            tabla.Rows.Add(4, tipo_estado(2))
+            tabla.Rows.Add(7, tipo_estado(7))
+            tabla.Rows.Add(2, tipo_estado(2))
             tabla.Rows.Add(9, tipo_estado(9))
 
         ElseIf TextBox44.Text = "recogido" Then
             tabla.Rows.Add(7, tipo_estado(7))
-            tabla.Rows.Add(2, tipo_estado(8))
-            tabla.Rows.Add(4, tipo_estado(2))
+            tabla.Rows.Add(8, tipo_estado(8))
+            tabla.Rows.Add(2, tipo_estado(2))
             tabla.Rows.Add(9, tipo_estado(9))
 
         ElseIf TextBox44.Text = "seguimiento" Then

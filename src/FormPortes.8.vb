@@ -130,10 +130,11 @@ FROM prts_datos_porte as dp
 LEFT JOIN prts_cabecera_portes AS cp ON cp.id_propio=dp.id_porte_cabecera AND cp.revision_porte=dp.revision_porte
 LEFT JOIN asuntos AS ast ON ast.id_asunto=cp.id_asunto
 LEFT JOIN prts_bultos AS b ON b.id_porte_cabecera=dp.id_porte_cabecera
-WHERE dp.id_porte_cabecera = @id"
+WHERE dp.id_porte_cabecera = @id AND dp.revision_porte = @revision"
 
         Dim data_adapter7 As New MySqlConnector.MySqlDataAdapter(generales, cnx.conexion)
         data_adapter7.SelectCommand.Parameters.AddWithValue("@id", TextBox45.Text)
+        data_adapter7.SelectCommand.Parameters.AddWithValue("@revision", TextBox46.Text)
         data_adapter7.Fill(Me.tablaemailgenerales)
 
         'LLenar tablaemailcontorigen

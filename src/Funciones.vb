@@ -24,11 +24,11 @@ Public Class Funciones
 
 
     ''' <summary>
-    ''' Math.Round gets no digit count here, so the result is a whole number: Redondeo(2.3, 1) gives
-    ''' (23 + 0.5) / 10 = 2.35, which rounds to 2.
+    ''' Rounds up to the next step of the given decimals and leaves a number on a step as it is:
+    ''' Redondeo(5.2, 0) gives 6 and Redondeo(5, 0) gives 5.
     ''' </summary>
     Function Redondeo(Numero, Decimales)
-        Return Math.Round((Numero * 10 ^ Decimales + 0.5) / 10 ^ Decimales, MidpointRounding.ToEven)
+        Return Math.Ceiling(Numero * 10 ^ Decimales) / 10 ^ Decimales
 
     End Function
 

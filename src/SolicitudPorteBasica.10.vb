@@ -366,10 +366,8 @@ WHERE bl.fecha_elimina IS NULL AND bl.id_porte_cabecera = " & CInt(ID)
             tabla.Rows.Add(9, tipo_estado.Item(9)) ' EN SUSPENSIÓN
             ' Estado SOLICITADO
         ElseIf Me.TextBox44.Text = "solicitado" Then
-            ' In this and some later rows, the id and the key used for the shown name differ. The
-            ' id, not the shown name, is what cambiar_estado saves.
-            tabla.Rows.Add(1, tipo_estado.Item(4)) ' EN REVISION
-            tabla.Rows.Add(4, tipo_estado.Item(1)) 'PERDIDO-ANULADO
+            tabla.Rows.Add(4, tipo_estado.Item(4)) ' EN REVISION
+            tabla.Rows.Add(1, tipo_estado.Item(1)) 'PERDIDO-ANULADO
             tabla.Rows.Add(9, tipo_estado.Item(9)) ' EN SUSPENSIÓN
             ' Estado CON REVISIÓN
         ElseIf Me.TextBox44.Text = "con revisión" Then
@@ -383,15 +381,15 @@ WHERE bl.fecha_elimina IS NULL AND bl.id_porte_cabecera = " & CInt(ID)
             ' Estado COMUNICADO_AGENCIA
         ElseIf Me.TextBox44.Text = "comunicado agencia" Then
             tabla.Rows.Add(6, tipo_estado.Item(6)) ' COMUNICADO_AGENCIA --> PARADA EN AGENCIA
-            tabla.Rows.Add(2, tipo_estado.Item(7)) ' EN GESTION --> EN GESTION POR AGENCIA
-            tabla.Rows.Add(4, tipo_estado.Item(2)) ' PERDIDO-ANULADO
+            tabla.Rows.Add(7, tipo_estado.Item(7)) ' EN GESTION --> EN GESTION POR AGENCIA
+            tabla.Rows.Add(2, tipo_estado.Item(2)) ' PERDIDO-ANULADO
             tabla.Rows.Add(9, tipo_estado.Item(9)) ' EN SUSPENSIÓN
             ' Estado PARADA EN AGENCIA
             'Operaciones:   RECOGIDO
         ElseIf Me.TextBox44.Text = "recogido" Then ' parada en agencia --> recogido
             tabla.Rows.Add(7, tipo_estado.Item(7)) ' RECOGIDO --> EN GESTION POR AGENCIA
-            tabla.Rows.Add(2, tipo_estado.Item(8)) ' EN GESTION --> EN GESTION POR AGENCIA 
-            tabla.Rows.Add(4, tipo_estado.Item(2)) ' PERDIDO-ANULADO
+            tabla.Rows.Add(8, tipo_estado.Item(8)) ' EN GESTION --> EN GESTION POR AGENCIA 
+            tabla.Rows.Add(2, tipo_estado.Item(2)) ' PERDIDO-ANULADO
             tabla.Rows.Add(9, tipo_estado.Item(9)) ' EN SUSPENSIÓN
             ' Estado RECOGIDO
         ElseIf Me.TextBox44.Text = "seguimiento" Then

@@ -36,7 +36,7 @@ Partial Public Class SolicitudPorteBasica
                 revision = IIf(IsDBNull(lect2("revision_porte")), -1, lect2("revision_porte"))
                 ' Earlier observations are kept in front of the new text with an underscore
                 ' between them, e.g. "a" and "b" give "a_b".
-                observaciones = IIf(IsDBNull(lect2("observaciones")), "", lect2("observaciones") & "_" & observaciones)
+                observaciones = IIf(IsDBNull(lect2("observaciones")), observaciones, lect2("observaciones") & "_" & observaciones)
                 id_propio = IIf(IsDBNull(lect2("id_propio")), -1, lect2("id_propio"))
             End While
 
@@ -97,8 +97,6 @@ Partial Public Class SolicitudPorteBasica
 
             If CheckBox4.Checked Then
                 manua = CheckBox4.Text
-            Else
-                manua = "Correcto"
             End If
 
             If Not cnx.isOpen Then

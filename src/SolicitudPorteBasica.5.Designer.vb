@@ -770,6 +770,7 @@ Partial Class SolicitudPorteBasica
         '
         'ComboBox21
         '
+        Me.ComboBox21.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox21.FormattingEnabled = True
         Me.ComboBox21.Location = New System.Drawing.Point(380, 47)
         Me.ComboBox21.Name = "ComboBox21"

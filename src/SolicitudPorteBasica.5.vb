@@ -382,7 +382,7 @@ WHERE prts_de.id_direccionDelegacion= " & id_transportista
                 idcontactoexterno = IIf(IsDBNull(row("id_contacto_externo")), -1, row("id_contacto_externo")) ' Asumiendo que tienes el ID del contacto externo en tu tabla
                 'seleccione un contacto
                 TextBox11.Text = row("pais").ToString()
-                TextBox12.Text = row("calle").ToString() & ", " & row("numero").ToString() & " " & row("escalera").ToString() & " " & row("puerta").ToString()
+                TextBox12.Text = row("calle").ToString()
                 TextBox13.Text = row("localidad").ToString
                 TextBox14.Text = row("cod_postal").ToString()
                 ComboBox6.Text = row("provincia").ToString
@@ -440,7 +440,7 @@ WHERE prts_de.id_direccionDelegacion= " & id_laboratorio
                 idcontactoexterno = IIf(IsDBNull(row("id_contacto_externo")), -1, row("id_contacto_externo")) ' Asumiendo que tienes el ID del contacto externo en tu tabla
                 'seleccione un contacto
                 TextBox2.Text = row("pais").ToString()
-                TextBox7.Text = row("calle").ToString() & ", " & row("numero").ToString() & " " & row("escalera").ToString() & " " & row("puerta").ToString()
+                TextBox7.Text = row("calle").ToString()
                 TextBox5.Text = row("localidad").ToString
                 TextBox4.Text = row("cod_postal").ToString()
                 ComboBox11.Text = row("provincia").ToString

@@ -24,6 +24,8 @@ WHERE dp.id_porte_cabecera= " & id_porte
 
         lect = cnx.consulta(sql_porte)
         If lect.HasRows = False Then ' if para controlar que se ha encontrado un elemento
+            lect.Close()
+            Exit Sub
         End If
         While lect.Read()
             TextBox28.Text = IIf(IsDBNull(lect("id_ruta")), "", lect("id_ruta"))

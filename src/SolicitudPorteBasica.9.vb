@@ -166,14 +166,11 @@ ORDER BY
     End Sub
     Private Sub DataGridView2_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
         Dim columna1 As Object
+        columna1 = DataGridView2.Rows(e.RowIndex).Cells(0).Value
         If _permisos.Contains("ver_gestiones") Then
-            ' The grid is reloaded before the id is read, so the id comes from whatever row sits
-            ' at e.RowIndex in the refreshed data.
             CargarMisGestiones()
-            columna1 = DataGridView2.Rows(e.RowIndex).Cells(0).Value
         Else
             CargarMisPortes()
-            columna1 = DataGridView2.Rows(e.RowIndex).Cells(0).Value
 
         End If
 

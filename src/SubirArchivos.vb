@@ -165,6 +165,8 @@ Public Class SubirArchivos
                 'Recorremos los registros que hay en el grid
 
                 For Each var_row As DataGridViewRow In DataGridView1.Rows
+                    ' A row that is not "Correcto" is skipped before anything is read from it.
+                    If DataGridView1.Item(2, var_row.Index).Value <> "Correcto" Then Continue For
                     nombrefichero = DataGridView1.Item(1, var_row.Index).Value.ToString
                     cod_empleado = DataGridView1.Item(10, var_row.Index).Value
                     dni_sf = DataGridView1.Item(3, var_row.Index).Value.ToString
@@ -177,7 +179,7 @@ Public Class SubirArchivos
                     nombre_upload_bd = MySqlConnector.MySqlHelper.EscapeString(nombrefichero.Split(".")(0))
                     extension_archivo = nombrefichero.Split(".")(1)
                     estado_bd = 3
-                    f_upload = DateTime.Now.ToString("yyyy-MM-dd hh:mm:ss")
+                    f_upload = DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss")
                     ' -1 marks "not found". It is reset for every row so a value read for the
                     ' previous row never carries over.
                     id_curso_empleado = -1
@@ -329,10 +331,12 @@ Public Class SubirArchivos
                     End If 'DNI_SF
                 Next 'GRID_ROW
                 cnx.mytrans.Commit()
+                cnx.mytrans = Nothing
                 cnx.cerrarConexion()
             Catch ex As Exception
                 MsgBox(ex.Message, vbExclamation, Text)
                 cnx.mytrans.Rollback()
+                cnx.mytrans = Nothing
                 cnx.cerrarConexion()
             End Try
 

@@ -32,6 +32,9 @@ Public Class autenticarLDAP
             entrada.RefreshCache()
             Me.validado = True
             Dim is_empleado_activo As Integer = 0
+            If cnx.isOpen = False Then
+                cnx.abrirConexion()
+            End If
             lect = cnx.consulta("SELECT cod_empleado, IFNULL(is_activo_doraemon, 0) AS is_activo_doraemon FROM empleados WHERE email = '" + MySqlConnector.MySqlHelper.EscapeString(email) + "'")
             ' If several rows match, the last one wins; with none, id_empleado_auth keeps its
             ' previous value.

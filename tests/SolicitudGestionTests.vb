@@ -128,31 +128,23 @@ Public Class SolicitudGestionTests
     End Sub
     <Fact>
     Public Sub Seguimiento_en_la_web_de_la_agencia()
-        ' Mono has no browser to hand a web address to: it runs the address as a path from the
-        ' current folder. The test puts a small program there, at the MRW tracking page's address,
-        ' that marks when it is opened.
-        Dim carpeta = Path.Combine(Path.GetTempPath(), "i9-" & Guid.NewGuid().ToString("N"))
-        Dim pagina = Path.Combine(carpeta, "http:", "www.mrw.es", "seguimiento_envios", "mrw_seguimiento_envios.asp")
-        Directory.CreateDirectory(Path.GetDirectoryName(pagina))
-        File.WriteAllText(pagina, "#!/bin/sh" & vbLf & "touch " & pagina & ".abierta" & vbLf)
-        Process.Start("chmod", "+x " & pagina).WaitForExit()
+        ' The address goes through the opener that tools/servers.sh puts on PATH to xdg-open,
+        ' which opens it with $BROWSER: here a small program that writes down the address.
+        Dim navegador = Path.Combine(Path.GetTempPath(), "navegador-" & Guid.NewGuid().ToString("N"))
+        File.WriteAllText(navegador, "#!/bin/sh" & vbLf & "echo ""$1"" > " & navegador & ".abierta" & vbLf)
+        Process.Start("chmod", "+x " & navegador).WaitForExit()
+        Environment.SetEnvironmentVariable("BROWSER", navegador)
         Dim s = Entrar("gestor@empresa.example", "Gestor1")
         Dim id = NuevoPorte(7, 1)
         Consulta("UPDATE prts_datos_porte SET numero_seguimiento = @p1 WHERE id_porte_cabecera = @p0", id, "MRW" & id)
         Cargar(s, id)
-        Dim antes = Environment.CurrentDirectory
-        Environment.CurrentDirectory = carpeta
-        Try
-            GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s.LinkLabel1, {New LinkLabelLinkClickedEventArgs(s.LinkLabel1.Links(0))})
-        Finally
-            Environment.CurrentDirectory = antes
-        End Try
+        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s.LinkLabel1, {New LinkLabelLinkClickedEventArgs(s.LinkLabel1.Links(0))})
         Assert.Equal("MRW" & id, Clipboard.GetText())
         For k = 1 To 50
-            If File.Exists(pagina & ".abierta") Then Exit For
+            If File.Exists(navegador & ".abierta") Then Exit For
             Threading.Thread.Sleep(100)
         Next
-        Assert.True(File.Exists(pagina & ".abierta"))
+        Assert.Equal("http://www.mrw.es/seguimiento_envios/mrw_seguimiento_envios.asp", File.ReadAllText(navegador & ".abierta").Trim())
     End Sub
     ' The offer rows on screen, and one control of a row by the start of its name.
     Private Function Ofertas(s As WindowsApp3.SolicitudPorteBasica) As Panel()

@@ -12,7 +12,7 @@ mkdir -p "$RUN"
 
 # --- packages -------------------------------------------------------------------------
 need=()
-for p in locales mono-complete xvfb xauth mariadb-server slapd ldap-utils openssh-server imagemagick poppler-utils openssl python3; do
+for p in locales mono-complete xvfb xauth mariadb-server slapd ldap-utils openssh-server imagemagick poppler-utils openssl python3 xdg-utils fonts-liberation; do
   dpkg -s "$p" >/dev/null 2>&1 || need+=("$p")
 done
 if [ ${#need[@]} -gt 0 ]; then
@@ -26,6 +26,30 @@ if ! locale -a 2>/dev/null | grep -qi '^es_ES.utf8$'; then
   grep -q '^es_ES.UTF-8 UTF-8' /etc/locale.gen || echo 'es_ES.UTF-8 UTF-8' >> /etc/locale.gen
   locale-gen >/dev/null
 fi
+
+# The forms' font, Microsoft Sans Serif, is drawn with the metric-compatible Liberation Sans, so
+# Mono shows each form at its designed size (6 x 13 per AutoScaleDimensions).
+if [ ! -f /etc/fonts/conf.d/20-microsoft-sans-serif.conf ]; then
+  cat > /etc/fonts/conf.d/20-microsoft-sans-serif.conf <<'CONF'
+<?xml version="1.0"?>
+<!DOCTYPE fontconfig SYSTEM "fonts.dtd">
+<fontconfig>
+  <alias binding="same"><family>Microsoft Sans Serif</family><prefer><family>Liberation Sans</family></prefer></alias>
+</fontconfig>
+CONF
+  fc-cache -f >/dev/null
+fi
+
+# Mono 6.8 hands a web address to xdg-open only in name: that step of Process.Start is compiled
+# out, and it runs the address as a path on $PATH instead. So each carrier page the code opens
+# gets a small program at that path, under $RUN/abrir (which start.sh and test.sh put on PATH),
+# that hands the address to xdg-open as Windows hands it to the browser.
+for url in $(grep -ho 'Process.Start("http[^"]*")' "$ROOT"/src/*.vb | sed 's/^Process.Start("//; s/")$//' | sort -u); do
+  f="$RUN/abrir/${url/:\/\//:/}"
+  mkdir -p "$(dirname "$f")"
+  printf '#!/bin/sh\nexec xdg-open "%s"\n' "$url" > "$f"
+  chmod +x "$f"
+done
 
 # --- host names of the code ----------------------------------------------------------
 for h in mail.empresa.example empresa.example; do
@@ -131,9 +155,9 @@ if ! port_open 587; then
 fi
 
 # --- web server for http://empresa.example/ (the status-mail template) ----------------
+mkdir -p "$RUN/web"
+ln -sfn "$ROOT/tools/plantillas" "$RUN/web/plantillas"
 if ! port_open 80; then
-  mkdir -p "$RUN/web"
-  ln -sfn "$ROOT/src/Resources" "$RUN/web/plantillas"
   (python3 -m http.server 80 --bind 127.0.0.1 --directory "$RUN/web" >"$RUN/web.log" 2>&1 &)
   wait_port 80
 fi

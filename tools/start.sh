@@ -9,6 +9,7 @@ dotnet build -nologo -v q src/WindowsApp3.vbproj
 bin=src/bin/Debug/net48
 sed -i 's#<value>203\.0\.113\.10</value>#<value>127.0.0.1</value>#' "$bin/WindowsApp3.exe.config"
 export LANG=es_ES.UTF-8
+export PATH="$PATH:${WINDOWSAPP3_RUN:-/var/tmp/windowsapp3}/abrir"
 if [ -n "${DISPLAY:-}" ]; then
   exec mono "$bin/WindowsApp3.exe"
 else

@@ -8,6 +8,7 @@ ROOT=$(cd "$(dirname "$0")/.." && pwd)
 cd "$ROOT"
 bash tools/servers.sh --reset || exit 1
 export LANG=es_ES.UTF-8
+export PATH="$PATH:${WINDOWSAPP3_RUN:-/var/tmp/windowsapp3}/abrir"
 dotnet build -nologo -v q tests/WindowsApp3.Tests.vbproj || exit 1
 rm -rf tests/TestResults
 count() { grep -o "$1=\"[0-9]*\"" "$2" 2>/dev/null | head -1 | tr -dc 0-9; }
