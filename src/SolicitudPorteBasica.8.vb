@@ -32,7 +32,7 @@ WHERE dp.id_porte_cabecera= " & id_porte
             TextBox20.Text = IIf(IsDBNull(lect("numero_seguimiento")), "", lect("numero_seguimiento"))
             ' This overwrites the maximum revision from the first query with the revision of the
             ' last row read, and whatever revision is left in TextBox46 picks the header and data
-            ' row the next query loads. With no data rows, the maximum (or 0) stays.
+            ' row the next query loads.
             TextBox46.Text = IIf(IsDBNull(lect("revision_porte")), "", lect("revision_porte"))
         End While
         lect.Close()

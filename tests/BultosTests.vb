@@ -82,6 +82,13 @@ Public Class BultosTests
         ' NACEX: 40 kg row + one 5 kg step, and the 6,00 oversize of zone 2.
         Assert.Equal({21.3, 6.0, 27.3}, {Num(b.TextBox107), Num(b.TextBox125), Num(b.TextBox115)})
         Assert.True(b.CheckBox3.Enabled)
+        ' 25 kg is a 5 kg step of its own (TNT 19:00: 7 + 2,5 + 25 * 0,32), and a package of
+        ' 900 mm after the oversize one has no oversize charge.
+        Using d As New Dialogos
+            Medidas(b, "400", "300", "200", "25")
+            Assert.Empty(d.Textos)
+        End Using
+        Assert.Equal({17.5, 0.0}, {Num(b.TextBox111), Num(b.TextBox125)})
     End Sub
 
     ' A package typed in and saved as an independent waiting package (Button16, answer No),
@@ -177,15 +184,27 @@ Public Class BultosTests
         b.RadioButton5.Checked = True
         Using d As New Dialogos
             Medidas(b, "400", "300", "200", "10")
+            b.Button3.PerformClick()
+            Dim linea = b.GroupBox1.Controls.OfType(Of GroupBox)().Last()
+            linea.Controls.OfType(Of ComboBox)().First().SelectedValue = 3
+            linea.Controls.OfType(Of TextBox)().First().Text = "30"
             b.Button1.PerformClick()
             Assert.Empty(d.Textos)
         End Using
         Dim primero = CInt(Consulta("SELECT MIN(id_bulto) FROM prts_bultos WHERE id_porte_cabecera = @p0", p(0)))
         Assert.Equal("1|2|400|300|200|10|8.50|1", CStr(Consulta("SELECT CONCAT_WS('|', origen, destino, largo, alto, ancho, peso, MRW_1900pb, orden_bulto) FROM prts_bultos WHERE id_bulto = @p0", primero)))
         Assert.Equal("8.5|11.3|0.53", CStr(Consulta("SELECT CONCAT_WS('|', (SELECT importe FROM prts_coste_bulto_ag WHERE id_bulto = @p0 AND id_agencia = 1 AND servicio = '19:00' AND concepto = 'Total'), (SELECT importe FROM prts_coste_bulto_ag WHERE id_bulto = @p0 AND id_agencia = 4 AND servicio = '19:00' AND concepto = 'Total'), (SELECT importe FROM prts_coste_bulto_ag WHERE id_bulto = @p0 AND id_agencia = 2 AND servicio = '19:00' AND concepto = 'Combustible'))", primero)))
-        Assert.Equal("2|100", CStr(Consulta("SELECT CONCAT_WS('|', id_asunto, porcentaje) FROM prts_porcentajecostebulto WHERE id_bulto = @p0", primero)))
-        ' The waiting package went in as the second package, with its own measures.
-        Assert.Equal("500|400|300|20", CStr(Consulta("SELECT CONCAT_WS('|', b.largo, b.alto, b.ancho, b.peso) FROM prts_bulto_espera e JOIN prts_bultos b ON b.id_bulto = e.id_bulto WHERE e.id_bulto_espera = @p0", espera)))
+        Assert.Equal("2:70,3:30", CStr(Consulta("SELECT GROUP_CONCAT(CONCAT(id_asunto, ':', porcentaje) ORDER BY id_asunto) FROM prts_porcentajecostebulto WHERE id_bulto = @p0", primero)))
+        ' The waiting package went in as the second package, with its own measures, its own
+        ' prices (as the form gives them for its sizes) and its own subject alone.
+        Dim incluido = CInt(Consulta("SELECT id_bulto FROM prts_bulto_espera WHERE id_bulto_espera = @p0", espera))
+        Assert.Equal("500|400|300|20", CStr(Consulta("SELECT CONCAT_WS('|', largo, alto, ancho, peso) FROM prts_bultos WHERE id_bulto = @p0", incluido)))
+        Assert.Equal("3:100", CStr(Consulta("SELECT GROUP_CONCAT(CONCAT(id_asunto, ':', porcentaje)) FROM prts_porcentajecostebulto WHERE id_bulto = @p0", incluido)))
+        Dim precio = CDbl(Consulta("SELECT MRW_0830pb FROM prts_bultos WHERE id_bulto = @p0", incluido))
+        Using d As New Dialogos
+            Medidas(b, "500", "400", "300", "20")
+        End Using
+        Assert.Equal(Num(b.TextBox11), precio)
         Using d As New Dialogos
             Medidas(b, "1200", "800", "600", "45")
             b.Button1.PerformClick()
@@ -211,6 +230,7 @@ Public Class BultosTests
         End Using
         Dim id = CInt(Consulta("SELECT u.id_upload FROM uploads u JOIN prts_uploads_portes pu ON pu.id_upload = u.id_upload WHERE pu.id_propio = @p0 AND u.extension = 'txt'", p(0)))
         Assert.Equal("contenido " & nombre, IO.File.ReadAllText("/var/www/html/portalSolvirel/uploads/portes/" & id & ".txt"))
+        Assert.Equal(nombre, Consulta("SELECT nombre_fichero FROM uploads WHERE id_upload = @p0", id))
         b.RadioButtonPaqueteBultos.Checked = True
         b.RadioButton3.Checked = True
         b.RadioButton5.Checked = True
@@ -227,6 +247,8 @@ Public Class BultosTests
     <Fact>
     Public Sub Button4_solicita_el_porte_y_manda_el_correo()
         Dim p = NuevoPorte()
+        ' The requester (1001) is not a contact of the route, yet gets the mail.
+        Consulta("UPDATE prts_elementos_ruta SET Persona_contacto = 1003 WHERE id_ruta = @p0", p(1))
         Dim b = Incluir(p, BultoEnEspera("solicitar " & Guid.NewGuid().ToString("N"), "NO"))
         b.RadioButtonPaqueteBultos.Checked = True
         b.RadioButton3.Checked = True
@@ -242,7 +264,7 @@ Public Class BultosTests
         End Using
         Assert.Equal("MRW|19:00", CStr(Consulta("SELECT CONCAT_WS('|', entrega_agencia, entrega_servicio) FROM prts_datos_porte WHERE id_porte_cabecera = @p0", p(0))))
         Assert.Equal("2|1002", CStr(Consulta("SELECT CONCAT_WS('|', id_tipo_estado, cod_empleado) FROM prts_estados_porte WHERE id_propio = @p0 AND fecha_fin IS NULL", p(0))))
-        Assert.Contains(CorreosNuevos(antes), Function(m) m.Contains("(Solicitado)") AndAlso m.Contains("portes@"))
+        Assert.Contains(CorreosNuevos(antes), Function(m) m.Contains("(Solicitado)") AndAlso m.Contains("portes@") AndAlso m.Contains("<solicitante@empresa.example>"))
     End Sub
 
     ' The uploaded file goes with the shipment's status mail (Button4), under its own name.
@@ -332,6 +354,9 @@ Public Class BultosTests
         End Using
         Assert.Equal("400|1", CStr(Consulta("SELECT GROUP_CONCAT(CONCAT_WS('|', largo, orden_bulto)) FROM prts_bultos WHERE id_porte_cabecera = @p0", p(0))))
         Assert.Equal("1", b.TextBox3.Text)
+        ' The shipment totals no longer count the deleted package.
+        Disparar(b.DataGridView1, "OnLostFocus")
+        Assert.Equal(8.5, Num(b.TextBox37))
     End Sub
 
     ' A shipment by truck: the carrier's costs (Button8) are saved for the shipment, and only

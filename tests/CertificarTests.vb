@@ -111,6 +111,8 @@ Public Class CertificarTests
     <Fact>
     Public Sub Lista_los_portes_del_periodo_de_la_agencia()
         Preparar()
+        ' The period ends today, the day both were requested.
+        c.DateTimePicker2.Value = Date.Today
         c.Button20.PerformClick()
         Dim filas = c.DataGridView1.Rows.Cast(Of DataGridViewRow)()
         Assert.Equal({porteA, porteB}, filas.Select(Function(r) CInt(r.Cells("num_porte").Value)).OrderBy(Function(x) x))
@@ -167,6 +169,17 @@ Public Class CertificarTests
         Assert.Equal("1|" & factura & "|2031-02-01|10.50|1001", Consulta("SELECT CONCAT_WS('|', casado, factura, fecha_factura, importe_factura, empleado_casar) FROM prts_cabecera_portes WHERE id_propio = @p0", porteA))
         Assert.Equal(0, Consulta("SELECT casado FROM prts_cabecera_portes WHERE id_propio = @p0", porteB))
         Assert.Equal("1|" & porteA & "|Herramientas (Interno)|Almacén central", Consulta("SELECT CONCAT_WS('|', casado, id_porte_welveren, clasificacion_envio_welveren, asunto_welveren) FROM prts_facturas_agencias WHERE id_linea_factura_agencia = @p0", Linea(2)))
+        Assert.Equal(1D, Consulta("SELECT SUM(casado) FROM prts_facturas_agencias WHERE num_factura_agencia = @p0", factura))
+        ' Crossed again with another line naming A: A is refused as married and that line stays
+        ' free.
+        Consulta("UPDATE prts_facturas_agencias SET porte_agencia = IF(id_linea_factura_agencia = @p0, 'AG-1', @p2) WHERE id_linea_factura_agencia IN (@p0, @p1)", Linea(2), Linea(3), CStr(porteA))
+        c.Button24.PerformClick()
+        c.Button20.PerformClick()
+        c.Button17.PerformClick()
+        Using d As New Dialogos
+            c.Button22.PerformClick()
+            Assert.Contains("El porte está casado, no se puede modificar", d.Textos)
+        End Using
         Assert.Equal(1D, Consulta("SELECT SUM(casado) FROM prts_facturas_agencias WHERE num_factura_agencia = @p0", factura))
     End Sub
 

@@ -105,7 +105,8 @@ Public Class DialogosPequenosTests
         Assert.Equal("5647", s._auth_id)
         Dim curso As Integer = Consulta("INSERT INTO cursos (curso, id_tipo_curso, siglas, id_periodo_validez) VALUES (@p0, 1, 'CP', 1); SELECT LAST_INSERT_ID()", "Curso prueba " & Date.Now.Ticks)
         Dim carpeta = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "cursos" & Date.Now.Ticks, "Curso [" & curso & "] (12-03-2024)")).FullName
-        For Each dni In {"33333333", "44444444"}
+        ' 99999999 is nobody's DNI: its row is not "Correcto" and is left out.
+        For Each dni In {"33333333", "44444444", "99999999"}
             File.WriteAllText(Path.Combine(carpeta, dni & ".pdf"), "%PDF-1.4 certificado " & dni & " " & curso)
         Next
         Dim f As New SubirArchivos With {._auth_id = s._auth_id}
@@ -118,11 +119,25 @@ Public Class DialogosPequenosTests
         End Using
         Dim filas = f.DataGridView1.Rows.Cast(Of DataGridViewRow)().OrderBy(Function(r) CStr(r.Cells(0).Value)).ToList()
         Assert.Equal("33333333P_CP_12-03-2024_12-03-2025_Marta Formación Gil.pdf", filas(0).Cells(1).Value)
-        Assert.Equal({"Nuevo curso añadido con documento", "Nuevo curso añadido con documento"}, filas.Select(Function(r) CStr(r.Cells(2).Value)))
+        Assert.Equal({"Nuevo curso añadido con documento", "Nuevo curso añadido con documento"}, filas.Take(2).Select(Function(r) CStr(r.Cells(2).Value)))
+        Assert.NotEqual("Correcto", CStr(filas(2).Cells(2).Value))
         For Each e In {New Object() {5647, "33333333"}, New Object() {5043, "44444444"}}
             Dim id_upload = Consulta("SELECT id_upload FROM empleados_uploads_cursos WHERE id_empleado = @p0 AND id_curso = @p1 AND f_realizacion = '2024-03-12' AND id_empleado_creacion = 5647", e(0), curso)
             Assert.StartsWith(e(1).ToString().Substring(0, 8), CStr(Consulta("SELECT CONCAT(nombre_fichero, '.', extension) FROM uploads WHERE id_upload = @p0", id_upload)))
             Assert.Equal(File.ReadAllText(Path.Combine(carpeta, e(1) & ".pdf")), File.ReadAllText("/var/www/html/portalSolvirel/uploads/cursos/" & id_upload & ".pdf"))
+            ' Stored at the time of the upload, on the 24-hour clock.
+            Assert.InRange(CDate(Consulta("SELECT fh_upload FROM uploads WHERE id_upload = @p0", id_upload)), Date.Now.AddMinutes(-5), Date.Now)
         Next
+        ' A second course's folder in the same dialog.
+        Dim curso2 As Integer = Consulta("INSERT INTO cursos (curso, id_tipo_curso, siglas, id_periodo_validez) VALUES (@p0, 1, 'CP', 1); SELECT LAST_INSERT_ID()", "Curso prueba 2 " & Date.Now.Ticks)
+        Dim otra = Directory.CreateDirectory(Path.Combine(Path.GetDirectoryName(carpeta), "Curso [" & curso2 & "] (12-03-2024)")).FullName
+        File.WriteAllText(Path.Combine(otra, "33333333.pdf"), "%PDF-1.4 otro certificado " & curso2)
+        f.FolderBrowserDialog1.SelectedPath = otra
+        Using d As New Dialogos
+            f.Button2.PerformClick()
+            f.Button1.PerformClick()
+            Assert.Equal({"Browse For Folder"}, d.Textos)
+        End Using
+        Assert.Equal(1L, Consulta("SELECT COUNT(*) FROM empleados_uploads_cursos WHERE id_empleado = 5647 AND id_curso = @p0", curso2))
     End Sub
 End Class

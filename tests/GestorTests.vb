@@ -71,6 +71,7 @@ Public Class GestorTests
     <Fact>
     Public Sub Doble_clic_toma_un_porte_solicitado_en_su_revision()
         Dim id = NuevoPorte(2, revision:=1)
+        Consulta("UPDATE prts_cabecera_portes SET palabra_clave = CONCAT('Objeto rev', revision_porte) WHERE id_propio = @p0", id)
         Dim g = Gestor()
         Dim fila = g.DataGridView4.Rows.Cast(Of DataGridViewRow)().Single(Function(f) CStr(f.Cells(6).Value) = CStr(id))
         Dim antes = CuantosCorreos()
@@ -82,8 +83,11 @@ Public Class GestorTests
         Assert.Equal("en gestión", g.TextBox44.Text)
         Assert.Equal(4, EstadoAbierto(id))
         Assert.Equal(1, Consulta("SELECT revision FROM prts_estados_porte WHERE id_propio = @p0 AND fecha_fin IS NULL", id))
+        ' The manager is recorded as the employee who took it.
+        Assert.Equal(1002, Consulta("SELECT cod_empleado FROM prts_estados_porte WHERE id_propio = @p0 AND fecha_fin IS NULL", id))
         Dim m = Correos(antes, "portes@empresa.example").Single(Function(x) x.Contains("Asunto " & id))
         Assert.Contains("Rev. 1. PORTE: Asunto " & id & " (en gestión)", m)
+        Assert.Contains("Objeto rev1", m)
     End Sub
 
     <Fact>
@@ -104,6 +108,7 @@ Public Class GestorTests
         Dim m = Correos(antes, "mrw@agencias.example").Single(Function(x) x.Contains("Asunto " & id))
         Assert.Contains("(comunicado agencia) MRW SERVICIO SOLICITADO 10:00", m)
         Assert.Contains("text/html", m)
+        Assert.DoesNotContain("{{", m)
     End Sub
 
     <Fact>
@@ -111,6 +116,8 @@ Public Class GestorTests
         Dim g = Cargado(NuevoPorte(6))
         Dim estados = CType(g.ComboBox7.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) r("estado")).ToArray()
         Assert.Equal({"seguimiento", "entregado", "solicitado", "incidencia"}, estados)
+        ' Each row carries the id of the state it shows.
+        Assert.Equal({7, 8, 2, 9}, CType(g.ComboBox7.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("id"))).ToArray())
     End Sub
 
     <Fact>
@@ -141,6 +148,11 @@ Public Class GestorTests
         Lanzar(g.DataGridView1, "OnCellContentClick", New DataGridViewCellEventArgs(0, 0))
         Assert.Equal(4D, CDec(g.DataGridView1.Rows(0).Cells(4).Value))
         Assert.Equal(1D, CDec(g.DataGridView1.Rows(0).Cells(5).Value))
+        ' SEUR at 19:00, stored with the shipment: the surcharges its package has no price for
+        ' count 0.
+        g.TextBox45.Text = CStr(NuevoPorte(4))
+        Lanzar(g.DataGridView1, "OnCellContentClick", New DataGridViewCellEventArgs(0, 0))
+        Assert.Equal({6D, 1D}, {CDec(g.DataGridView1.Rows(0).Cells(4).Value), CDec(g.DataGridView1.Rows(0).Cells(5).Value)})
     End Sub
 
     <Fact>
@@ -207,6 +219,7 @@ Public Class GestorTests
         g.TextBox47.Text = "Caja golpeada"
         g.Button5.PerformClick()
         Assert.Equal(2, Consulta("SELECT estado_incidencia FROM prts_incidencias WHERE id_propio = @p0", id))
+        Assert.Equal(g.DateTimePicker1.Value.Date, CDate(Consulta("SELECT fecha_inicio FROM prts_incidencias WHERE id_propio = @p0", id)).Date)
         Assert.Equal(1, g.DataGridView6.Rows.Cast(Of DataGridViewRow).Count(Function(f) CStr(f.Cells(2).Value) = "Caja golpeada"))
     End Sub
 
@@ -263,11 +276,29 @@ Public Class GestorTests
     Public Sub Establecer_ruta_abre_el_editor_del_porte()
         Dim id = NuevoPorte(1, revision:=1)
         Dim g = Cargado(id)
+        Dim anterior = CInt(g.TextBox11.Text)
+        Consulta("INSERT INTO prts_elementos_ruta (id_ruta, odp, id_direccionDelegacion, Persona_contacto, Fecha_llegada, Horario) VALUES (@p0, 'Puntos Intermedios1', 3, 1003, CURDATE() + INTERVAL 2 DAY, '10:00')", anterior)
         g.Button8.PerformClick()
         Dim r = Abierto(Of WindowsApp3.EstablecerRuta)()
         Assert.Equal(CStr(id), r.TextBox45.Text)
         Assert.Equal("1", r.TextBox46.Text)
         Assert.Equal(g.TextBox11.Text, r.TextBox7.Text)
         Assert.Equal("Delegación Madrid", r.TextBox1.Text)
+        ' With another destination dragged in, the route is generated again and the loaded
+        ' elements keep their contacts.
+        r.GroupBox2.Controls.Remove(r.GroupBox2.Controls.OfType(Of CheckBox)().Single())
+        For Each c In {"nombre_check_arrastrado:Hospital Las Palmas", "persona_arrastrada:-1003", "groupbox_origen:GroupBox4"}
+            GetType(WindowsApp3.EstablecerRuta).GetField(c.Split(":")(0), BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(r, c.Split(":")(1))
+        Next
+        Lanzar(r.GroupBox2, "OnDragDrop", New DragEventArgs(Nothing, 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move))
+        r.ComboBox1.SelectedValue = 4
+        r.ComboBox1.SelectedValue = 5
+        r.RadioButton2.Checked = True
+        Using d As New Dialogos With {.Respuesta = DialogResult.Yes}
+            r.Button2.PerformClick()
+        End Using
+        Dim ruta = CInt(Consulta("SELECT id_ruta FROM prts_datos_porte WHERE id_porte_cabecera = @p0 AND revision_porte = 1", id))
+        Assert.NotEqual(anterior, ruta)
+        Assert.Equal("Origen 1 1001,Destino 5 1003,Puntos Intermedios1 3 1003", Consulta("SELECT GROUP_CONCAT(CONCAT_WS(' ', odp, id_direccionDelegacion, Persona_contacto) ORDER BY id_elemento_ruta) FROM prts_elementos_ruta WHERE id_ruta = @p0", ruta))
     End Sub
 End Class

@@ -53,6 +53,8 @@ Public Class LoginTests
         Assert.Null(Abierto(Of WindowsApp3.FormPortes)())
         Assert.Equal("", p.email.Text)
         Assert.Equal("", p.password.Text)
+        ' A later login in the same window goes through.
+        Assert.NotNull(Gestor())
     End Sub
 
     <Theory>

@@ -47,7 +47,6 @@ Public Class RutaTests
         r.GroupBox3.Controls.OfType(Of TextBox).Single(Function(t) t.Name.StartsWith("textbox")).Text = "20/12/2030"
         r.GroupBox3.Controls.OfType(Of TextBox).Single(Function(t) t.Name.StartsWith("xtextbox")).Text = "10:00"
         r.RadioButton2.Checked = True
-        r.ComboBox5.Text = "Gonzalo Gestor Díaz"
 
         Using d As New Dialogos With {.Respuesta = DialogResult.Yes}
             r.Button2.PerformClick()
@@ -55,6 +54,8 @@ Public Class RutaTests
         Dim ruta = Consulta("SELECT id_ruta FROM prts_datos_porte WHERE id_porte_cabecera = @p0", id)
         Assert.Equal(CStr(ruta), r.TextBox7.Text)
         Assert.Equal(r.RadioButton2.Text, Consulta("SELECT transporte FROM prts_datos_porte WHERE id_porte_cabecera = @p0", id))
+        ' Made by the manager who is logged in.
+        Assert.Equal(1002, Consulta("SELECT Creado_por FROM prts_ruta WHERE id_ruta = @p0", ruta))
         Assert.Equal("1 1003", Consulta("SELECT CONCAT(id_direccionDelegacion, ' ', Persona_contacto) FROM prts_elementos_ruta WHERE id_ruta = @p0 AND odp = 'Origen'", ruta))
         Assert.Equal("2 1004", Consulta("SELECT CONCAT(id_direccionDelegacion, ' ', Persona_contacto) FROM prts_elementos_ruta WHERE id_ruta = @p0 AND odp = 'Destino'", ruta))
         Assert.Equal("3 1003 2030-12-20 10:00", Consulta("SELECT CONCAT_WS(' ', id_direccionDelegacion, Persona_contacto, Fecha_llegada, Horario) FROM prts_elementos_ruta WHERE id_ruta = @p0 AND odp = 'Puntos Intermedios1'", ruta))

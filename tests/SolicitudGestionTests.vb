@@ -82,6 +82,11 @@ Public Class SolicitudGestionTests
     <Fact>
     Public Sub Cambio_de_estado_con_agencia_y_servicio()
         Dim s = Entrar("gestor@empresa.example", "Gestor1")
+        ' Each next state of a requested shipment carries the id of the state it shows.
+        Cargar(s, NuevoPorte(2, 2))
+        For Each r As DataRow In CType(s.ComboBox18.DataSource, DataTable).Rows
+            Assert.Equal(r("estado"), Consulta("SELECT tipo_estado FROM prts_tipos_estado WHERE id_tipo_estado = @p0", r("id")))
+        Next
         Dim id = NuevoPorte(4, 2)
         Cargar(s, id)
         Assert.Equal("en gestión", s.TextBox44.Text)
@@ -269,10 +274,22 @@ Public Class SolicitudGestionTests
         Dim visto As String = Nothing
         AlAbrir(Of WindowsApp3.DestinatariosAdicionales)(Sub(f)
                                                             visto = f.id_propio_ & "/" & f.revision_
-                                                            Consulta("UPDATE prts_datos_porte SET otros_destinatarios = 'otro@i9.example' WHERE id_porte_cabecera = @p0", id)
+                                                            f.ComboBox1.Text = "Laura Martín Vega"
+                                                            f.Button3.PerformClick()
+                                                            Dim combo = f.GroupBox1.Controls.OfType(Of GroupBox)().Last().Controls.OfType(Of ComboBox)().Single()
+                                                            combo.SelectedIndex = combo.FindStringExact("Pedro López Castro")
+                                                            f.Button1.PerformClick()
                                                         End Sub, Sub() s.Button20.PerformClick())
         Assert.Equal(id & "/0", visto)
-        Assert.Equal("otro@i9.example", s.TextBox41.Text)
+        Assert.Equal("laura.martin@empresa.example;pedro.lopez@empresa.example", s.TextBox41.Text)
+        ' Opened again, Laura typed in the first row and Pedro's row removed: the list saved is
+        ' the one shown.
+        AlAbrir(Of WindowsApp3.DestinatariosAdicionales)(Sub(f)
+                                                            f.ComboBox1.Text = "Laura Martín Vega"
+                                                            f.GroupBox1.Controls.OfType(Of GroupBox)().Last().Controls.OfType(Of Button)().Single().PerformClick()
+                                                            f.Button1.PerformClick()
+                                                        End Sub, Sub() s.Button20.PerformClick())
+        Assert.Equal("laura.martin@empresa.example", s.TextBox41.Text)
     End Sub
 
     <Fact>

@@ -76,6 +76,7 @@ Public Class SolicitudTests
         Assert.Equal({"Si el porte pasa por aduana, ¿Ha rellenado el formulario correspondiente? (Si el porte no pasa por aduana pulse directamente SI)", "Su mensaje de correo ha sido enviado."}, textos)
         Dim id = CInt(Consulta("SELECT id_propio FROM prts_cabecera_portes WHERE palabra_clave=@p0", "Objeto " & m))
         Assert.Equal(2, CInt(Consulta("SELECT id_tipo_estado FROM prts_estados_porte WHERE id_propio=@p0 AND fecha_fin IS NULL", id)))
+        Assert.Equal("Observaciones " & m, Consulta("SELECT observaciones FROM prts_cabecera_portes WHERE id_propio=@p0", id))
 
         Dim correo = CorreosNuevos(antes).Single(Function(c) c.Contains("extra" & m))
         Dim mensaje = Mime(correo)
@@ -163,10 +164,14 @@ Public Class SolicitudTests
     <Fact>
     Public Sub Doble_clic_del_gestor_toma_el_porte_en_gestion()
         Dim id = NuevoPorte(Marca())
+        NuevoPorte(Marca())
         Dim s = Abrir("gestor@empresa.example", "Gestor1")
-        Dim fila = s.DataGridView2.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("id_propio").Value) = id.ToString()).Index
+        ' Filtered by its number under id_propio, the older shipment is the only row; the newer
+        ' one comes first again once the list is reloaded.
+        s.TextBox38.Text = id.ToString()
+        Assert.Equal({id.ToString()}, s.DataGridView2.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("id_propio").Value)))
         Using d As New Dialogos
-            Evento(s.DataGridView2, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, fila))
+            Evento(s.DataGridView2, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, 0))
         End Using
         Assert.Equal(id.ToString(), s.TextBox45.Text)
         Assert.Equal("en gestión", s.TextBox44.Text)
@@ -179,6 +184,9 @@ Public Class SolicitudTests
         Dim m = Marca()
         Dim id = NuevoPorte(m)
         Dim s = Abrir()
+        ' A number that does not exist loads nothing.
+        Cargar(s, 9999999)
+        Assert.Equal("", s.TextBox44.Text)
         Using d As New Dialogos
             Cargar(s, id)
             Assert.Empty(d.Textos)
@@ -206,8 +214,10 @@ Public Class SolicitudTests
         Dim s = Abrir()
         Cargar(s, id)
         s.ComboBox3.SelectedValue = 3
+        Assert.Equal("", s.ComboBox21.Text)
         s.ComboBox3.SelectedValue = 2
         Assert.Equal(2, s.ComboBox21.Items.Count)
+        Assert.Equal(s.ComboBox21.Text = "", s.ComboBox21.SelectedValue Is Nothing)
         s.ComboBox3.SelectedValue = 3
         Using d As New Dialogos
             Evento(s.Label7, "OnDoubleClick", EventArgs.Empty)
@@ -227,11 +237,14 @@ Public Class SolicitudTests
         s.Button8.PerformClick()
         Dim dir = CInt(Consulta("SELECT id_direccionDelegacion FROM prts_direcciones_envio WHERE nombre_direccion=@p0 AND tipo='Proveedor' AND id_delegacion=4 AND calle=@p1", "Proveedor " & m, "Calle " & m))
         Assert.Equal(dir, s.ComboBox14.SelectedValue)
-        ' Its data is shown; an update keeps the row.
+        ' Chosen again from the list, its data is shown; an update keeps the row and its street.
+        s.ComboBox14.SelectedValue = 1
+        s.ComboBox14.SelectedValue = dir
         Assert.Equal("41001", s.TextBox4.Text)
         s.TextBox4.Text = "41002"
         s.Button8.PerformClick()
         Assert.Equal("41002", Consulta("SELECT cod_postal FROM prts_direcciones_envio WHERE id_direccionDelegacion=@p0", dir))
+        Assert.Equal("Calle " & m, Consulta("SELECT calle FROM prts_direcciones_envio WHERE id_direccionDelegacion=@p0", dir))
         ' A new external contact at that address.
         s.ComboBox13.SelectedIndex = -1
         s.ComboBox13.Text = "Contacto " & m
@@ -252,9 +265,11 @@ Public Class SolicitudTests
         End Using
         Assert.True(s.GroupBox12.Visible And s.GroupBox14.Visible)
         Paquete(s, "1200", "800", "150", "30")
+        s.CheckBox3.Checked = True
         Paquete(s, "1200", "800", "160", "31")
         Assert.Equal({"1", "2", "3"}, s.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
         Assert.Equal("Palet", CStr(s.DataGridView1.Rows(2).Cells(7).Value))
+        Assert.Equal({"Correcto", "Carga/descarga manual"}, {CStr(s.DataGridView1.Rows(1).Cells(13).Value), CStr(s.DataGridView1.Rows(2).Cells(13).Value)})
         s.DataGridView1.Rows.RemoveAt(0)
         Assert.Equal({"1", "2"}, s.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
         Assert.Equal("2", s.TextBox19.Text)
