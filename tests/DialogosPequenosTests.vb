@@ -111,12 +111,15 @@ Public Class DialogosPequenosTests
         Next
         Dim f As New SubirArchivos With {._auth_id = s._auth_id}
         f.Show()
-        f.FolderBrowserDialog1.SelectedPath = carpeta
-        Using d As New Dialogos
-            f.Button2.PerformClick()
-            f.Button1.PerformClick()
-            Assert.Equal({"Browse For Folder"}, d.Textos)
-        End Using
+        Dim subir = Sub(elegida As String)
+                        f.FolderBrowserDialog1.SelectedPath = elegida
+                        Using d As New Dialogos
+                            f.Button2.PerformClick()
+                            f.Button1.PerformClick()
+                            Assert.Equal({"Browse For Folder"}, d.Textos)
+                        End Using
+                    End Sub
+        subir(carpeta)
         Dim filas = f.DataGridView1.Rows.Cast(Of DataGridViewRow)().OrderBy(Function(r) CStr(r.Cells(0).Value)).ToList()
         Assert.Equal("33333333P_CP_12-03-2024_12-03-2025_Marta Formación Gil.pdf", filas(0).Cells(1).Value)
         Assert.Equal({"Nuevo curso añadido con documento", "Nuevo curso añadido con documento"}, filas.Take(2).Select(Function(r) CStr(r.Cells(2).Value)))
@@ -132,12 +135,7 @@ Public Class DialogosPequenosTests
         Dim curso2 As Integer = Consulta("INSERT INTO cursos (curso, id_tipo_curso, siglas, id_periodo_validez) VALUES (@p0, 1, 'CP', 1); SELECT LAST_INSERT_ID()", "Curso prueba 2 " & Date.Now.Ticks)
         Dim otra = Directory.CreateDirectory(Path.Combine(Path.GetDirectoryName(carpeta), "Curso [" & curso2 & "] (12-03-2024)")).FullName
         File.WriteAllText(Path.Combine(otra, "33333333.pdf"), "%PDF-1.4 otro certificado " & curso2)
-        f.FolderBrowserDialog1.SelectedPath = otra
-        Using d As New Dialogos
-            f.Button2.PerformClick()
-            f.Button1.PerformClick()
-            Assert.Equal({"Browse For Folder"}, d.Textos)
-        End Using
+        subir(otra)
         Assert.Equal(1L, Consulta("SELECT COUNT(*) FROM empleados_uploads_cursos WHERE id_empleado = 5647 AND id_curso = @p0", curso2))
     End Sub
 End Class

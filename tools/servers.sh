@@ -12,7 +12,7 @@ mkdir -p "$RUN"
 
 # --- packages -------------------------------------------------------------------------
 need=()
-for p in locales mono-complete xvfb xauth mariadb-server slapd ldap-utils openssh-server imagemagick poppler-utils openssl python3 xdg-utils fonts-liberation; do
+for p in locales mono-complete xvfb xauth mariadb-server slapd ldap-utils openssh-server imagemagick poppler-utils openssl python3 xdg-utils fontconfig fonts-liberation; do
   dpkg -s "$p" >/dev/null 2>&1 || need+=("$p")
 done
 if [ ${#need[@]} -gt 0 ]; then
