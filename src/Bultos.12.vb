@@ -325,10 +325,11 @@ FROM prts_datos_porte as dp
 LEFT JOIN prts_cabecera_portes AS cp ON cp.id_propio=dp.id_porte_cabecera AND cp.revision_porte=dp.revision_porte
 LEFT JOIN asuntos AS ast ON ast.id_asunto=cp.id_asunto
 LEFT JOIN prts_bultos AS b ON b.id_porte_cabecera=dp.id_porte_cabecera
-WHERE dp.id_porte_cabecera = @idPorte"
+WHERE dp.id_porte_cabecera = @idPorte AND dp.revision_porte = @revision"
 
             Dim da5 As New MySqlDataAdapter(strsqlgenerales, cnx.conexion)
             da5.SelectCommand.Parameters.AddWithValue("@idPorte", TextBox45.Text)
+            da5.SelectCommand.Parameters.AddWithValue("@revision", TextBox46.Text)
             da5.Fill(tablaemailgenerales)
             Dim strsqlc1origen = "SELECT
 	e.nombre_completo AS Contacto,

@@ -128,6 +128,8 @@ FROM prts_bultos WHERE id_porte_cabecera=" & TextBox45.Text
                 nuevobulto = lect("MAX(id_bulto)")
             End While
             lect.Close()
+            ' The waiting packages that travel inside it ("NO") go with the package added here.
+            Dim bulto_añadido As Integer = nuevobulto
 
             repartocostebulto()
 
@@ -156,7 +158,7 @@ WHERE id_porte_propio = @id_porte_propio AND revision = @revision AND id_bulto I
 
                     instruciones_bultos_espera_2 = "UPDATE prts_bulto_espera SET fecha_envio= STR_TO_DATE('" _
                         & DateTimePicker1.Value.ToShortDateString() & "', '%d/%m/%Y'), " & _
-                        "id_bulto= " & nuevobulto & " WHERE id_bulto_espera = " & id_bulto_espera
+                        "id_bulto= " & bulto_añadido & " WHERE id_bulto_espera = " & id_bulto_espera
 
                     cnx.manipuladorDatos(instruciones_bultos_espera_2)
 
@@ -197,6 +199,7 @@ WHERE id_porte_propio = @id_porte_propio AND revision = @revision AND id_bulto I
                             Dim rb_bulto As RadioButton = DirectCast(c, RadioButton)
                             If rb_bulto.Text = row_bultos_espera("apilable") Then
                                 rb_bulto.Checked = True
+                                rb = rb_bulto
                             End If
                         End If
                     Next
@@ -206,6 +209,7 @@ WHERE id_porte_propio = @id_porte_propio AND revision = @revision AND id_bulto I
                             Dim rb_bulto As RadioButton = DirectCast(c, RadioButton)
                             If rb_bulto.Text = row_bultos_espera("fragil") Then
                                 rb_bulto.Checked = True
+                                rb2 = rb_bulto
                             End If
                         End If
                     Next
@@ -224,6 +228,7 @@ WHERE id_porte_propio = @id_porte_propio AND revision = @revision AND id_bulto I
                             Dim rb_bulto As RadioButton = DirectCast(c, RadioButton)
                             If rb_bulto.Text = row_bultos_espera("tipo_bulto") Then
                                 rb_bulto.Checked = True
+                                rb5 = rb_bulto
                             End If
                         End If
                     Next
@@ -233,6 +238,7 @@ WHERE id_porte_propio = @id_porte_propio AND revision = @revision AND id_bulto I
                             Dim rb_bulto As RadioButton = DirectCast(c, RadioButton)
                             If rb_bulto.Text = row_bultos_espera("clasificacion") Then
                                 rb_bulto.Checked = True
+                                resultado_clas_envio = rb_bulto.Text
                             End If
                         End If
                     Next

@@ -36,6 +36,7 @@ Public Class LimpiarFormulario
                     Dim cmb As ComboBox
                     cmb = l
                     cmb.ResetText()
+                    cmb.SelectedIndex = -1
                 End If
             ElseIf TypeOf l Is RadioButton Then
                 Dim rad As RadioButton

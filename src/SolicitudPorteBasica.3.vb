@@ -738,6 +738,7 @@ WHERE
                                 ' ComboBox4, ComboBox2 and ComboBox13 keep their selection.
                                 If Not (innerCtl.Name = "ComboBox4" Or innerCtl.Name = "ComboBox2" Or innerCtl.Name = "ComboBox13") Then
                                     innerCtl.ResetText()
+                                    CType(innerCtl, ComboBox).SelectedIndex = -1
                                 End If
                             End If
                         Next

@@ -132,6 +132,22 @@ Partial Public Class SolicitudPorteBasica
                 End If
             End If
 
+            ' The shipment's uploaded files go with the mail, with the same paths and names as the
+            ' state mails of FormPortes.
+            If Not cnx.isOpen Then cnx.abrirConexion()
+            Dim tablauploads As New DataTable
+            Dim queryup As New MySqlConnector.MySqlDataAdapter("SELECT up.id_upload, u.nombre_fichero, u.extension FROM prts_uploads_portes AS up
+                                        LEFT JOIN uploads AS u ON u.id_upload=up.id_upload
+                                        WHERE up.id_propio = @codigoporte", cnx.conexion)
+            queryup.SelectCommand.Parameters.AddWithValue("@codigoporte", codigoporte)
+            queryup.Fill(tablauploads)
+            adjuntos.Clear()
+            rel_nombre.Clear()
+            For Each w As DataRow In tablauploads.Rows
+                adjuntos.Add("/var/www/html/portalSolvirel/uploads/portes/" & w("id_upload") & "." & w("extension"))
+                rel_nombre(w("id_upload").ToString) = w("nombre_fichero") & "." & w("extension")
+            Next
+
             Dim fun3 As New Funciones(adjuntos, rel_nombre, 2)
             tablaemail.Clear()
             tablaemaildestino.Clear()
@@ -233,10 +249,11 @@ Partial Public Class SolicitudPorteBasica
                                         LEFT JOIN prts_cabecera_portes AS cp ON cp.id_propio=dp.id_porte_cabecera AND cp.revision_porte=dp.revision_porte
                                         LEFT JOIN asuntos AS ast ON ast.id_asunto=cp.id_asunto
                                         LEFT JOIN prts_bultos AS b ON b.id_porte_cabecera=dp.id_porte_cabecera AND b.fecha_elimina IS NULL
-                                        WHERE dp.id_porte_cabecera = @codigoporte"
+                                        WHERE dp.id_porte_cabecera = @codigoporte AND dp.revision_porte = @revision"
             Dim querygn As MySqlConnector.MySqlDataAdapter
             querygn = New MySqlConnector.MySqlDataAdapter(consultagenerales, cnx.conexion)
             querygn.SelectCommand.Parameters.AddWithValue("@codigoporte", codigoporte)
+            querygn.SelectCommand.Parameters.AddWithValue("@revision", TextBox46.Text)
             querygn.Fill(tablaemailgenerales)
 
             Dim consultacontactoruta1 As String = "SELECT

@@ -133,6 +133,7 @@ WHERE
         ' Fields are cleared before being set conditionally, so values from a previously loaded
         ' shipment don't remain when the new one has NULL columns.
         ComboBox15.ResetText()
+        ComboBox15.SelectedIndex = -1
         TextBox37.ResetText()
         TextBox36.ResetText()
 

@@ -142,7 +142,8 @@ Public Class BultosTests
     Private Function Incluir(p As Integer(), ParamArray ids() As Integer) As Bultos
         Gestor()
         Dim be = WindowsApp3.My.MyProject.Forms.Bulto_en_Espera
-        be.idportebl_es = p(0) : be.revisionbl_es = 0 : be.rutabl_es = p(1)
+        be.idportebl_es = p(0) : be.rutabl_es = p(1)
+        be.revisionbl_es = CInt(Consulta("SELECT MAX(revision_porte) FROM prts_cabecera_portes WHERE id_propio = @p0", p(0)))
         be.origenbl_es = "Delegación Madrid" : be.destinobl_es = "Delegación Coruña"
         be.fechabl_es = Date.Today.AddDays(1) : be.totalbl_es = ids.Length : be._auth_id = "1002"
         be.Show()
@@ -172,16 +173,19 @@ Public Class BultosTests
     End Sub
 
     ' Button1 adds the package with its costs per agency and concept and its split, and the
-    ' independent waiting package of the shipment once; a second package does not add it again.
+    ' independent waiting package of the shipment once, with its own options; the one that
+    ' travels inside goes with the added package; a second package does not add them again.
     <Fact>
     Public Sub Button1_anade_el_bulto_sus_costes_y_el_bulto_en_espera()
         Dim p = NuevoPorte()
         Dim marca = "anadir " & Guid.NewGuid().ToString("N")
         Dim espera = BultoEnEspera(marca, "SI")
-        Dim b = Incluir(p, espera)
+        Dim dentro = BultoEnEspera(marca, "NO")
+        Dim b = Incluir(p, espera, dentro)
         b.RadioButtonPaqueteBultos.Checked = True
         b.RadioButton3.Checked = True
         b.RadioButton5.Checked = True
+        b.RadioButtonEnvioClienteDatosGenerales.Checked = True
         Using d As New Dialogos
             Medidas(b, "400", "300", "200", "10")
             b.Button3.PerformClick()
@@ -198,7 +202,8 @@ Public Class BultosTests
         ' The waiting package went in as the second package, with its own measures, its own
         ' prices (as the form gives them for its sizes) and its own subject alone.
         Dim incluido = CInt(Consulta("SELECT id_bulto FROM prts_bulto_espera WHERE id_bulto_espera = @p0", espera))
-        Assert.Equal("500|400|300|20", CStr(Consulta("SELECT CONCAT_WS('|', largo, alto, ancho, peso) FROM prts_bultos WHERE id_bulto = @p0", incluido)))
+        Assert.Equal("500|400|300|20|Caja|No|No|Materiales", CStr(Consulta("SELECT CONCAT_WS('|', largo, alto, ancho, peso, tipo_bulto, apilable, fragil, clasificacion) FROM prts_bultos WHERE id_bulto = @p0", incluido)))
+        Assert.Equal(primero, CInt(Consulta("SELECT id_bulto FROM prts_bulto_espera WHERE id_bulto_espera = @p0", dentro)))
         Assert.Equal("3:100", CStr(Consulta("SELECT GROUP_CONCAT(CONCAT(id_asunto, ':', porcentaje)) FROM prts_porcentajecostebulto WHERE id_bulto = @p0", incluido)))
         Dim precio = CDbl(Consulta("SELECT MRW_0830pb FROM prts_bultos WHERE id_bulto = @p0", incluido))
         Using d As New Dialogos
@@ -243,10 +248,12 @@ Public Class BultosTests
     End Sub
 
     ' Button4 finishes the shipment with the chosen carrier and service: state 1 -> 2 by the
-    ' manager, and the "(Solicitado)" status mail.
+    ' manager, and the "(Solicitado)" status mail with the data of the shipment's revision.
     <Fact>
     Public Sub Button4_solicita_el_porte_y_manda_el_correo()
         Dim p = NuevoPorte()
+        Consulta("INSERT INTO prts_cabecera_portes (id_propio, revision_porte, id_asunto, solicitante, fecha, palabra_clave, clasificacion_envio) VALUES (@p0, 1, 2, 1001, NOW(), 'Prueba revisada', 'Materiales');
+            INSERT INTO prts_datos_porte (id_porte_cabecera, revision_porte, id_ruta, transporte) VALUES (@p0, 1, @p1, 'Agencia')", p(0), p(1))
         ' The requester (1001) is not a contact of the route, yet gets the mail.
         Consulta("UPDATE prts_elementos_ruta SET Persona_contacto = 1003 WHERE id_ruta = @p0", p(1))
         Dim b = Incluir(p, BultoEnEspera("solicitar " & Guid.NewGuid().ToString("N"), "NO"))
@@ -262,9 +269,9 @@ Public Class BultosTests
             b.Button4.PerformClick()
             Assert.Equal({"Su mensaje de correo ha sido enviado."}, d.Textos)
         End Using
-        Assert.Equal("MRW|19:00", CStr(Consulta("SELECT CONCAT_WS('|', entrega_agencia, entrega_servicio) FROM prts_datos_porte WHERE id_porte_cabecera = @p0", p(0))))
+        Assert.Equal("MRW|19:00", CStr(Consulta("SELECT CONCAT_WS('|', entrega_agencia, entrega_servicio) FROM prts_datos_porte WHERE id_porte_cabecera = @p0 AND revision_porte = 1", p(0))))
         Assert.Equal("2|1002", CStr(Consulta("SELECT CONCAT_WS('|', id_tipo_estado, cod_empleado) FROM prts_estados_porte WHERE id_propio = @p0 AND fecha_fin IS NULL", p(0))))
-        Assert.Contains(CorreosNuevos(antes), Function(m) m.Contains("(Solicitado)") AndAlso m.Contains("portes@") AndAlso m.Contains("<solicitante@empresa.example>"))
+        Assert.Contains(CorreosNuevos(antes), Function(m) m.Contains("(Solicitado)") AndAlso m.Contains("portes@") AndAlso m.Contains("<solicitante@empresa.example>") AndAlso m.Contains(">Prueba revisada<"))
     End Sub
 
     ' The uploaded file goes with the shipment's status mail (Button4), under its own name.

@@ -90,6 +90,8 @@ Public Class SolicitudGestionTests
         Dim id = NuevoPorte(4, 2)
         Cargar(s, id)
         Assert.Equal("en gestión", s.TextBox44.Text)
+        ' The same agency as the shipment before is shown again.
+        Assert.Equal("SEUR", s.ComboBox15.Text)
         s.ComboBox18.SelectedValue = 5
         s.ComboBox15.SelectedValue = 1
         s.ComboBox19.SelectedValue = 2

@@ -60,21 +60,21 @@ Public Class SolicitudTests
     <Fact>
     Public Sub Guardar_nueva_envia_el_correo_solicitado_con_adjunto()
         Dim m = Marca()
-        ' One attachment on the SFTP server, handed on through the form's adjuntos/rel_nombre.
-        Dim remoto = "/var/www/html/portalSolvirel/uploads/portes/" & m & ".txt"
+        ' One file uploaded for the number the shipment gets: its row and its file on the SFTP server.
+        Dim id = CInt(Consulta("SELECT IFNULL(MAX(id_propio), 0) + 1 FROM prts_cabecera_portes"))
+        Dim subido = CInt(Consulta("INSERT INTO uploads (nombre_fichero, extension, id_empleado_upload, fh_upload) VALUES (@p0, 'txt', 1001, NOW()); SELECT LAST_INSERT_ID()", "albaran_" & m))
+        Consulta("INSERT INTO prts_uploads_portes (id_upload, id_propio) VALUES (@p0, @p1)", subido, id)
         Using c As New Renci.SshNet.SftpClient("127.0.0.1", 222, "usuario_sftp", "<SFTP_PASSWORD>")
             c.Connect()
-            c.WriteAllText(remoto, "contenido " & m)
+            c.WriteAllText("/var/www/html/portalSolvirel/uploads/portes/" & subido & ".txt", "contenido " & m)
         End Using
         Dim s = Abrir()
         Rellenar(s, m)
-        s.adjuntos.Add(remoto)
-        s.rel_nombre(m) = "albaran_" & m & ".txt"
         s.TextBox41.Text = "extra" & m & "@empresa.example"
         Dim antes = CuantosCorreos()
         Dim textos = Guardar(s)
         Assert.Equal({"Si el porte pasa por aduana, ¿Ha rellenado el formulario correspondiente? (Si el porte no pasa por aduana pulse directamente SI)", "Su mensaje de correo ha sido enviado."}, textos)
-        Dim id = CInt(Consulta("SELECT id_propio FROM prts_cabecera_portes WHERE palabra_clave=@p0", "Objeto " & m))
+        Assert.Equal(id, CInt(Consulta("SELECT id_propio FROM prts_cabecera_portes WHERE palabra_clave=@p0", "Objeto " & m)))
         Assert.Equal(2, CInt(Consulta("SELECT id_tipo_estado FROM prts_estados_porte WHERE id_propio=@p0 AND fecha_fin IS NULL", id)))
         Assert.Equal("Observaciones " & m, Consulta("SELECT observaciones FROM prts_cabecera_portes WHERE id_propio=@p0", id))
 
@@ -182,8 +182,12 @@ Public Class SolicitudTests
     <Fact>
     Public Sub Cargar_un_porte_por_su_numero()
         Dim m = Marca()
-        Dim id = NuevoPorte(m)
+        ' Saved in the same form, which the save clears for the next request.
         Dim s = Abrir()
+        Rellenar(s, m)
+        Paquete(s, "1200", "800", "1000", "40")
+        Guardar(s)
+        Dim id = CInt(Consulta("SELECT id_propio FROM prts_cabecera_portes WHERE palabra_clave=@p0", "Objeto " & m))
         ' A number that does not exist loads nothing.
         Cargar(s, 9999999)
         Assert.Equal("", s.TextBox44.Text)
@@ -197,7 +201,7 @@ Public Class SolicitudTests
         Assert.Equal(2, s.ComboBox3.SelectedValue)
         Assert.Equal(1, s.ComboBox5.SelectedValue)
         Assert.Equal(2, s.ComboBox14.SelectedValue)
-        Assert.Equal("Delegación Coruña", s.ComboBox14.Text)
+        Assert.Equal({"Obra Hospital Norte", "Delegación Madrid", "Delegación Coruña", "Rúa Real"}, {s.ComboBox3.Text, s.ComboBox5.Text, s.ComboBox14.Text, s.TextBox7.Text})
         Assert.Equal(1004, s.ComboBox13.SelectedValue)
         Assert.Equal("08:00", s.TextBox31.Text)
         Assert.True(s.RadioButton1900.Checked)
@@ -285,7 +289,8 @@ Public Class SolicitudTests
 
     <Fact>
     Public Sub Guardar_un_cambio_crea_una_revision_con_los_bultos_diferenciados()
-        Dim id = NuevoPorte(Marca())
+        Dim m = Marca()
+        Dim id = NuevoPorte(m)
         Dim s = Abrir("gestor@empresa.example", "Gestor1")
         Dim fila = s.DataGridView2.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("id_propio").Value) = id.ToString()).Index
         Using d As New Dialogos
@@ -301,8 +306,12 @@ Public Class SolicitudTests
             Assert.Empty(d.Textos)
         End Using
         Paquete(s, "500", "500", "500", "12")
+        s.TextBox18.Text = "Objeto revisado " & m
+        Dim antes = CuantosCorreos()
         Dim textos = Guardar(s)
         Assert.DoesNotContain(textos, Function(t) t.StartsWith("Error"))
+        ' The status mail shows the revision's own Objeto.
+        Assert.Contains(CorreosNuevos(antes), Function(c) Mime(c).Contains("Objeto revisado " & m))
         Assert.Equal(1, CInt(Consulta("SELECT MAX(revision_porte) FROM prts_cabecera_portes WHERE id_propio=@p0", id)))
         Assert.Equal("9|1", CStr(Consulta("SELECT CONCAT(peso,'|',revision_porte) FROM prts_bultos WHERE id_bulto=@p0 AND fecha_elimina IS NULL", primero)))
         Assert.NotNull(Consulta("SELECT fecha_elimina FROM prts_bultos WHERE id_bulto=@p0", segundo))
@@ -349,6 +358,12 @@ Public Class SolicitudTests
         Assert.Equal("", s.ComboBox14.Text)
         Assert.Equal(1001, s.ComboBox2.SelectedValue)
         Assert.True(s.RadioButton1900.Checked)
+        ' Opened again, the same shipment fills its boxes once more.
+        Using d As New Dialogos
+            Cargar(s, id)
+            Assert.Empty(d.Textos)
+        End Using
+        Assert.Equal({"Obra Hospital Norte", "Delegación Madrid", "Delegación Coruña", "Rúa Real"}, {s.ComboBox3.Text, s.ComboBox5.Text, s.ComboBox14.Text, s.TextBox7.Text})
     End Sub
 
     ' The value of a header (with its folded lines), its encoded words decoded together.
