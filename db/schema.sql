@@ -277,7 +277,7 @@ CREATE TABLE prts_bultos (
   tipo_bulto VARCHAR(100) NULL,
   apilable VARCHAR(50) NULL,
   fragil VARCHAR(50) NULL,
-  documentacion VARCHAR(50) NULL,
+  documentacion VARCHAR(50) NULL DEFAULT 'No',
   medios_carga VARCHAR(255) NULL,
   medios_descarga VARCHAR(255) NULL,
   aereo_maritimo VARCHAR(50) NULL,

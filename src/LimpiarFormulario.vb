@@ -36,6 +36,8 @@ Public Class LimpiarFormulario
                     Dim cmb As ComboBox
                     cmb = l
                     cmb.ResetText()
+                    ' Set twice: under Mono the first -1 moves a bound list back to its first row.
+                    cmb.SelectedIndex = -1
                     cmb.SelectedIndex = -1
                 End If
             ElseIf TypeOf l Is RadioButton Then

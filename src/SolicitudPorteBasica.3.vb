@@ -738,6 +738,9 @@ WHERE
                                 ' ComboBox4, ComboBox2 and ComboBox13 keep their selection.
                                 If Not (innerCtl.Name = "ComboBox4" Or innerCtl.Name = "ComboBox2" Or innerCtl.Name = "ComboBox13") Then
                                     innerCtl.ResetText()
+                                    ' Set twice: under Mono the first -1 moves a bound list back
+                                    ' to its first row.
+                                    CType(innerCtl, ComboBox).SelectedIndex = -1
                                     CType(innerCtl, ComboBox).SelectedIndex = -1
                                 End If
                             End If

@@ -1726,7 +1726,7 @@ Partial Class SolicitudPorteBasica
         Me.RadioButton12.Name = "RadioButton12"
         Me.RadioButton12.Size = New System.Drawing.Size(82, 17)
         Me.RadioButton12.TabIndex = 0
-        Me.RadioButton12.Text = "Paquetería"
+        Me.RadioButton12.Text = "Agencia"
         Me.RadioButton12.UseVisualStyleBackColor = True
         '
         'RadioButton13
@@ -1736,7 +1736,7 @@ Partial Class SolicitudPorteBasica
         Me.RadioButton13.Name = "RadioButton13"
         Me.RadioButton13.Size = New System.Drawing.Size(82, 17)
         Me.RadioButton13.TabIndex = 1
-        Me.RadioButton13.Text = "Contenedor"
+        Me.RadioButton13.Text = "Portacontenedor"
         Me.RadioButton13.UseVisualStyleBackColor = True
         '
         'RadioButton16
@@ -1756,7 +1756,7 @@ Partial Class SolicitudPorteBasica
         Me.RadioButton15.Name = "RadioButton15"
         Me.RadioButton15.Size = New System.Drawing.Size(44, 17)
         Me.RadioButton15.TabIndex = 3
-        Me.RadioButton15.Text = "Otro"
+        Me.RadioButton15.Text = "Furgón"
         Me.RadioButton15.UseVisualStyleBackColor = True
         '
         'GroupBox13

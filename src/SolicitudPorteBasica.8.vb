@@ -133,6 +133,8 @@ WHERE
         ' Fields are cleared before being set conditionally, so values from a previously loaded
         ' shipment don't remain when the new one has NULL columns.
         ComboBox15.ResetText()
+        ' Set twice: under Mono the first -1 moves a bound list back to its first row.
+        ComboBox15.SelectedIndex = -1
         ComboBox15.SelectedIndex = -1
         TextBox37.ResetText()
         TextBox36.ResetText()

@@ -162,8 +162,12 @@ Public Class BultosTests
         Dim p = NuevoPorte()
         Dim marca = "incluir " & Guid.NewGuid().ToString("N")
         Dim id = BultoEnEspera(marca, "NO")
+        ' A package as the requests form saves it, with no documentacion, is listed.
+        Consulta("INSERT INTO prts_bultos (id_porte_cabecera, revision_porte, id_ruta, origen, destino, largo, alto, ancho, peso, tipo_bulto, apilable, fragil, medios_carga, medios_descarga, aereo_maritimo, paletizado, tipo_contenedor, orden_bulto, clasificacion, PersonaDestino)
+            VALUES (@p0, 0, @p1, 1, 2, 600, 400, 400, 12, 'Paquete', 'Sí', 'No', 'Sin especificar', 'Sin especificar', 'No aplica', 'Correcto', 'No aplica', 1, 'Materiales', 'Laura Martín Vega')", p(0), p(1))
         Dim antes = CuantosCorreos()
         Dim b = Incluir(p, id)
+        Assert.Equal(1, b.DataGridView1.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
         Assert.Equal({CStr(p(0)), "0", CStr(p(1)), "Agencia"}, {b.TextBox45.Text, b.TextBox46.Text, b.TextBox86.Text, b.Label46.Text})
         Assert.True(b.Button1.Enabled)
         Assert.Equal("Delegación Madrid", b.ComboBox1.Text)

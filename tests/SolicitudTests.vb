@@ -187,6 +187,7 @@ Public Class SolicitudTests
         Rellenar(s, m)
         Paquete(s, "1200", "800", "1000", "40")
         Guardar(s)
+        Assert.Equal({-1, -1, -1}, {s.ComboBox3.SelectedIndex, s.ComboBox6.SelectedIndex, s.ComboBox12.SelectedIndex})
         Dim id = CInt(Consulta("SELECT id_propio FROM prts_cabecera_portes WHERE palabra_clave=@p0", "Objeto " & m))
         ' A number that does not exist loads nothing.
         Cargar(s, 9999999)
@@ -356,6 +357,7 @@ Public Class SolicitudTests
         Assert.Equal("", s.TextBox18.Text)
         Assert.Equal(0, s.DataGridView1.Rows.Count)
         Assert.Equal("", s.ComboBox14.Text)
+        Assert.Equal({-1, -1, -1}, {s.ComboBox3.SelectedIndex, s.ComboBox6.SelectedIndex, s.ComboBox12.SelectedIndex})
         Assert.Equal(1001, s.ComboBox2.SelectedValue)
         Assert.True(s.RadioButton1900.Checked)
         ' Opened again, the same shipment fills its boxes once more.
