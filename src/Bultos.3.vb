@@ -33,12 +33,12 @@ Partial Public Class Bultos
             AddHandler TextBox5.TextChanged, AddressOf sumadimensiones_volumenes
             AddHandler TextBox6.TextChanged, AddressOf sumadimensiones_volumenes
 
-            ComboBox1.ResetText()
-            ComboBox2.ResetText()
-            ComboBox3.ResetText()
+            LimpiarFormulario.VaciarCombo(ComboBox1)
+            LimpiarFormulario.VaciarCombo(ComboBox2)
+            LimpiarFormulario.VaciarCombo(ComboBox3)
             TextBox2.Text = 100
             TextBox86.Text = 0
-            ComboBoxAsuntoDatosGenerales.ResetText()
+            LimpiarFormulario.VaciarCombo(ComboBoxAsuntoDatosGenerales)
 
         Else
             AddHandler ComboBox2.Validated, AddressOf ComboBox2_Validated
@@ -66,7 +66,7 @@ Partial Public Class Bultos
             If cnx.isOpen = False Then
                 cnx.abrirConexion()
             End If
-            ComboBox3.ResetText()
+            LimpiarFormulario.VaciarCombo(ComboBox3)
 
             'añadido 05/03/2024
             Dim clas As String = Nothing
@@ -112,10 +112,10 @@ WHERE
             ' the agencies load and attached again after.
             RemoveHandler ComboBox4.SelectedIndexChanged, AddressOf ComboBox4_SelectedIndexChanged
             cargaAgencias()
+            LimpiarFormulario.VaciarCombo(ComboBox4)
             AddHandler ComboBox4.SelectedIndexChanged, AddressOf ComboBox4_SelectedIndexChanged
 
 
-            ComboBox4.ResetText()
 
 
             If cnx.isOpen = False Then
@@ -148,8 +148,8 @@ WHERE
             If Label46.Text = "Agencia" Then
                 RemoveHandler ComboBox5.SelectedIndexChanged, AddressOf ComboBox5_SelectedIndexChanged
                 cargaservicios()
+                LimpiarFormulario.VaciarCombo(ComboBox5)
                 AddHandler ComboBox5.SelectedIndexChanged, AddressOf ComboBox5_SelectedIndexChanged
-                ComboBox5.ResetText()
 
                 ' In Agencia mode TextBox4 to TextBox6 also trigger ejecutar_sumas, besides the
                 ' dimension handler added above.
@@ -186,10 +186,10 @@ WHERE
                 cargaAgenciastr03()
                 cargaAgenciastr04()
                 AddHandler TextBox104.TextChanged, AddressOf calcularpreciokm
-                ComboBox6.ResetText()
-                ComboBox7.ResetText()
-                ComboBox8.ResetText()
-                ComboBox9.ResetText()
+                LimpiarFormulario.VaciarCombo(ComboBox6)
+                LimpiarFormulario.VaciarCombo(ComboBox7)
+                LimpiarFormulario.VaciarCombo(ComboBox8)
+                LimpiarFormulario.VaciarCombo(ComboBox9)
 
                 If id_estado < 5 Then
                     Button1.Enabled = True
@@ -216,10 +216,10 @@ WHERE
                 CheckBox2.Enabled = True
                 TextBox106.Enabled = True
                 AddHandler TextBox104.TextChanged, AddressOf calcularpreciokm
-                ComboBox6.ResetText()
-                ComboBox7.ResetText()
-                ComboBox8.ResetText()
-                ComboBox9.ResetText()
+                LimpiarFormulario.VaciarCombo(ComboBox6)
+                LimpiarFormulario.VaciarCombo(ComboBox7)
+                LimpiarFormulario.VaciarCombo(ComboBox8)
+                LimpiarFormulario.VaciarCombo(ComboBox9)
 
                 If id_estado < 5 Then
                     Button1.Enabled = True

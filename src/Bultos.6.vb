@@ -414,7 +414,7 @@ WHERE de.id_direccionDelegacion= @id"
             CType(NuevoComboBox, System.Windows.Forms.ListControl).DisplayMember = "asunto"
             CType(NuevoComboBox, System.Windows.Forms.ListControl).ValueMember = "id_asunto"
             NuevoGroupbox.Controls.Add(NuevoComboBox)
-            NuevoComboBox.ResetText()
+            LimpiarFormulario.VaciarCombo(NuevoComboBox)
 
             Dim nuevolabel As New Label()
             nuevolabel.Name = "labelFiltro" & NuevoGroupbox.Controls.Count

@@ -32,6 +32,8 @@ Public Class DestinatariosAdicionales
     Dim tabla As New DataTable
     Dim email As String
     Private Sub DestinatariosAdicionales_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' A second opening finds the handler of the first one still attached.
+        RemoveHandler ComboBox1.TextChanged, AddressOf consultaEmail
 
         Try
             cargar_empleados2()

@@ -78,11 +78,15 @@ Public Class EstablecerRuta
             MessageBox.Show("Error de Conexión a la Base de Datos: " & ex.Message)
         End Try
 
-        ComboBox1.ResetText()
-        ComboBox2.ResetText()
-        ComboBox4.ResetText()
-        ComboBox5.ResetText()
-        ComboBox6.ResetText()
+        ' Detached while the list is left with no row: its handler reads SelectedValue, which is
+        ' then Nothing.
+        RemoveHandler ComboBox1.SelectedIndexChanged, AddressOf ComboBox1_SelectedIndexChanged
+        LimpiarFormulario.VaciarCombo(ComboBox1)
+        AddHandler ComboBox1.SelectedIndexChanged, AddressOf ComboBox1_SelectedIndexChanged
+        LimpiarFormulario.VaciarCombo(ComboBox2)
+        LimpiarFormulario.VaciarCombo(ComboBox4)
+        LimpiarFormulario.VaciarCombo(ComboBox5)
+        LimpiarFormulario.VaciarCombo(ComboBox6)
 
         If rutart <> 0 Then
             TextBox7.Text = rutart
@@ -1458,7 +1462,7 @@ hle.id_empleado = '" & idempleado & "' And (hle.f_fin Is NULL OR hle.f_fin= 0)"
             ComboBox2.DisplayMember = "nombre_completo"
             ComboBox2.ValueMember = "id_contacto_externo"
             cnx.cerrarConexion()
-            ComboBox2.ResetText()
+            LimpiarFormulario.VaciarCombo(ComboBox2)
         Else
 
             ComboBox2.DataSource = Nothing
@@ -1473,7 +1477,7 @@ hle.id_empleado = '" & idempleado & "' And (hle.f_fin Is NULL OR hle.f_fin= 0)"
             ComboBox2.DisplayMember = "nombre_completo"
             ComboBox2.ValueMember = "cod_empleado"
             cnx.cerrarConexion()
-            ComboBox2.ResetText()
+            LimpiarFormulario.VaciarCombo(ComboBox2)
         End If
     End Sub
 

@@ -105,18 +105,18 @@ Partial Public Class FormPortes
 
         ' ComboBox6 is not reset here, so the requester chosen from _auth_id stays shown. These
         ' lines run even when the Try above failed.
-        ComboBox5.ResetText()
-        ComboBox1.ResetText()
-        ComboBox2.ResetText()
-        ComboBox3.ResetText()
-        ComboBox4.ResetText()
-        ComboBox8.ResetText()
-        ComboBox9.ResetText()
-        ComboBox10.ResetText()
-        ComboBox11.ResetText()
-        ComboBox12.ResetText()
-        ComboBox13.ResetText()
-        ComboBoxAsuntoDatosGenerales.ResetText()
+        LimpiarFormulario.VaciarCombo(ComboBox5)
+        LimpiarFormulario.VaciarCombo(ComboBox1)
+        LimpiarFormulario.VaciarCombo(ComboBox2)
+        LimpiarFormulario.VaciarCombo(ComboBox3)
+        LimpiarFormulario.VaciarCombo(ComboBox4)
+        LimpiarFormulario.VaciarCombo(ComboBox8)
+        LimpiarFormulario.VaciarCombo(ComboBox9)
+        LimpiarFormulario.VaciarCombo(ComboBox10)
+        LimpiarFormulario.VaciarCombo(ComboBox11)
+        LimpiarFormulario.VaciarCombo(ComboBox12)
+        LimpiarFormulario.VaciarCombo(ComboBox13)
+        LimpiarFormulario.VaciarCombo(ComboBoxAsuntoDatosGenerales)
         ' Closes cnx on every exit from Load, including after a database error.
         cnx.cerrarConexion()
     End Sub

@@ -16,7 +16,7 @@ Public Class LimpiarFormulario
                 If Not (ti.name = "ComboBox4") Then
                     Dim z As ComboBox
                     z = ti
-                    z.ResetText()
+                    VaciarCombo(z)
                 End If
             ElseIf TypeOf ti Is RadioButton Then
                 Dim r As RadioButton
@@ -35,10 +35,7 @@ Public Class LimpiarFormulario
                 If Not (l.name = "ComboBox4") Then
                     Dim cmb As ComboBox
                     cmb = l
-                    cmb.ResetText()
-                    ' Set twice: under Mono the first -1 moves a bound list back to its first row.
-                    cmb.SelectedIndex = -1
-                    cmb.SelectedIndex = -1
+                    VaciarCombo(cmb)
                 End If
             ElseIf TypeOf l Is RadioButton Then
                 Dim rad As RadioButton
@@ -65,7 +62,7 @@ Public Class LimpiarFormulario
             ElseIf TypeOf i Is ComboBox Then
                 Dim c1 As ComboBox
                 c1 = i
-                c1.ResetText()
+                VaciarCombo(c1)
             ElseIf TypeOf i Is RadioButton Then
                 Dim r1 As RadioButton
                 r1 = i
@@ -74,6 +71,17 @@ Public Class LimpiarFormulario
                 i.rows.clear()
             End If
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Leaves a combo box with no text and no selected row, so that choosing any row, the first
+    ''' one included, runs its SelectedIndexChanged handler. Under Mono ResetText keeps the row,
+    ''' and the first -1 moves a bound list back to its first row, so -1 is set twice.
+    ''' </summary>
+    Shared Sub VaciarCombo(cmb As ComboBox)
+        cmb.ResetText()
+        cmb.SelectedIndex = -1
+        cmb.SelectedIndex = -1
     End Sub
 
 End Class

@@ -386,7 +386,7 @@ ErrorHandler:
                 Next
             End If
 
-            ComboBox20.ResetText()
+            LimpiarFormulario.VaciarCombo(ComboBox20)
         End If
     End Sub
     ''' <summary>

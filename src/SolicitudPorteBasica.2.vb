@@ -74,17 +74,17 @@ Partial Public Class SolicitudPorteBasica
 
         ' Clear the text the binding put in each box, so the form opens with no address, contact,
         ' branch, province, carrier or service shown as chosen.
-        ComboBox5.ResetText()
-        ComboBox14.ResetText()
-        ComboBox2.ResetText()
-        ComboBox3.ResetText()
-        ComboBox13.ResetText()
-        ComboBox1.ResetText()
-        ComboBox12.ResetText()
-        ComboBox6.ResetText()
-        ComboBox11.ResetText()
-        ComboBox15.ResetText()
-        ComboBox19.ResetText()
+        LimpiarFormulario.VaciarCombo(ComboBox5)
+        LimpiarFormulario.VaciarCombo(ComboBox14)
+        LimpiarFormulario.VaciarCombo(ComboBox2)
+        LimpiarFormulario.VaciarCombo(ComboBox3)
+        LimpiarFormulario.VaciarCombo(ComboBox13)
+        LimpiarFormulario.VaciarCombo(ComboBox1)
+        LimpiarFormulario.VaciarCombo(ComboBox12)
+        LimpiarFormulario.VaciarCombo(ComboBox6)
+        LimpiarFormulario.VaciarCombo(ComboBox11)
+        LimpiarFormulario.VaciarCombo(ComboBox15)
+        LimpiarFormulario.VaciarCombo(ComboBox19)
 
         ' Handlers are reattached only after every list is loaded and its text cleared. From here
         ' on, any selection change fires them, including the programmatic ones just below.

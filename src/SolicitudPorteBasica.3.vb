@@ -718,7 +718,7 @@ WHERE
                     End If
 
                     If TypeOf ctl Is ComboBox Then
-                        ctl.ResetText()
+                        LimpiarFormulario.VaciarCombo(ctl)
                     End If
                 Next
 
@@ -737,11 +737,7 @@ WHERE
                             If TypeOf innerCtl Is ComboBox Then
                                 ' ComboBox4, ComboBox2 and ComboBox13 keep their selection.
                                 If Not (innerCtl.Name = "ComboBox4" Or innerCtl.Name = "ComboBox2" Or innerCtl.Name = "ComboBox13") Then
-                                    innerCtl.ResetText()
-                                    ' Set twice: under Mono the first -1 moves a bound list back
-                                    ' to its first row.
-                                    CType(innerCtl, ComboBox).SelectedIndex = -1
-                                    CType(innerCtl, ComboBox).SelectedIndex = -1
+                                    LimpiarFormulario.VaciarCombo(innerCtl)
                                 End If
                             End If
                         Next

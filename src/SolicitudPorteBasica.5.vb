@@ -334,7 +334,7 @@ Partial Public Class SolicitudPorteBasica
                 If TextBox46.Text = "0" Then
                     Cuerpo_email = " CODIGO PORTE: " & codigoporte & cambioscirculatorio & " (" & nuevo_estadoTexto & ") " & tipoAgencia & " SERVICIO SOLICITADO " & tipoServicio & ", " & Lugar_salida & " a " & Lugar_entrega
                 Else
-                    Cuerpo_email = "Rev. " & TextBox46.Text & ". CODIGO PORTE: " & ComboBox3.Text & cambioscirculatorio & " (" & nuevo_estadoTexto & ") " & tipoAgencia & " SERVICIO SOLICITADO " & tipoServicio & ", " & Lugar_salida & " a " & Lugar_entrega
+                    Cuerpo_email = "Rev. " & TextBox46.Text & ". CODIGO PORTE: " & codigoporte & cambioscirculatorio & " (" & nuevo_estadoTexto & ") " & tipoAgencia & " SERVICIO SOLICITADO " & tipoServicio & ", " & Lugar_salida & " a " & Lugar_entrega
                 End If
             Else
                 If TextBox46.Text = "0" Then

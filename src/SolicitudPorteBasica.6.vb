@@ -77,15 +77,15 @@ Partial Public Class SolicitudPorteBasica
             ComboBox13.DataSource = Nothing
             cargarcontactoexterno(ComboBox13, tabla_04)
             cnx.cerrarConexion()
-            ' ResetText leaves no contact shown after the reload, so nothing is picked until the
+            ' No contact is shown or selected after the reload, so nothing is picked until the
             ' user chooses one.
-            ComboBox13.ResetText()
+            LimpiarFormulario.VaciarCombo(ComboBox13)
         End If
         If CheckBox2.Checked = False Then
             ComboBox13.DataSource = Nothing
             cargarcontactoorigen(ComboBox13, tabla_04)
             cnx.cerrarConexion()
-            ComboBox13.ResetText()
+            LimpiarFormulario.VaciarCombo(ComboBox13)
         End If
         AddHandler ComboBox13.SelectedIndexChanged, AddressOf ComboBox13_SelectedIndexChanged
     End Sub
@@ -471,7 +471,7 @@ Partial Public Class SolicitudPorteBasica
         ComboBox5.DataSource = tabla_11
         ComboBox5.DisplayMember = "nombre_direccion"
         ComboBox5.ValueMember = "id_direccionDelegacion"
-        ComboBox5.ResetText()
+        LimpiarFormulario.VaciarCombo(ComboBox5)
 
         ' Clears the fields of the previously selected address so they do not appear to belong to
         ' the new list.
@@ -501,7 +501,7 @@ Partial Public Class SolicitudPorteBasica
             CheckBox2.Checked = False
         Else
             CheckBox2.Checked = True
-            ComboBox13.ResetText()
+            LimpiarFormulario.VaciarCombo(ComboBox13)
             TextBox3.Text = ""
             TextBox1.Text = ""
         End If
@@ -515,7 +515,7 @@ Partial Public Class SolicitudPorteBasica
         ComboBox14.DataSource = tabla_12
         ComboBox14.DisplayMember = "nombre_direccion"
         ComboBox14.ValueMember = "id_direccionDelegacion"
-        ComboBox14.ResetText()
+        LimpiarFormulario.VaciarCombo(ComboBox14)
 
         TextBox2.Text = ""
         TextBox7.Text = ""

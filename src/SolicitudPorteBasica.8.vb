@@ -132,10 +132,7 @@ WHERE
 
         ' Fields are cleared before being set conditionally, so values from a previously loaded
         ' shipment don't remain when the new one has NULL columns.
-        ComboBox15.ResetText()
-        ' Set twice: under Mono the first -1 moves a bound list back to its first row.
-        ComboBox15.SelectedIndex = -1
-        ComboBox15.SelectedIndex = -1
+        LimpiarFormulario.VaciarCombo(ComboBox15)
         TextBox37.ResetText()
         TextBox36.ResetText()
 
@@ -144,13 +141,13 @@ WHERE
             ComboBox15.SelectedValue = codigo_agencia
         End If
 
-        ComboBox19.ResetText()
+        LimpiarFormulario.VaciarCombo(ComboBox19)
 
         If Not entrega_servicio = "" Then
             ComboBox19.SelectedText = entrega_servicio
         End If
-        ComboBox7.ResetText()
-        ComboBox8.ResetText()
+        LimpiarFormulario.VaciarCombo(ComboBox7)
+        LimpiarFormulario.VaciarCombo(ComboBox8)
         If Not albaran = -1 Then ComboBox7.SelectedValue = albaran
 
         If Not inventario = -1 Then ComboBox8.SelectedValue = inventario
@@ -291,7 +288,7 @@ WHERE
         ' Albaranes and subasuntos are reloaded for the new subject, and ComboBox7's text is
         ' cleared so no value from the previous subject stays showing.
         cargarsubasuntos(ComboBox21, tabla_21)
-        ComboBox7.ResetText()
+        LimpiarFormulario.VaciarCombo(ComboBox7)
     End Sub
 
     Private Sub CheckBox5_CheckedChanged(sender As Object, e As EventArgs)

@@ -26,7 +26,7 @@ Public Class SubirArchivos
         ' clear the grid.
         RemoveHandler ComboBox1.SelectedIndexChanged, AddressOf ComboBox1_SelectedIndexChanged
         cargarcursos(ComboBox1, tabla_01)
-        ComboBox1.ResetText()
+        LimpiarFormulario.VaciarCombo(ComboBox1)
         AddHandler ComboBox1.SelectedIndexChanged, AddressOf ComboBox1_SelectedIndexChanged
         DataGridView1.Visible = True
 

@@ -268,8 +268,8 @@ Public Class BultosTests
         Using d As New Dialogos
             Medidas(b, "400", "300", "200", "10")
             b.Button1.PerformClick()
-            b.ComboBox4.Text = "MRW"
             b.ComboBox5.Text = "19:00"
+            b.ComboBox4.Text = "MRW"
             b.Button4.PerformClick()
             Assert.Equal({"Su mensaje de correo ha sido enviado."}, d.Textos)
         End Using
@@ -295,8 +295,8 @@ Public Class BultosTests
             b.ButtonSubir.PerformClick()
             Medidas(b, "400", "300", "200", "10")
             b.Button1.PerformClick()
-            b.ComboBox4.Text = "MRW"
             b.ComboBox5.Text = "19:00"
+            b.ComboBox4.Text = "MRW"
             b.Button4.PerformClick()
             Assert.Equal({"Los archivos seleccionados han sido subidos", "Su mensaje de correo ha sido enviado."}, d.Textos)
         End Using
@@ -316,11 +316,9 @@ Public Class BultosTests
         b.RadioButton5.Checked = True
         Using d As New Dialogos
             Medidas(b, "400", "300", "200", "10")
-            ' MRW and 08:30 are the combos' first rows, already selected under the blank text.
-            b.ComboBox5.SelectedIndex = b.ComboBox5.FindStringExact("19:00")
-            b.ComboBox4.SelectedIndex = b.ComboBox4.FindStringExact("SEUR")
-            b.ComboBox4.SelectedIndex = b.ComboBox4.FindStringExact("MRW")
+            ' 08:30 and MRW are the combos' first rows: the form opens with no row selected.
             b.ComboBox5.SelectedIndex = b.ComboBox5.FindStringExact("08:30")
+            b.ComboBox4.SelectedIndex = b.ComboBox4.FindStringExact("MRW")
             Assert.Equal("MRW 19:00", b.GroupBox11.Text)
             Assert.Equal({8.0, 94.12}, {Num(b.TextBox87), Num(b.TextBox88)})  ' 16,50 against 8,50
             b.Button3.PerformClick()

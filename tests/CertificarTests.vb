@@ -21,7 +21,7 @@ Public Class CertificarTests
     ' shipment A, line 2 has B's subject and date, line 3 B's subject on another date.
     Private Sub Preparar()
         Dim n As Long = Date.Now.Ticks Mod 1000000000L
-        agencia = Consulta("INSERT INTO agencias_de_transporte (agencia) VALUES (@p0); SELECT LAST_INSERT_ID()", "Agencia prueba " & n)
+        agencia = Consulta("INSERT INTO agencias_de_transporte (agencia, telefono) VALUES (@p0, '900000002'); SELECT LAST_INSERT_ID()", "Agencia prueba " & n)
         porteA = Consulta("SELECT COALESCE(MAX(id_propio), 0) + 1000 FROM prts_cabecera_portes")
         porteB = porteA + 1
         For Each p In {New Object() {porteA, 3, "2031-01-10"}, New Object() {porteB, 2, "2031-01-15"}}

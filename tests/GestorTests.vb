@@ -190,6 +190,9 @@ Public Class GestorTests
     Public Sub Nueva_agencia_de_transporte()
         Dim g = Gestor()
         Dim nombre = "Agencia " & azar.Next(100000, 999999)
+        ' The list's first agency shows its phone: the form opens with no row selected.
+        g.ComboBox13.SelectedIndex = 0
+        Assert.Equal(Consulta("SELECT telefono FROM agencias_de_transporte WHERE id_agencia = @p0", g.ComboBox13.SelectedValue), g.TextBox19.Text)
         g.ComboBox13.SelectedIndex = -1
         g.ComboBox13.Text = nombre
         g.TextBox19.Text = "900000000"

@@ -9,8 +9,7 @@ Public Class RutaTests
     End Sub
 
     Private Shared Sub Elegir(r As WindowsApp3.EstablecerRuta, direccion As Integer, contacto As Integer)
-        ' The user runs down the list to the address (the first one is already selected, unshown).
-        r.ComboBox1.SelectedValue = 5
+        ' The list's first address (1) can be chosen: the form opens with no row selected.
         r.ComboBox1.SelectedValue = direccion
         r.ComboBox2.SelectedValue = contacto
     End Sub

@@ -116,6 +116,8 @@ Public Class SolicitudGestionTests
     Public Sub Recogido_seguimiento_y_entregado()
         Dim s = Entrar("gestor@empresa.example", "Gestor1")
         Dim id = NuevoPorte(5, 2)
+        ' Its data stands as revision 1, whose mails carry "Rev. 1." before the number.
+        Consulta("UPDATE prts_cabecera_portes SET revision_porte = 1 WHERE id_propio = @p0; UPDATE prts_datos_porte SET revision_porte = 1 WHERE id_porte_cabecera = @p0; UPDATE prts_bultos SET revision_porte = 1 WHERE id_porte_cabecera = @p0", id)
         Cargar(s, id)
         Dim antes = CuantosCorreos()
         Using d As New Dialogos
@@ -130,7 +132,7 @@ Public Class SolicitudGestionTests
         Assert.Equal("5,6,7,8", Estados(id))
         Assert.Equal("TRK" & id, Consulta("SELECT numero_seguimiento FROM prts_datos_porte WHERE id_porte_cabecera = @p0", id))
         For Each estado In {"recogido", "seguimiento", "entregado"}
-            Assert.NotNull(Correo(antes, "CODIGO PORTE: " & id & " (" & estado & ")"))
+            Assert.NotNull(Correo(antes, "Rev. 1. CODIGO PORTE: " & id & " (" & estado & ")"))
         Next
     End Sub
     <Fact>
@@ -284,10 +286,9 @@ Public Class SolicitudGestionTests
                                                         End Sub, Sub() s.Button20.PerformClick())
         Assert.Equal(id & "/0", visto)
         Assert.Equal("laura.martin@empresa.example;pedro.lopez@empresa.example", s.TextBox41.Text)
-        ' Opened again, Laura typed in the first row and Pedro's row removed: the list saved is
-        ' the one shown.
+        ' Opened again, the first row keeps Laura's address and Pedro's row is removed: the list
+        ' saved is the one shown.
         AlAbrir(Of WindowsApp3.DestinatariosAdicionales)(Sub(f)
-                                                            f.ComboBox1.Text = "Laura Martín Vega"
                                                             f.GroupBox1.Controls.OfType(Of GroupBox)().Last().Controls.OfType(Of Button)().Single().PerformClick()
                                                             f.Button1.PerformClick()
                                                         End Sub, Sub() s.Button20.PerformClick())

@@ -211,6 +211,15 @@ Public Class SolicitudTests
         Assert.Contains("solicitado", s.DataGridView3.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
         Assert.Contains("abierto", s.DataGridView3.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
         Assert.True(s.ComboBox18.Items.Count > 0)
+        ' A new form loads it whole when its destination is the first row of its list.
+        Consulta("UPDATE prts_elementos_ruta SET id_direccionDelegacion = 3 WHERE odp = 'Destino' AND id_ruta = (SELECT id_ruta FROM prts_datos_porte WHERE id_porte_cabecera = @p0)", id)
+        CerrarTodo()
+        Dim f = Abrir()
+        Using d As New Dialogos
+            Cargar(f, id)
+            Assert.Empty(d.Textos)
+        End Using
+        Assert.Equal({"Almacén Sevilla", "Avenida de la Palmera"}, {f.ComboBox14.Text, f.TextBox7.Text})
     End Sub
 
     <Fact>
@@ -360,6 +369,12 @@ Public Class SolicitudTests
         Assert.Equal({-1, -1, -1}, {s.ComboBox3.SelectedIndex, s.ComboBox6.SelectedIndex, s.ComboBox12.SelectedIndex})
         Assert.Equal(1001, s.ComboBox2.SelectedValue)
         Assert.True(s.RadioButton1900.Checked)
+        ' Almacén Sevilla, the first row of each list of the Tipo, fills its fields when chosen.
+        s.ComboBox9.SelectedItem = "Solvirel"
+        s.ComboBox5.SelectedValue = 3
+        s.ComboBox10.SelectedItem = "Solvirel"
+        s.ComboBox14.SelectedValue = 3
+        Assert.Equal({"Avenida de la Palmera", "Avenida de la Palmera"}, {s.TextBox12.Text, s.TextBox7.Text})
         ' Opened again, the same shipment fills its boxes once more.
         Using d As New Dialogos
             Cargar(s, id)
