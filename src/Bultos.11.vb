@@ -164,7 +164,7 @@ Partial Public Class Bultos
                     TextBox88.Text = dif_mrw_porc
                 Else
                     ' The service is not offered by this carrier, so the selection is cleared.
-                    LimpiarFormulario.VaciarCombo(ComboBox5)
+                    ComboBox5.ResetText()
                     MsgBox("Opcion no disponible")
                 End If
             ElseIf ComboBox4.Text = "SEUR" Then
@@ -189,7 +189,7 @@ Partial Public Class Bultos
                     TextBox87.Text = dif_seur
                     TextBox88.Text = dif_seur_porc
                 Else
-                    LimpiarFormulario.VaciarCombo(ComboBox5)
+                    ComboBox5.ResetText()
                     MsgBox("Opcion no disponible")
                 End If
             End If

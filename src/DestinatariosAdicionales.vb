@@ -27,7 +27,8 @@ Public Class DestinatariosAdicionales
     Private incr_posicion As Integer = 40
 
     ''' <summary>
-    ''' Shared by every row's combo, so refilling it changes every row's list.
+    ''' Shared by the combos of every row added since the last load, so refilling it changes their
+    ''' lists.
     ''' </summary>
     Dim tabla As New DataTable
     Dim email As String
@@ -50,7 +51,7 @@ Public Class DestinatariosAdicionales
 
         ' The TextChanged handler is attached after this reset, so neither the initial binding nor
         ' the reset triggers an email lookup.
-        ComboBox1.ResetText()
+        LimpiarFormulario.VaciarCombo(ComboBox1)
 
         ' Runs on every keystroke. Only an exact full-name match finds an email, so partial text
         ' clears the box.
@@ -64,7 +65,8 @@ Public Class DestinatariosAdicionales
         Dim sentencia As String = "SELECT cod_empleado, nombre_completo FROM empleados"
         Dim doda As New MySqlDataAdapter(sentencia, cnx.conexion)
 
-        ' Fill appends rows and does not clear tabla first.
+        ' A new table for each load, so rows kept from an earlier opening keep their list and choice.
+        tabla = New DataTable
         doda.Fill(tabla)
 
 
@@ -245,7 +247,7 @@ WHERE
 
         ' Clears the auto-selected first employee before the handler attaches, so no lookup runs
         ' for it.
-        combo.Text = ""
+        LimpiarFormulario.VaciarCombo(combo)
 
         AddHandler combo.SelectedIndexChanged, AddressOf consultaEmail
         posicion += incr_posicion

@@ -321,6 +321,12 @@ Public Class BultosTests
             b.ComboBox4.SelectedIndex = b.ComboBox4.FindStringExact("MRW")
             Assert.Equal("MRW 19:00", b.GroupBox11.Text)
             Assert.Equal({8.0, 94.12}, {Num(b.TextBox87), Num(b.TextBox88)})  ' 16,50 against 8,50
+            ' MRW has no 13:30: refused once, and another service can be chosen next.
+            b.ComboBox5.SelectedIndex = b.ComboBox5.FindStringExact("13:30")
+            Assert.Equal({"Opcion no disponible"}, d.Textos)
+            d.Textos.Clear()
+            b.ComboBox5.SelectedIndex = b.ComboBox5.FindStringExact("08:30")
+            Assert.Equal(8.0, Num(b.TextBox87))
             b.Button3.PerformClick()
             Assert.Equal("50", b.TextBox2.Text)
             Dim linea = b.GroupBox1.Controls.OfType(Of GroupBox)().Last()

@@ -276,23 +276,33 @@ Public Class SolicitudGestionTests
         Dim id = NuevoPorte(4, 2)
         Cargar(s, id)
         Dim visto As String = Nothing
+        ' Sara is the list's first employee: picked first, in row 1 and in an added row.
+        Dim fila = Function(f As WindowsApp3.DestinatariosAdicionales) f.GroupBox1.Controls.OfType(Of GroupBox)().Last()
         AlAbrir(Of WindowsApp3.DestinatariosAdicionales)(Sub(f)
                                                             visto = f.id_propio_ & "/" & f.revision_
-                                                            f.ComboBox1.Text = "Laura Martín Vega"
+                                                            f.ComboBox1.SelectedIndex = 0
                                                             f.Button3.PerformClick()
-                                                            Dim combo = f.GroupBox1.Controls.OfType(Of GroupBox)().Last().Controls.OfType(Of ComboBox)().Single()
+                                                            Dim combo = fila(f).Controls.OfType(Of ComboBox)().Single()
                                                             combo.SelectedIndex = combo.FindStringExact("Pedro López Castro")
+                                                            f.Button3.PerformClick()
+                                                            fila(f).Controls.OfType(Of ComboBox)().Single().SelectedIndex = 0
                                                             f.Button1.PerformClick()
                                                         End Sub, Sub() s.Button20.PerformClick())
         Assert.Equal(id & "/0", visto)
-        Assert.Equal("laura.martin@empresa.example;pedro.lopez@empresa.example", s.TextBox41.Text)
-        ' Opened again, the first row keeps Laura's address and Pedro's row is removed: the list
-        ' saved is the one shown.
+        Assert.Equal("solicitante@empresa.example;pedro.lopez@empresa.example;solicitante@empresa.example", s.TextBox41.Text)
+        ' Opened again, the list holds each employee once, the rows keep their addresses and the
+        ' last row is removed: the list saved is the one shown.
+        Dim empleados As Integer = 0
+        Dim nombres As String() = Nothing
         AlAbrir(Of WindowsApp3.DestinatariosAdicionales)(Sub(f)
-                                                            f.GroupBox1.Controls.OfType(Of GroupBox)().Last().Controls.OfType(Of Button)().Single().PerformClick()
+                                                            empleados = f.ComboBox1.Items.Count
+                                                            nombres = f.GroupBox1.Controls.OfType(Of GroupBox)().Skip(1).Select(Function(g) g.Controls.OfType(Of ComboBox)().Single().Text).ToArray()
+                                                            fila(f).Controls.OfType(Of Button)().Single().PerformClick()
                                                             f.Button1.PerformClick()
                                                         End Sub, Sub() s.Button20.PerformClick())
-        Assert.Equal("laura.martin@empresa.example", s.TextBox41.Text)
+        Assert.Equal(Consulta("SELECT COUNT(*) FROM empleados"), CLng(empleados))
+        Assert.Equal({"Pedro López Castro", "Sara Solicitante Ruiz"}, nombres)
+        Assert.Equal("solicitante@empresa.example;pedro.lopez@empresa.example", s.TextBox41.Text)
     End Sub
 
     <Fact>
