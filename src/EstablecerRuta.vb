@@ -47,7 +47,7 @@ Public Class EstablecerRuta
 
     Private Sub EstablecerRuta_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-            ComboBox9.Items.Add("Interno")
+            ComboBox9.Items.Add("Solvirel")
             ComboBox9.Items.Add("Proveedor")
             ComboBox9.Items.Add("Cliente")
 
@@ -1213,7 +1213,7 @@ WHERE er.id_ruta= @p0 And er.odp LIKE 'Puntos Intermedios%'"
             cnx.abrirConexion()
         End If
 
-        If ComboBox9.Text = "Interno" Then
+        If ComboBox9.Text = "Solvirel" Then
             Dim idempleado As Long = ComboBox2.SelectedValue
             Dim consulta As String = "SELECT
 	lt.num_largo,

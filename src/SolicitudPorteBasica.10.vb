@@ -293,7 +293,7 @@ WHERE bl.fecha_elimina IS NULL AND bl.id_porte_cabecera = " & CInt(ID)
                                            "transporte= '" & If(selectedRadioButton Is Nothing, "", selectedRadioButton.Text) & "', " &
                                            "codigo_agencia = " & Me.ComboBox15.SelectedValue & ", " &
                                            "entrega_agencia= '" & MySqlHelper.EscapeString(Me.ComboBox15.Text) & "', " &
-                                           "entrega_servicio= '" & MySqlHelper.EscapeString(Me.ComboBox19.Text) & " ' " &
+                                           "entrega_servicio= '" & MySqlHelper.EscapeString(Me.ComboBox19.Text) & "' " &
                                            "WHERE id_porte_cabecera= " & CInt(Me.TextBox45.Text) & " AND " &
                                            "revision_porte= " & CInt(Me.TextBox46.Text)
 
@@ -315,7 +315,7 @@ WHERE bl.fecha_elimina IS NULL AND bl.id_porte_cabecera = " & CInt(ID)
                                        "transporte= '" & MySqlHelper.EscapeString(selectedRadioButton.Text) & "', " &
                                        "codigo_agencia = " & Me.ComboBox15.SelectedValue & ", " &
                                        "entrega_agencia= '" & MySqlHelper.EscapeString(Me.ComboBox15.Text) & "', " &
-                                       "entrega_servicio= '" & MySqlHelper.EscapeString(Me.ComboBox19.Text) & " ' " &
+                                       "entrega_servicio= '" & MySqlHelper.EscapeString(Me.ComboBox19.Text) & "' " &
                                        "WHERE id_porte_cabecera= " & CInt(Me.TextBox45.Text) & " AND " &
                                        "revision_porte= " & CInt(Me.TextBox46.Text)
 

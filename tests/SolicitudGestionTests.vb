@@ -103,7 +103,7 @@ Public Class SolicitudGestionTests
         End Using
         Assert.Equal("4,5", Estados(id))
         Assert.Equal(1002, CInt(Consulta("SELECT cod_empleado FROM prts_estados_porte WHERE id_propio = @p0 AND fecha_fin IS NULL AND id_tipo_estado = 5", id)))
-        Assert.Equal("Agencia/MRW/10:00/1", Consulta("SELECT CONCAT_WS('/', transporte, entrega_agencia, TRIM(entrega_servicio), codigo_agencia) FROM prts_datos_porte WHERE id_porte_cabecera = @p0", id))
+        Assert.Equal("Agencia/MRW/10:00/1", Consulta("SELECT CONCAT_WS('/', transporte, entrega_agencia, entrega_servicio, codigo_agencia) FROM prts_datos_porte WHERE id_porte_cabecera = @p0", id))
         Assert.Equal("comunicado agencia", s.TextBox44.Text)
         Assert.Equal("recogido", s.ComboBox18.Text)
         ' The status mail goes to the agency too.
