@@ -24,12 +24,7 @@ Public Class RutaTests
         Dim r = Abierto(Of WindowsApp3.EstablecerRuta)()
         Assert.False(r.Button2.Enabled)
 
-        ' The company's own addresses are of the type the requests form stores; an employee contact shows their phone and e-mail.
-        r.ComboBox9.Text = "Solvirel"
-        Assert.Equal(CStr(Consulta("SELECT GROUP_CONCAT(id_direccionDelegacion ORDER BY id_direccionDelegacion) FROM prts_direcciones_envio WHERE tipo = 'Solvirel'")), String.Join(",", CType(r.ComboBox1.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(f) f("id_direccionDelegacion"))))
         Elegir(r, 1, 1003)
-        GestorTests.Lanzar(r.ComboBox2, "OnLostFocus", EventArgs.Empty)
-        Assert.Equal("600100105 laura.martin@empresa.example", r.TextBox17.Text & " " & r.TextBox6.Text)
         r.Button7.PerformClick()
         Elegir(r, 2, 1004)
         r.Button6.PerformClick()
@@ -98,6 +93,12 @@ Public Class RutaTests
     <Fact>
     Public Sub Contacto_externo_mostrado_y_nuevo()
         Dim r = Editor()
+        ' The company's own addresses are of the type the requests form stores; an employee contact shows their phone and e-mail.
+        r.ComboBox9.Text = "Solvirel"
+        Assert.Equal(CStr(Consulta("SELECT GROUP_CONCAT(id_direccionDelegacion ORDER BY id_direccionDelegacion) FROM prts_direcciones_envio WHERE tipo = 'Solvirel'")), String.Join(",", CType(r.ComboBox1.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(f) f("id_direccionDelegacion"))))
+        Elegir(r, 3, 1003)
+        GestorTests.Lanzar(r.ComboBox2, "OnLostFocus", EventArgs.Empty)
+        Assert.Equal("600100105 laura.martin@empresa.example", r.TextBox17.Text & " " & r.TextBox6.Text)
         r.ComboBox9.Text = "Cliente"
         Elegir(r, 5, 1003)
         r.CheckBox1.Checked = True
