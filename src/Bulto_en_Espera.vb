@@ -56,7 +56,7 @@ Public Class Bulto_en_Espera
     WHERE origen = '" & origen & "' AND destino = '" & destino & "' AND fecha_envio IS NULL"
         lect = cnx.consulta(sql3)
         While lect.Read
-            Dim bultoespera_Column4 As String = lect("nombre_completo")
+            Dim bultoespera_Column4 As String = IIf(IsDBNull(lect("nombre_completo")), "", lect("nombre_completo"))
             Dim bultoespera_Column3 As Date = lect("fecha_entrega")
             Dim BultosEsperaIdunico As Integer = lect("id_bulto_espera")
             Dim bultoespera_Column5 As String = IIf(IsDBNull(lect("emailPorigen")), "", lect("emailPorigen"))
@@ -82,7 +82,7 @@ Public Class Bulto_en_Espera
 
         lect = cnx.consulta(dtRes)
         While lect.Read
-            Dim fechaenvio As String = IIf(IsDBNull(lect("fecha_entrega")), "", lect("fecha_entrega"))
+            Dim fechaenvio As Object = IIf(IsDBNull(lect("fecha_entrega")), Nothing, lect("fecha_entrega"))
             Dim fechaEnv As String = IIf(IsDBNull(lect("fecha_envio")), "", lect("fecha_envio"))
             DataGridView1.Rows.Add(lect("id_bulto_espera"), lect("asunto_"), lect("origen_"), lect("destino_"), fechaenvio, lect("bulto_independiente"), lect("id_porte_propio"), lect("revision"), lect("id_ruta"), lect("id_bulto"), fechaEnv, lect("clasificacion"))
             DataGridView1.Sort(DataGridView1.Columns(4), System.ComponentModel.ListSortDirection.Descending)
@@ -108,9 +108,9 @@ Public Class Bulto_en_Espera
                     table.Add(row.cells(4).value)
                     table2.Add(row.cells(3).value)
                     Dim FechaSalidaModf As Date = DateTimePicker4.Value
-                    ' The format string assumes ToShortDateString yields day/month/year, which
-                    ' depends on the culture of the machine running the form.
-                    Dim sql As String = "UPDATE prts_bulto_espera SET id_porte_propio= " & idportebl_es & ", revision= " & revisionbl_es & ", id_ruta= " & rutabl_es & ", fecha_envio= STR_TO_DATE('" + FechaSalidaModf.ToShortDateString + "', '%d/%m/%Y') WHERE id_bulto_espera = " & CInt(row.Cells(3).Value)
+                    ' The date is written as day/month/year with the invariant culture, so it
+                    ' matches the format string whatever the culture of the machine.
+                    Dim sql As String = "UPDATE prts_bulto_espera SET id_porte_propio= " & idportebl_es & ", revision= " & revisionbl_es & ", id_ruta= " & rutabl_es & ", fecha_envio= STR_TO_DATE('" + FechaSalidaModf.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) + "', '%d/%m/%Y') WHERE id_bulto_espera = " & CInt(row.Cells(3).Value)
                     ' Each checked row is written on its own and before the email is sent. A
                     ' failure partway leaves the earlier rows already updated.
                     cnx.manipuladorDatos(sql)
@@ -171,7 +171,9 @@ Public Class Bulto_en_Espera
         ' body comes from cp. The separator here and there must stay in step.
         Dim words() As String = CuerpoEnv5.Split(";")
         For Each word In words
-            mail.To.Add(word)
+            If word.Trim() <> "" Then
+                mail.To.Add(word)
+            End If
         Next
         mail.SubjectEncoding = Encoding.UTF8
         mail.Subject = AsuntoEnv5
@@ -187,6 +189,8 @@ Public Class Bulto_en_Espera
 
             smtp.Send(mail)
             mail.Attachments.Dispose()
+            mail.Dispose()
+            smtp.Dispose()
             mail = Nothing
             smtp = Nothing
             cp_av5 = Nothing
@@ -196,6 +200,9 @@ Public Class Bulto_en_Espera
             ' A send failure is only shown. The database changes stay, and Button1_Click still
             ' closes the form.
             MessageBox.Show("Error: " & ex.Message, "Error al enviar correo", MessageBoxButtons.OK)
+        Finally
+            If mail IsNot Nothing Then mail.Dispose()
+            If smtp IsNot Nothing Then smtp.Dispose()
         End Try
 
     End Function
