@@ -17,6 +17,7 @@ Partial Public Class Bultos
         Dim porcs As Integer
         Dim nuevobulto_query As String
         Dim query6 As String
+        Dim consultas As New System.Collections.Generic.List(Of String)
 
         Try
             If cnx.isOpen = False Then
@@ -37,7 +38,7 @@ Partial Public Class Bultos
 
                     If TypeOf txxt Is TextBox Then
                         ' CInt on empty or non-numeric text throws. The catch shows the message,
-                        ' and rows inserted for earlier lines stay in the table.
+                        ' and no rows are written, since they are inserted only after every line is read.
                         porcs = CInt(txxt.Text)
                     End If
 
@@ -47,8 +48,12 @@ Partial Public Class Bultos
                 ' new package id.
                 nuevobulto_query = "INSERT INTO prts_porcentajecostebulto (id_bulto, id_asunto, porcentaje)
         VALUES(" & nuevobulto & ", " & pcs & ", " & porcs & ")"
-                cnx.manipuladorDatos(nuevobulto_query)
+                consultas.Add(nuevobulto_query)
 
+            Next
+
+            For Each consulta As String In consultas
+                cnx.manipuladorDatos(consulta)
             Next
 
             ' On success the connection closes here; each catch closes it on error.
@@ -66,8 +71,8 @@ Partial Public Class Bultos
 
 
     ''' <summary>
-    ''' The TextBox5, 6 and 8 handlers repeat this check, so change all four together. There is no
-    ''' Try, so a database error leaves the event handler.
+    ''' The TextBox5, 6 and 8 handlers repeat this check, so change all four together. A database
+    ''' error is shown in a message box.
     ''' </summary>
     Private Sub TextBox4_TextChanged(sender As Object, e As EventArgs) Handles TextBox4.TextChanged
         Dim estado As String
@@ -94,20 +99,29 @@ FROM
 	prts_estados_porte 
 WHERE
 	id_propio = @id_propio AND fecha_fin IS NULL"
-        cmd = New MySqlCommand(estado, cnx.conexion)
-        ' The lookup always uses TextBox45, whichever box changed.
-        cmd.Parameters.AddWithValue("@id_propio", TextBox45.Text)
-        lect = cmd.ExecuteReader()
-        While (lect.Read())
-            tipo_estado = lect.Item("id_tipo_estado")
-        End While
-        lect.close()
+        Try
+            cmd = New MySqlCommand(estado, cnx.conexion)
+            ' The lookup always uses TextBox45, whichever box changed.
+            cmd.Parameters.AddWithValue("@id_propio", TextBox45.Text)
+            lect = cmd.ExecuteReader()
+            While (lect.Read())
+                tipo_estado = lect.Item("id_tipo_estado")
+            End While
+            lect.close()
 
-        If tipo_estado = 1 Then
-            activar_añadir()
-        End If
-
-        cnx.cerrarConexion()
+            If tipo_estado = 1 Then
+                activar_añadir()
+            End If
+        Catch ex As MySqlException
+            MsgBox("Error numero " & ex.Number & ": " & ex.Message)
+        Catch ex As Exception
+            MsgBox("Error: " & ex.Message)
+        Finally
+            If lect IsNot Nothing AndAlso Not lect.IsClosed Then
+                lect.close()
+            End If
+            cnx.cerrarConexion()
+        End Try
 
     End Sub
 
@@ -133,19 +147,28 @@ FROM
 	prts_estados_porte 
 WHERE
 	id_propio = @id_propio AND fecha_fin IS NULL"
-        cmd = New MySqlCommand(estado, cnx.conexion)
-        cmd.Parameters.AddWithValue("@id_propio", TextBox45.Text)
-        lect = cmd.ExecuteReader()
-        While (lect.Read())
-            tipo_estado = lect.Item("id_tipo_estado")
-        End While
-        lect.close()
+        Try
+            cmd = New MySqlCommand(estado, cnx.conexion)
+            cmd.Parameters.AddWithValue("@id_propio", TextBox45.Text)
+            lect = cmd.ExecuteReader()
+            While (lect.Read())
+                tipo_estado = lect.Item("id_tipo_estado")
+            End While
+            lect.close()
 
-        If tipo_estado = 1 Then
-            activar_añadir()
-        End If
-
-        cnx.cerrarConexion()
+            If tipo_estado = 1 Then
+                activar_añadir()
+            End If
+        Catch ex As MySqlException
+            MsgBox("Error numero " & ex.Number & ": " & ex.Message)
+        Catch ex As Exception
+            MsgBox("Error: " & ex.Message)
+        Finally
+            If lect IsNot Nothing AndAlso Not lect.IsClosed Then
+                lect.close()
+            End If
+            cnx.cerrarConexion()
+        End Try
 
     End Sub
 
@@ -171,19 +194,28 @@ FROM
 	prts_estados_porte 
 WHERE
 	id_propio = @id_propio AND fecha_fin IS NULL"
-        cmd = New MySqlCommand(estado, cnx.conexion)
-        cmd.Parameters.AddWithValue("@id_propio", TextBox45.Text)
-        lect = cmd.ExecuteReader()
-        While (lect.Read())
-            tipo_estado = lect.Item("id_tipo_estado")
-        End While
-        lect.close()
+        Try
+            cmd = New MySqlCommand(estado, cnx.conexion)
+            cmd.Parameters.AddWithValue("@id_propio", TextBox45.Text)
+            lect = cmd.ExecuteReader()
+            While (lect.Read())
+                tipo_estado = lect.Item("id_tipo_estado")
+            End While
+            lect.close()
 
-        If tipo_estado = 1 Then
-            activar_añadir()
-        End If
-
-        cnx.cerrarConexion()
+            If tipo_estado = 1 Then
+                activar_añadir()
+            End If
+        Catch ex As MySqlException
+            MsgBox("Error numero " & ex.Number & ": " & ex.Message)
+        Catch ex As Exception
+            MsgBox("Error: " & ex.Message)
+        Finally
+            If lect IsNot Nothing AndAlso Not lect.IsClosed Then
+                lect.close()
+            End If
+            cnx.cerrarConexion()
+        End Try
 
     End Sub
 
@@ -209,19 +241,28 @@ FROM
 	prts_estados_porte 
 WHERE
 	id_propio = @id_propio AND fecha_fin IS NULL"
-        cmd = New MySqlCommand(estado, cnx.conexion)
-        cmd.Parameters.AddWithValue("@id_propio", TextBox45.Text)
-        lect = cmd.ExecuteReader()
-        While (lect.Read())
-            tipo_estado = lect.Item("id_tipo_estado")
-        End While
-        lect.close()
+        Try
+            cmd = New MySqlCommand(estado, cnx.conexion)
+            cmd.Parameters.AddWithValue("@id_propio", TextBox45.Text)
+            lect = cmd.ExecuteReader()
+            While (lect.Read())
+                tipo_estado = lect.Item("id_tipo_estado")
+            End While
+            lect.close()
 
-        If tipo_estado = 1 Then
-            activar_añadir()
-        End If
-
-        cnx.cerrarConexion()
+            If tipo_estado = 1 Then
+                activar_añadir()
+            End If
+        Catch ex As MySqlException
+            MsgBox("Error numero " & ex.Number & ": " & ex.Message)
+        Catch ex As Exception
+            MsgBox("Error: " & ex.Message)
+        Finally
+            If lect IsNot Nothing AndAlso Not lect.IsClosed Then
+                lect.close()
+            End If
+            cnx.cerrarConexion()
+        End Try
 
     End Sub
 
