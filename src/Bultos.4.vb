@@ -15,47 +15,47 @@ Partial Public Class Bultos
             ' Prices of 1000000 or more can never be selected.
             Dim min As Decimal = 1000000
             If TextBox37.Text <> 0 And CDbl(TextBox37.Text) < min Then
-                min = Val(TextBox37.Text)
+                min = CDec(TextBox37.Text)
                 ComboBox5.Text = "19:00"
                 ComboBox4.Text = "MRW"
             End If
             If TextBox38.Text <> 0 And CDbl(TextBox38.Text) < min Then
-                min = Val(TextBox38.Text)
+                min = CDec(TextBox38.Text)
                 ComboBox5.Text = "14:00"
                 ComboBox4.Text = "MRW"
             End If
             If TextBox39.Text <> 0 And CDbl(TextBox39.Text) < min Then
-                min = Val(TextBox39.Text)
+                min = CDec(TextBox39.Text)
                 ComboBox5.Text = "12:00"
                 ComboBox4.Text = "MRW"
             End If
             If TextBox40.Text <> 0 And CDbl(TextBox40.Text) < min Then
-                min = Val(TextBox40.Text)
+                min = CDec(TextBox40.Text)
                 ComboBox5.Text = "10:00"
                 ComboBox4.Text = "MRW"
             End If
             If TextBox41.Text <> 0 And CDbl(TextBox41.Text) < min Then
-                min = Val(TextBox41.Text)
+                min = CDec(TextBox41.Text)
                 ComboBox5.Text = "10:00"
                 ComboBox4.Text = "MRW"
             End If
             If TextBox42.Text <> 0 And CDbl(TextBox42.Text) < min Then
-                min = Val(TextBox42.Text)
+                min = CDec(TextBox42.Text)
                 ComboBox5.Text = "19:00"
                 ComboBox4.Text = "SEUR"
             End If
             If TextBox44.Text <> 0 And CDbl(TextBox44.Text) < min Then
-                min = Val(TextBox44.Text)
+                min = CDec(TextBox44.Text)
                 ComboBox5.Text = "13:30"
                 ComboBox4.Text = "SEUR"
             End If
             If TextBox47.Text <> 0 And CDbl(TextBox47.Text) < min Then
-                min = Val(TextBox47.Text)
+                min = CDec(TextBox47.Text)
                 ComboBox5.Text = "10:00"
                 ComboBox4.Text = "SEUR"
             End If
             If TextBox48.Text <> 0 And CDbl(TextBox48.Text) < min Then
-                min = Val(TextBox48.Text)
+                min = CDec(TextBox48.Text)
                 ComboBox5.Text = "08:30"
                 ComboBox4.Text = "SEUR"
             End If
@@ -404,7 +404,7 @@ WHERE ze.provincia= '" & EscaparTexto(provdest) & "' AND ze.origen= '" & Escapar
                 If ctrl.Location.X = sender.Location.X And ctrl.Location.Y < sender.Location.Y Then
                     ' Dots are turned into commas before parsing, so the sum relies on a comma
                     ' decimal separator.
-                    sender.Text = FormatNumber(Double.Parse(IIf(ctrl.Text = "", 0, ctrl.Text.Replace(".", ",")) + Double.Parse(IIf(sender.Text = "", 0, sender.Text.Replace(".", ",")))), 2)
+                    sender.Text = FormatNumber(Double.Parse(IIf(ctrl.Text = "", 0, ctrl.Text.Replace(".", ",")) + Double.Parse(IIf(sender.Text = "", 0, sender.Text.Replace(".", ",")))), 2, GroupDigits:=TriState.False)
                 End If
             Next
             ' Fuel surcharge is 5% of the column sum. Example: 20.00 + 4.00 = 24.00 gives 1.20.
