@@ -25,6 +25,10 @@ Partial Public Class Bultos
                     fechaentrega = lect.Item("Fecha_llegada")
                 End While
                 lect.Close()
+                If fechaentrega = Date.MinValue Then
+                    cnx.cerrarConexion()
+                    Exit Sub
+                End If
 
             End If
 
