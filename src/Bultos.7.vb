@@ -172,11 +172,13 @@ WHERE r.id_ruta= " & Val(TextBox86.Text) & " AND cp.revision_porte = @revision"
             Dim porcentaje As Integer = 0
             For Each cont As Control In GroupBox1.Controls
                 Dim porcent As Integer = 0
+                Dim cajaPorcent As Control = Nothing
                 If TypeOf cont Is GroupBox Then
                     For Each cont2 As Control In cont.Controls
                         If TypeOf cont2 Is TextBox Then
                             If cont2.Name <> "TextBox2" Then
                                 porcent = Val(cont2.Text)
+                                cajaPorcent = cont2
                                 If porcent > 99 Then
                                     porcent = 0
                                     ' sender is taken to be the edited TextBox; the corrected
@@ -188,7 +190,7 @@ WHERE r.id_ruta= " & Val(TextBox86.Text) & " AND cp.revision_porte = @revision"
                     Next cont2
                     If porcentaje + porcent > 99 Then
                         porcent = Val(99 - porcentaje)
-                        sender.text = porcent
+                        cajaPorcent.Text = porcent
                     End If
                     porcentaje = porcentaje + porcent
                 End If
