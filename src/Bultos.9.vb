@@ -137,9 +137,10 @@ Partial Public Class Bultos
 
                 Dim query_importe As String
                 query_importe = "SELECT importe FROM prts_coste_bulto_ag WHERE id_propio= @p0 AND revision= @p1 AND id_agencia= @p2 AND servicio= @p3 AND concepto= @p4 AND id_bulto= @p5"
+                tcoste.Text = "0.00"
                 lect = comando(query_importe, TextBox45.Text, TextBox46.Text, text_sender, servicio, acoste, idbulto).ExecuteReader()
                 While lect.Read
-                    ' If no row matches, the box keeps whatever it showed before. With several
+                    ' If no row matches, the box shows 0.00. With several
                     ' rows, the last one wins.
                     tcoste.Text = lect("importe")
                 End While
@@ -524,7 +525,7 @@ WHERE bl.id_porte_cabecera = @p0"
                 If sender.Name = "GroupBox1" Then
                     If reinicio.Name = "groupbox9" Then
                         'no lo borra
-                    Else : Me.GroupBox1.Controls.Remove(reinicio.Parent)
+                    Else : Me.GroupBox1.Controls.Remove(reinicio)
                     End If
                 End If
             End If
