@@ -61,11 +61,14 @@ Public Class Conexion
         Dim stmt As MySqlCommand = montadorSentencia("select auto_increment from information_schema.tables where TABLE_SCHEMA='intranet' and TABLE_NAME=@tabla")
         stmt.Parameters.AddWithValue("@tabla", tabla)
         rdr = stmt.ExecuteReader()
-        While rdr.Read()
-            id = Long.Parse(rdr.Item("auto_increment")) - 1
-            Exit While
-        End While
-        rdr.Close()
+        Try
+            While rdr.Read()
+                id = Long.Parse(rdr.Item("auto_increment")) - 1
+                Exit While
+            End While
+        Finally
+            rdr.Close()
+        End Try
         Return id
     End Function
 
