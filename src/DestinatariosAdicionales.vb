@@ -317,6 +317,7 @@ WHERE
         cmd.Parameters.AddWithValue("@id", id_propio_)
         cmd.Parameters.AddWithValue("@revision", Me.revision_)
         cmd.ExecuteNonQuery()
+        cnx.cerrarConexion()
         Me.Close()
 
 
