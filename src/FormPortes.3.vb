@@ -29,11 +29,14 @@ Partial Public Class FormPortes
             RadioButton8.Enabled = True
             RadioButton7.Enabled = True
 
+            Dim id_introducido As Integer
+            If Not Integer.TryParse(TextBox45.Text, id_introducido) Then
+                Exit Sub
+            End If
             porte_seleccionado = TextBox45.Text
             If cnx.isOpen() = False Then
                 cnx.abrirConexion()
             End If
-            ' The text must parse as an integer, or this implicit conversion throws.
             nuevo_porte = TextBox45.Text
             If TextBox45.Text <> "" Or Integer.Parse((IIf(TextBox45.Text = "", 0, TextBox45.Text))) >= nuevo_porte Then
                 'Revisión del porte seleccionado
