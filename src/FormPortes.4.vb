@@ -1,6 +1,8 @@
 Partial Public Class FormPortes
     Inherits System.Windows.Forms.Form
 
+    Private cabecera_escrita As Boolean
+
 
     ''' <summary>
     ''' Builds and sends the status notification for the shipment whose id is in TextBox45. When x
@@ -121,7 +123,7 @@ hle.id_empleado = '" & escapar_sql(ComboBox6.SelectedValue) & "' And hle.f_fin I
 
             While lect.Read = True
 
-                emailsolicitante = lect.Item("email")
+                emailsolicitante = IIf(IsDBNull(lect.Item("email")), Nothing, lect.Item("email"))
 
             End While
             lect.Close()
@@ -157,7 +159,7 @@ hle.id_empleado = '" & escapar_sql(ComboBox6.SelectedValue) & "' AND hle.f_inici
 
             While lect.Read = True
 
-                tlfsolicitante = lect.Item("email")
+                tlfsolicitante = IIf(IsDBNull(lect.Item("email")), Nothing, lect.Item("email"))
 
             End While
             lect.Close()
@@ -235,12 +237,11 @@ GROUP BY
                 End If
 
 
-                ' These two delegations have fixed mailboxes written with angle brackets. The
-                ' destination loop adds the same mailboxes without brackets, and both spellings
-                ' can end up in the list.
+                ' These two delegations have fixed mailboxes, written the same way as in the
+                ' destination loop, so the Contains check keeps a single entry for each.
                 If z("delegacion") = "Coruña" Then
 
-                    Dim propio_coruna As String = "<almacen.coruna@empresa.example>"
+                    Dim propio_coruna As String = "almacen.coruna@empresa.example"
 
                     If (destinatarios.Contains(propio_coruna) = False) Then
 
@@ -250,7 +251,7 @@ GROUP BY
 
                 ElseIf z("delegacion") = "Sines" Then
 
-                    Dim propio_coruna As String = "<armazem.sines@empresa-pt.example>"
+                    Dim propio_coruna As String = "armazem.sines@empresa-pt.example"
 
                     If (destinatarios.Contains(propio_coruna) = False) Then
 
@@ -476,6 +477,9 @@ WHERE up.id_propio = @id_propio"
 
                 'Revision
                 añadir_cabecera()
+                If cabecera_escrita = False Then
+                    Exit Sub
+                End If
                 añadir_caracteristicas()
 
                 cadena_mail = String.Join("; ", destinatarios.ToArray)
@@ -629,6 +633,7 @@ WHERE up.id_propio = @id_propio"
         Dim porte As Integer
 
         Try
+            cabecera_escrita = False
             If cnx.isOpen = False Then
 
                 cnx.abrirConexion()
@@ -669,6 +674,7 @@ prts_cp.id_propio= " & id & " and prts_cp.revision_porte = " & revision
             End If
 
             cnx.cerrarConexion()
+            cabecera_escrita = True
 
         Catch ex As Exception
             MsgBox("Error numero: " & Err.Number, MsgBoxStyle.Critical, Err.Description)
