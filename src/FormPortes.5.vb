@@ -110,6 +110,8 @@ Partial Public Class FormPortes
 
         Catch ex As Exception
             MsgBox("Error numero: " & Err.Number & " " & Err.Description)
+            If lect IsNot Nothing Then lect.Close()
+            cnx.cerrarConexion()
 
         End Try
 
@@ -264,14 +266,6 @@ FROM
             Dim cantidad As Integer
             Dim xorigen As String
             Dim xdestino As String
-            For Each columna As Object In tabla3.Rows()
-                yodp = Val(CStr(columna(columna_odp)))
-                cantidad = Val(CStr(columna(columna_bulto)))
-                xorigen = columna(columna_origen)
-                xdestino = columna(columna_destino)
-                ' The value order must match the grid's column order.
-                DataGridView1.Rows.Add(0, cantidad, xorigen, xdestino, xImporte, xNumbultos, yodp)
-            Next
 
             ' DEBAJO CODIGO PARA INTRODUCIR LOS COSTES
             ' PRVIAMENTE CALCULADOS DE LAS PARADAS
@@ -302,6 +296,15 @@ FROM
                 xx = "19:00"
                 agencia = "MRW"
             End If
+
+            For Each columna As Object In tabla3.Rows()
+                yodp = Val(CStr(columna(columna_odp)))
+                cantidad = Val(CStr(columna(columna_bulto)))
+                xorigen = If(IsDBNull(columna(columna_origen)), "", CStr(columna(columna_origen)))
+                xdestino = If(IsDBNull(columna(columna_destino)), "", CStr(columna(columna_destino)))
+                ' The value order must match the grid's column order.
+                DataGridView1.Rows.Add(0, cantidad, xorigen, xdestino, xImporte, xNumbultos, yodp)
+            Next
 
             ' -------FIN CODIGO ASIGNACION COSTES MRW Y SEUR DE LAS PARADAS -------
 
