@@ -60,7 +60,7 @@ Partial Public Class FormPortes
 
         ' Matched by exact text, including accents and the bracketed suffix. Any other value
         ' leaves all four boxes unchecked.
-        Dim clasificacion As String = Tbl4.Rows(0)("clasificacion_envio")
+        Dim clasificacion As String = IIf(IsDBNull(Tbl4.Rows(0)("clasificacion_envio")), "", Tbl4.Rows(0)("clasificacion_envio"))
         If clasificacion = "Herramientas (Interno)" Then
             option_herramientas = "<input type='checkbox' checked />"
         ElseIf clasificacion = "Materiales" Then
@@ -165,7 +165,7 @@ Partial Public Class FormPortes
         Dim yes As String = ""
         Dim yes1 As String = ""
 
-        Dim apilable As String = Tbl2.Rows(0)("apilable")
+        Dim apilable As String = IIf(IsDBNull(Tbl2.Rows(0)("apilable")), "", Tbl2.Rows(0)("apilable"))
 
 
         ' The box is always rendered checked; the encoded column text after it carries the actual
@@ -173,13 +173,13 @@ Partial Public Class FormPortes
         Dim check As String = "<input type='checkbox' checked "
         yes = check & " />" & WebUtility.HtmlEncode(apilable)
 
-        Dim fragil As String = Tbl2.Rows(0)("fragil")
+        Dim fragil As String = IIf(IsDBNull(Tbl2.Rows(0)("fragil")), "", Tbl2.Rows(0)("fragil"))
         Dim check1 As String = "<input type='checkbox' checked "
         yes1 = check1 & " />" & WebUtility.HtmlEncode(fragil)
 
-        Dim bultos As String = Tbl2.Rows(0)("orden_bulto")
-        Dim tipo_bulto As String = Tbl2.Rows(0)("tipo_bulto")
-        Dim peso As String = Tbl2.Rows(0)("Peso(Kg)")
+        Dim bultos As String = IIf(IsDBNull(Tbl2.Rows(0)("orden_bulto")), "", Tbl2.Rows(0)("orden_bulto"))
+        Dim tipo_bulto As String = IIf(IsDBNull(Tbl2.Rows(0)("tipo_bulto")), "", Tbl2.Rows(0)("tipo_bulto"))
+        Dim peso As String = IIf(IsDBNull(Tbl2.Rows(0)("Peso(Kg)")), "", Tbl2.Rows(0)("Peso(Kg)"))
         ' The order is length x height x width. For example, 1200, 800 and 1000 give
         ' "1200x800x1000".
         Dim dimensiones As String = Tbl2.Rows(0)("Largo(mm)") & "x" & Tbl2.Rows(0)("Alto(mm)") & "x" & Tbl2.Rows(0)("Ancho(mm)")
