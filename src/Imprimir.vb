@@ -70,8 +70,11 @@ Public Class Imprimir
         checkbox.Width = 15
         checkbox.Location = New Point(6, 16)
         checkbox.Visible = True
-        ' Uses id_bulto as it stands; only hovering a group or printing sets it.
-        AddHandler checkbox.Click, Sub() extraerDireccionbulto() 'muestra datos en el formulario de las direcciones
+        ' Loads this group's id_bulto before filling the address panels.
+        AddHandler checkbox.Click, Sub()
+                                       valor_idbulto(groupBox)
+                                       extraerDireccionbulto() 'muestra datos en el formulario de las direcciones
+                                   End Sub
         AddHandler checkbox.Click, AddressOf CheckBoxtodos
         groupBox.Controls.Add(checkbox)
 
@@ -156,13 +159,13 @@ WHERE bl.id_ruta = " & CInt(TextBox1.Text)
 
         While lect.Read
             'Origenes
-            c_origen = lect("origen")
+            c_origen = lect("origen").ToString()
 
             'Destinos
-            c_destino = lect("destino")
+            c_destino = lect("destino").ToString()
 
             'PersonaContacto destinos
-            c_PcontactoDestino = lect("PersonaDestino")
+            c_PcontactoDestino = lect("PersonaDestino").ToString()
 
             'Cod Bulto
             c_codBulto = lect("id_bulto")
@@ -695,7 +698,9 @@ WHERE bl.id_porte_cabecera = " & CInt(TextBox45.Text)
 
     Private Sub CheckBoxtodos(sender As Object, e As EventArgs)
         If sender.Checked = False Then
+            RemoveHandler CheckBox2.CheckedChanged, AddressOf CheckBox2_CheckedChanged
             CheckBox2.Checked = False
+            AddHandler CheckBox2.CheckedChanged, AddressOf CheckBox2_CheckedChanged
         End If
     End Sub
 
