@@ -154,6 +154,8 @@ Public Class Panelinicio
 
         lect = cnx.consulta(consulta)
 
+        permisos = New ArrayList
+
         While lect.Read()
             permisos.Add(lect.Item("slug"))
         End While
