@@ -127,6 +127,7 @@ GROUP BY c.id_porte_cabecera"
             cnx.abrirConexion()
         End If
         Dim SQLQuery As String
+        Try
         ' Only Yes continues; No and Cancel leave everything unchanged.
         If (MsgBox("va a modificar el el origen y destino del porte seleccionado", MsgBoxStyle.YesNoCancel) = MsgBoxResult.Yes) Then
             SQLQuery = "UPDATE prts_ruta SET empleado_modificar = @empleado_modificar, fecha_modificar = Now(), Origen= @origen, Destino= @destino, Fecha_Salida = @fecha_salida, Fecha_entrada = @fecha_llegada WHERE id_ruta= @porte"
@@ -152,6 +153,11 @@ GROUP BY c.id_porte_cabecera"
             MsgBox("ha modificado el porte")
             mandar_email_solicitado(1)
         End If
+        Finally
+            If cnx.isOpen() Then
+                cnx.cerrarConexion()
+            End If
+        End Try
     End Sub
     Private Sub Button25_Click(sender As Object, e As EventArgs) Handles Button25.Click
         ' Values are set on the default instance before Show, so the form has them when it loads.
@@ -243,8 +249,8 @@ GROUP BY c.id_porte_cabecera"
             cnx.abrirConexion()
         End If
         ' The subquery must return at most one group. An employee with no active group matches
-        ' nothing, leaving only themself. Deleted members of the group are still returned.
-        Dim SQL As String = "SELECT cod_empleado FROM prts_grupos_solicitantes WHERE grupo = (SELECT grupo FROM prts_grupos_solicitantes WHERE f_eliminar IS NULL AND cod_empleado = " & id_empleado & ");"
+        ' nothing, leaving only themself. Deleted members of the group are not returned.
+        Dim SQL As String = "SELECT cod_empleado FROM prts_grupos_solicitantes WHERE f_eliminar IS NULL AND grupo = (SELECT grupo FROM prts_grupos_solicitantes WHERE f_eliminar IS NULL AND cod_empleado = " & id_empleado & ");"
         Dim dataTable As New DataTable
         Dim DatAdapter As New MySqlDataAdapter(SQL, cnx.conexion)
         dataTable.Clear()
