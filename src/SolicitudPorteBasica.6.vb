@@ -17,7 +17,7 @@ Partial Public Class SolicitudPorteBasica
         Dim id_direccion_contacto As Integer = ComboBox14.SelectedValue
         Dim nombre_completo_contacto As String = ComboBox13.Text
         ' -1 means no existing contact is selected. The typed name is then inserted as a new
-        ' contact; otherwise the selected contact is updated.
+        ' contact; otherwise the selected external contact is updated.
         Dim id_contacto_existe As Integer = IIf(IsNothing(ComboBox13.SelectedValue), -1, ComboBox13.SelectedValue)
         Dim telefono As String = TextBox3.Text
         Dim email As String = TextBox1.Text
@@ -39,7 +39,7 @@ Partial Public Class SolicitudPorteBasica
             cargarcontactoexterno(ComboBox13, tabla_04)
             ComboBox13.SelectedValue = id_contacto_externo_creado
 
-        Else
+        ElseIf CheckBox2.Checked Then
             consulta = "UPDATE prts_contactos_externos SET nombre_completo = @nombre_completo, telefono= @telefono, email= @email, id_direccionDelegacion= @id_direccionDelegacion WHERE id_contacto_externo= @id_contacto_externo"
             Dim comando As New MySqlCommand(consulta, cnx.conexion)
             comando.Parameters.AddWithValue("@nombre_completo", nombre_completo_contacto)
@@ -197,10 +197,10 @@ Partial Public Class SolicitudPorteBasica
             MsgBox("Faltan datos por rellenar.")
             cnx.cerrarConexion()
         Else
-            TextBox8.Text = "Carta con " & TextBox8.Text
-            TextBox18.Text = "Carta con " & TextBox18.Text
             ' Style 4 asks Yes/No, and 6 is the Yes result.
             If MsgBox("Ha comprobado todos los datos", 4) = 6 Then
+                If Not TextBox8.Text.StartsWith("Carta con ") Then TextBox8.Text = "Carta con " & TextBox8.Text
+                If Not TextBox18.Text.StartsWith("Carta con ") Then TextBox18.Text = "Carta con " & TextBox18.Text
                 RadioButton12.Checked = True
                 tipo_de_bulto = "Sobre"
                 TextBox21.Text = "235"
@@ -392,9 +392,10 @@ Partial Public Class SolicitudPorteBasica
         lect.Close()
         cnx.cerrarConexion()
 
-        ' Only a current state of 6 advances to 7. Any other state, or no open state row
+        ' Only a current state of 6 with a tracking number advances to 7; an empty box does
+        ' nothing. Any other state, or no open state row
         ' (estado_id stays 0, as happens when TextBox45 is empty), only shows the message.
-        If estado_id = 6 Then
+        If estado_id = 6 And TextBox20.Text <> "" Then
 
             If Not cnx.isOpen Then
                 cnx.abrirConexion()
@@ -430,7 +431,7 @@ Partial Public Class SolicitudPorteBasica
             nuevo_estadoTexto = "seguimiento"
             Me.mandar_email_solicitado(0)
 
-        Else
+        ElseIf estado_id <> 6 Then
             MsgBox("El porte indicado no consta como recogido por la agencia")
         End If
     End Sub
@@ -525,6 +526,7 @@ Partial Public Class SolicitudPorteBasica
         ComboBox12.Text = ""
 
         cnx.cerrarConexion()
+        RemoveHandler ComboBox13.SelectedIndexChanged, AddressOf ComboBox13_SelectedIndexChanged
         AddHandler ComboBox13.SelectedIndexChanged, AddressOf ComboBox13_SelectedIndexChanged
     End Sub
 
