@@ -124,7 +124,7 @@ WHERE
                 data.Fill(tabla_04)
                 ComboBox13.DataSource = tabla_04
                 ComboBox13.DisplayMember = "nombre_completo"
-                ComboBox13.ValueMember = "cod_empleado"
+                ComboBox13.ValueMember = "id_contacto_externo"
                 cnx.cerrarConexion()
             ElseIf CheckBox2.Checked = False Then
                 sql = "SELECT cod_empleado, nombre_completo from empleados WHERE" & filtrosql & "ORDER BY nombre_completo"
@@ -253,6 +253,7 @@ WHERE
         ' unchanged.
         Dim idempleado As Integer = IIf(IsDBNull(ComboBox13.SelectedValue), 0, ComboBox13.SelectedValue)
         If idempleado = 0 Then
+            cnx.cerrarConexion()
             Exit Sub
         End If
         Dim instruccion As String
