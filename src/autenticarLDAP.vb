@@ -17,6 +17,9 @@ Public Class autenticarLDAP
             Return False
         End If
         ' The email must contain "@", because element (1) is read before the Try.
+        If Not email.Contains("@") Then
+            Return False
+        End If
         If email.Split("@")(1) = "empresa.example" Then
             usuario = "uid=" & email.Split("@")(0) & ",ou=people,dc=empresa,dc=example"
         ElseIf email.Split("@")(1) = "empresa-pt.example" Then
@@ -48,6 +51,8 @@ Public Class autenticarLDAP
             ' A database failure also returns False, although validado has already been set to
             ' True.
             Return False
+        Finally
+            entrada.Dispose()
         End Try
         Return True
     End Function
