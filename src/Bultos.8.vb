@@ -157,7 +157,7 @@ WHERE id_porte_propio = @id_porte_propio AND revision = @revision AND id_bulto I
                     Dim instruciones_bultos_espera_2 As String
 
                     instruciones_bultos_espera_2 = "UPDATE prts_bulto_espera SET fecha_envio= STR_TO_DATE('" _
-                        & DateTimePicker1.Value.ToShortDateString() & "', '%d/%m/%Y'), " & _
+                        & DateTimePicker1.Value.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), " & _
                         "id_bulto= " & bulto_añadido & " WHERE id_bulto_espera = " & id_bulto_espera
 
                     cnx.manipuladorDatos(instruciones_bultos_espera_2)
@@ -306,7 +306,7 @@ FROM prts_bultos WHERE id_porte_cabecera=" & TextBox45.Text
                     Dim fecha_envio_espera_1 As Date
                     fecha_envio_espera_1 = DateTimePicker1.Value
                     instruciones_bultos_espera_3 = "UPDATE prts_bulto_espera SET id_bulto= " & nuevobulto & ", " & _
-                        "fecha_envio= STR_TO_DATE('" & fecha_envio_espera_1.ToShortDateString() _
+                        "fecha_envio= STR_TO_DATE('" & fecha_envio_espera_1.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) _
                         & "', '%d/%m/%Y') WHERE id_bulto_espera = " & id_bulto_espera
                     cnx.manipuladorDatos(instruciones_bultos_espera_3)
 

@@ -894,7 +894,7 @@ WHERE prts_de.id_direccionDelegacion= " & direccionid
         End If
 
         Dim consulta2 As String
-        consulta2 = "INSERT INTO prts_ruta (id_porte_cabecera, Creado_por, Fecha_creacion, Origen, Destino, Fecha_salida, Fecha_entrada, Camion, Observaciones) VALUES(" + idpropio.ToString + ", " & idcreador & ", STR_TO_DATE('" & fecha.ToShortDateString & "', '%d/%m/%Y'), " + idorigen + ", " + iddestino + ", STR_TO_DATE('" & fechaSalida.ToShortDateString & "', '%d/%m/%Y'), STR_TO_DATE('" & fechaLlegada.ToShortDateString & "', '%d/%m/%Y'), @p0, @p1)"
+        consulta2 = "INSERT INTO prts_ruta (id_porte_cabecera, Creado_por, Fecha_creacion, Origen, Destino, Fecha_salida, Fecha_entrada, Camion, Observaciones) VALUES(" + idpropio.ToString + ", " & idcreador & ", STR_TO_DATE('" & fecha.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), " + idorigen + ", " + iddestino + ", STR_TO_DATE('" & fechaSalida.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), STR_TO_DATE('" & fechaLlegada.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), @p0, @p1)"
         manipuladorSeguro(consulta2, camion, observaciones)
 
         ' *** Recuperamos el nuevo numero de la ruta***
@@ -935,7 +935,7 @@ WHERE prts_de.id_direccionDelegacion= " & direccionid
                 Dim check_cod_empleado As String = check_cod_empleado1
 
 
-                consulta3 = "INSERT INTO prts_elementos_ruta (id_ruta, odp, id_direccionDelegacion, Persona_contacto, Fecha_llegada, Horario) VALUES(" + idrutanueva.ToString() + ", " & "'" & odp & "', " & iddelegacion & ", " & IIf(IsNothing(check_cod_empleado), 0, check_cod_empleado) & ", STR_TO_DATE('" & fechallegada.ToShortDateString & "', '%d/%m/%Y'), @p0)"
+                consulta3 = "INSERT INTO prts_elementos_ruta (id_ruta, odp, id_direccionDelegacion, Persona_contacto, Fecha_llegada, Horario) VALUES(" + idrutanueva.ToString() + ", " & "'" & odp & "', " & iddelegacion & ", " & IIf(IsNothing(check_cod_empleado), 0, check_cod_empleado) & ", STR_TO_DATE('" & fechallegada.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), @p0)"
                 manipuladorSeguro(consulta3, horariotx)
             End If
         Next
@@ -966,7 +966,7 @@ WHERE prts_de.id_direccionDelegacion= " & direccionid
                 Dim check_cod_empleado As String = check_cod_empleado1
 
 
-                consulta3 = "INSERT INTO prts_elementos_ruta (id_ruta, odp, id_direccionDelegacion, Persona_contacto, Fecha_llegada, Horario) VALUES(" + idrutanueva.ToString() + ", " & "'" & odp & "', " & iddelegacion & ", " & IIf(IsNothing(check_cod_empleado), 0, check_cod_empleado) & ", STR_TO_DATE('" & fechallegada.ToShortDateString & "', '%d/%m/%Y'), @p0)"
+                consulta3 = "INSERT INTO prts_elementos_ruta (id_ruta, odp, id_direccionDelegacion, Persona_contacto, Fecha_llegada, Horario) VALUES(" + idrutanueva.ToString() + ", " & "'" & odp & "', " & iddelegacion & ", " & IIf(IsNothing(check_cod_empleado), 0, check_cod_empleado) & ", STR_TO_DATE('" & fechallegada.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), @p0)"
                 manipuladorSeguro(consulta3, horariotx)
             End If
         Next
@@ -1008,7 +1008,7 @@ WHERE prts_de.id_direccionDelegacion= " & direccionid
                 Next
 
 
-                consulta3 = "INSERT INTO prts_elementos_ruta (id_ruta, odp, id_direccionDelegacion, Persona_contacto, Fecha_llegada, Horario) VALUES(" + idrutanueva.ToString() + ", " & "'" & odp & "', " & iddelegacion & ", @p0, STR_TO_DATE('" & fechallegada.ToShortDateString & "', '%d/%m/%Y'), '" & horariotx & "')"
+                consulta3 = "INSERT INTO prts_elementos_ruta (id_ruta, odp, id_direccionDelegacion, Persona_contacto, Fecha_llegada, Horario) VALUES(" + idrutanueva.ToString() + ", " & "'" & odp & "', " & iddelegacion & ", @p0, STR_TO_DATE('" & fechallegada.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), '" & horariotx & "')"
                 manipuladorSeguro(consulta3, IIf(IsNothing(check_cod_empleado), 0, check_cod_empleado))
                 contador += 1
                 contratext += 1

@@ -121,7 +121,7 @@ Partial Public Class FormPortes
 
 
             End If
-            incidencia = "INSERT INTO prts_incidencias (id_propio, responsable, estado_incidencia, observaciones, fecha_inicio) VALUES (" & id_porte & ",'" & responsable & "', '" & estado & "', '" & observaciones & "', " & "STR_TO_DATE('" & fechainicio.ToShortDateString() & "', '%d/%m/%Y'))"
+            incidencia = "INSERT INTO prts_incidencias (id_propio, responsable, estado_incidencia, observaciones, fecha_inicio) VALUES (" & id_porte & ",'" & responsable & "', '" & estado & "', '" & observaciones & "', " & "STR_TO_DATE('" & fechainicio.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'))"
             cnx.manipuladorDatos(incidencia)
             cnx.cerrarConexion()
             historico_incidencias()
@@ -325,14 +325,14 @@ WHERE
                     ' All open states of the porte are closed today before the next state is
                     ' inserted, so only the new row is left open. The new row starts today, so a
                     ' later pass of this same loop does not advance it again.
-                    Dim sql1 As String = "UPDATE prts_estados_porte SET fecha_fin= STR_TO_DATE('" & fechaCierre.ToShortDateString() & "', '%d/%m/%Y') WHERE id_propio= " & id_propio & " and fecha_fin is null"
+                    Dim sql1 As String = "UPDATE prts_estados_porte SET fecha_fin= STR_TO_DATE('" & fechaCierre.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y') WHERE id_propio= " & id_propio & " and fecha_fin is null"
                     ' Writes go through cnx2 because the reader on cnx is still open while these
                     ' rows are read.
                     If Not cnx2.isOpen Then
                         cnx2.abrirConexion()
                     End If
                     cnx2.manipuladorDatos(sql1)
-                    Dim sql2 As String = "INSERT INTO prts_estados_porte (id_propio, id_tipo_estado, fecha_inicio, revision, cod_empleado) VALUES(" & id_propio & ", " & estado & ", " & "STR_TO_DATE('" & fechaCierre.ToShortDateString() & "', '%d/%m/%Y'), '" & revision & "', " & "NULL" & ")"
+                    Dim sql2 As String = "INSERT INTO prts_estados_porte (id_propio, id_tipo_estado, fecha_inicio, revision, cod_empleado) VALUES(" & id_propio & ", " & estado & ", " & "STR_TO_DATE('" & fechaCierre.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), '" & revision & "', " & "NULL" & ")"
                     cnx2.manipuladorDatos(sql2)
 
                 End If

@@ -235,10 +235,9 @@ ErrorHandler:
                                 comando.Parameters.AddWithValue("@id_agencia", id_agencia)
                                 comando.Parameters.AddWithValue("@importe", importe)
                                 comando.Parameters.AddWithValue("@plazo", plazo)
-                                ' The date goes over as the current culture's short date text and
-                                ' is read back with '%d/%m/%Y'. This only matches when that short
-                                ' date format is day/month/year.
-                                comando.Parameters.AddWithValue("@fecha", fecha.ToShortDateString)
+                                ' The date goes over as day/month/year with the invariant culture
+                                ' and is read back with '%d/%m/%Y'.
+                                comando.Parameters.AddWithValue("@fecha", fecha.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture))
                                 comando.Parameters.AddWithValue("@declina", declina.ToString)
                                 comando.Parameters.AddWithValue("@observaciones", observaciones)
                                 comando.Parameters.AddWithValue("@id_empleado", _auth_id)
@@ -253,7 +252,7 @@ ErrorHandler:
                                 Dim comando As New MySqlCommand(instruccion, cnx.conexion)
                                 comando.Parameters.AddWithValue("@importe", importe)
                                 comando.Parameters.AddWithValue("@plazo", plazo)
-                                comando.Parameters.AddWithValue("@fecha", fecha.ToShortDateString)
+                                comando.Parameters.AddWithValue("@fecha", fecha.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture))
                                 comando.Parameters.AddWithValue("@declina", declina)
                                 comando.Parameters.AddWithValue("@observaciones", observaciones)
                                 comando.Parameters.AddWithValue("@id_empleado", _auth_id)

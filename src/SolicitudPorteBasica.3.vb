@@ -240,14 +240,13 @@ WHERE
             End If
 
             If contador = 1 Then
-                ' ToShortDateString follows the current culture, but STR_TO_DATE expects
-                ' day/month/four-digit year. Under a culture with another short date pattern,
-                ' MySQL returns NULL for these columns instead of the date.
+                ' STR_TO_DATE expects day/month/four-digit year, so the dates are written that way
+                ' with the invariant culture, whatever the culture of the machine.
                 Dim SQL = "INSERT INTO prts_ruta (id_porte_cabecera, Creado_por, Fecha_creacion, Origen, Destino, Fecha_salida, Fecha_entrada, Camion, Observaciones) VALUES(" &
             id_porte_cabecera1 & ", " & creado_por1 & ", " &
-            "STR_TO_DATE('" & fecha_creacion.ToShortDateString() & "', '%d/%m/%Y'), " & origen & ", " & destino & ", " &
-            "STR_TO_DATE('" & fecha_salida.ToShortDateString() & "', '%d/%m/%Y'), " &
-            "STR_TO_DATE('" & fecha_entrada.ToShortDateString() & "', '%d/%m/%Y'), " &
+            "STR_TO_DATE('" & fecha_creacion.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), " & origen & ", " & destino & ", " &
+            "STR_TO_DATE('" & fecha_salida.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), " &
+            "STR_TO_DATE('" & fecha_entrada.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), " &
             "'" & escaparSql(camion) & "', '" & escaparSql(observaciones) & "')"
                 'lanza query para hacer insert tabla ruta y con ultimo id sacado por parametro, actualizar tabla anterior
                 cnx.manipuladorDatos(SQL)
@@ -280,7 +279,7 @@ WHERE
                 'valor persona contacto : 0 en caso (de que no haya persona contacto)
 
                 Dim SQL3 As String = "INSERT INTO prts_elementos_ruta (id_ruta, odp, id_direccionDelegacion, Persona_contacto, Fecha_llegada, Horario, de_o, a_o, de_d, a_d) VALUES(" & id_ruta & ", '" & odp & "', " & id_dir & ", " &
-                IIf(IsNothing(contacto), 0, contacto) & ", STR_TO_DATE('" & fecha_llegada_elemento_ruta.ToShortDateString() & "', '%d/%m/%Y'), '" & prst_elem & "', " & de_o & ", " & a_o & ", " & de_d & ", " & a_d & ")"
+                IIf(IsNothing(contacto), 0, contacto) & ", STR_TO_DATE('" & fecha_llegada_elemento_ruta.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), '" & prst_elem & "', " & de_o & ", " & a_o & ", " & de_d & ", " & a_d & ")"
 
                 cnx.manipuladorDatos(SQL3)
 
@@ -297,7 +296,7 @@ WHERE
                 contacto = Me.ComboBox13.SelectedValue
 
                 Dim SQL4 As String = "INSERT INTO prts_elementos_ruta (id_ruta, odp, id_direccionDelegacion, Persona_contacto, Fecha_llegada, Horario, de_o, a_o, de_d, a_d) VALUES(" & id_ruta & ", '" & odp & "', " & id_dir & ", " &
-                IIf(IsNothing(contacto), 0, contacto) & ", STR_TO_DATE('" & fecha_salida_elemento_ruta.ToShortDateString() & "', '%d/%m/%Y'), '" & prst_elem & "', " & de_o & ", " & a_o & ", " & de_d & ", " & a_d & ")"
+                IIf(IsNothing(contacto), 0, contacto) & ", STR_TO_DATE('" & fecha_salida_elemento_ruta.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), '" & prst_elem & "', " & de_o & ", " & a_o & ", " & de_d & ", " & a_d & ")"
 
                 cnx.manipuladorDatos(SQL4)
 
@@ -319,7 +318,7 @@ WHERE
 
                 ' Creado_por and Fecha_creacion are overwritten with the current values on every
                 ' edit.
-                SQL = "UPDATE prts_ruta SET Creado_por=  " & creado_por1 & ", Fecha_creacion= STR_TO_DATE('" & fecha_creacion.ToShortDateString() & "', '%d/%m/%Y'), Origen=  " & origen & ", Destino= " & destino & ", Fecha_salida= STR_TO_DATE('" & fecha_salida.ToShortDateString() & "', '%d/%m/%Y'),Fecha_entrada=  STR_TO_DATE('" & fecha_entrada.ToShortDateString() & "', '%d/%m/%Y'), Camion= '" & escaparSql(camion) & "', Observaciones= '" & escaparSql(observaciones) & "' WHERE id_ruta= " & id_ruta
+                SQL = "UPDATE prts_ruta SET Creado_por=  " & creado_por1 & ", Fecha_creacion= STR_TO_DATE('" & fecha_creacion.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), Origen=  " & origen & ", Destino= " & destino & ", Fecha_salida= STR_TO_DATE('" & fecha_salida.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'),Fecha_entrada=  STR_TO_DATE('" & fecha_entrada.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), Camion= '" & escaparSql(camion) & "', Observaciones= '" & escaparSql(observaciones) & "' WHERE id_ruta= " & id_ruta
                 cnx.manipuladorDatos(SQL)
 
                 Dim odp As String = "Origen"
@@ -337,7 +336,7 @@ WHERE
                 ' This only updates, so a route missing its "Origen" or "Destino" row gets none
                 ' created here.
                 Dim SQL3 As String = "UPDATE prts_elementos_ruta SET id_direccionDelegacion= " & id_dir & ", Persona_contacto= " &
-               IIf(IsNothing(contacto), 0, contacto) & ", Fecha_llegada= STR_TO_DATE('" & fecha_llegada_elemento_ruta.ToShortDateString() & "', '%d/%m/%Y'), Horario= '" & prst_elem & "', de_o= " & de_o & ", a_o= " & a_o & ", de_d= " & de_d & ", a_d= " & a_d & " 
+               IIf(IsNothing(contacto), 0, contacto) & ", Fecha_llegada= STR_TO_DATE('" & fecha_llegada_elemento_ruta.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), Horario= '" & prst_elem & "', de_o= " & de_o & ", a_o= " & a_o & ", de_d= " & de_d & ", a_d= " & a_d & " 
                     WHERE id_ruta= " & id_ruta & " AND odp= '" & odp & "'"
 
                 cnx.manipuladorDatos(SQL3)
@@ -356,7 +355,7 @@ WHERE
 
 
                 Dim SQL4 As String = "UPDATE prts_elementos_ruta SET id_direccionDelegacion= " & id_dir & ", Persona_contacto= " &
-                IIf(IsNothing(contacto), 0, contacto) & ", Fecha_llegada= STR_TO_DATE('" & fecha_salida_elemento_ruta.ToShortDateString() & "', '%d/%m/%Y'), Horario= '" & prst_elem & "', de_o= " & de_o & ", a_o= " & a_o & ", de_d= " & de_d & ", a_d= " & a_d & "
+                IIf(IsNothing(contacto), 0, contacto) & ", Fecha_llegada= STR_TO_DATE('" & fecha_salida_elemento_ruta.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y'), Horario= '" & prst_elem & "', de_o= " & de_o & ", a_o= " & a_o & ", de_d= " & de_d & ", a_d= " & a_d & "
                     WHERE id_ruta= " & id_ruta & " AND odp= '" & odp & "'"
                 cnx.manipuladorDatos(SQL4)
 

@@ -127,10 +127,9 @@ Public Class SubirArchivos
         path_file = TextBox1.Text & Path.DirectorySeparatorChar
 
         fecha_inicio = DateTimePicker1.Value
-        ' The short date string is parsed on the server as day/month/year, so this matches only
-        ' while the Windows short date pattern is day-first with slashes. New course records get
-        ' this picker date, not column 12.
-        fecha_inicio_bis = " STR_TO_DATE('" & CType("" & fecha_inicio.ToShortDateString() & "", String) & "', '%d/%m/%Y') "
+        ' The date is written as day/month/year with the invariant culture, as the server parses
+        ' it. New course records get this picker date, not column 12.
+        fecha_inicio_bis = " STR_TO_DATE('" & CType("" & fecha_inicio.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "", String) & "', '%d/%m/%Y') "
 
         If ComboBox1.Text = "" Then
             MsgBox("Indica un curso para asignar el pdf")
