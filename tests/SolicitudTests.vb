@@ -268,6 +268,12 @@ Public Class SolicitudTests
         End Using
         Dim c = CInt(Consulta("SELECT id_contacto_externo FROM prts_contactos_externos WHERE nombre_completo=@p0 AND id_direccionDelegacion=@p1 AND email=@p2", "Contacto " & m, dir, m & "@proveedor.example"))
         Assert.Equal(c, s.ComboBox13.SelectedValue)
+        ' Found again by a word of its name (Label25) and picked, it shows its phone and e-mail.
+        s.ComboBox13.Text = m : s.TextBox3.Text = "" : s.TextBox1.Text = ""
+        GestorTests.Lanzar(s.Label25, "OnClick", EventArgs.Empty)
+        s.ComboBox13.SelectedIndex = -1 : s.ComboBox13.SelectedIndex = 0
+        Assert.Equal(c, s.ComboBox13.SelectedValue)
+        Assert.Equal("955000000 " & m & "@proveedor.example", s.TextBox3.Text & " " & s.TextBox1.Text)
     End Sub
 
     <Fact>
