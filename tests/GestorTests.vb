@@ -145,6 +145,8 @@ Public Class GestorTests
         Assert.Equal(7D, Decimal.Parse(g.TextBox4.Text))
         Assert.True(g.RadioButton2.Checked)
         Assert.True(g.RadioButton7.Checked)
+        ' The route's packages are listed with the chosen courier's base price and surcharges.
+        Assert.Equal({4D, 1D}, {CDec(g.DataGridView1.Rows(0).Cells(4).Value), CDec(g.DataGridView1.Rows(0).Cells(5).Value)})
         Lanzar(g.DataGridView1, "OnCellContentClick", New DataGridViewCellEventArgs(0, 0))
         Assert.Equal(4D, CDec(g.DataGridView1.Rows(0).Cells(4).Value))
         Assert.Equal(1D, CDec(g.DataGridView1.Rows(0).Cells(5).Value))
