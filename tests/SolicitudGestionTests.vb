@@ -124,6 +124,10 @@ Public Class SolicitudGestionTests
             s.Button18.PerformClick()
             Assert.Equal({"El porte indicado no esta en seguimiento"}, d.Textos)
             s.Button17.PerformClick()
+            ' Leaving the tracking box empty moves nothing on.
+            s.TextBox20.Focus()
+            s.TextBox18.Focus()
+            Assert.Equal("5,6", Estados(id))
             s.TextBox20.Focus()
             s.TextBox20.Text = "TRK" & id
             s.TextBox18.Focus()
