@@ -44,6 +44,13 @@ Public Class LoginTests
     <Fact>
     Public Sub Sin_ver_gestiones_no_entra_en_el_gestor()
         Dim p = Login()
+        ' A name without its domain is refused with a message at this button.
+        p.email.Text = "gestor"
+        p.password.Text = "Gestor1"
+        Using d As New Dialogos
+            p.btn_gestor.PerformClick()
+            Assert.Equal({"Error de autenticación, compruebe los datos."}, d.Textos)
+        End Using
         p.email.Text = "solicitante@empresa.example"
         p.password.Text = "Solicitante1"
         Using d As New Dialogos
