@@ -42,6 +42,12 @@ Public Class DialogosPequenosTests
         Assert.Equal("Sara Solicitante Ruiz", f.TextBox22.Text)
 
         f.CheckBox2.Checked = True
+        ' Unticking one package leaves the others ticked; ticked again, both print.
+        Dim casillas = grupos.Select(Function(g) g.Controls.OfType(Of CheckBox)().First()).ToList()
+        Dim clic = GetType(CheckBox).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance)
+        clic.Invoke(casillas(1), {EventArgs.Empty})
+        Assert.Equal({True, False, False}, {casillas(0).Checked, casillas(1).Checked, f.CheckBox2.Checked})
+        clic.Invoke(casillas(1), {EventArgs.Empty})
         For i = 0 To 1
             grupos(i).Controls("observaciones").Text = "Nota " & (i + 1)
         Next
