@@ -65,7 +65,7 @@ CREATE TABLE role_user (
   PRIMARY KEY (role_id, user_id)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
 
--- Employees whose shipments a requester sees as his own (SolicitudPorteBasica.13 obtener_grupo_empleados).
+-- Employees whose shipments a requester sees as his own (SolicitudPorteBasica.ExportarExcel obtener_grupo_empleados).
 CREATE TABLE prts_grupos_solicitantes (
   id_grupo_solicitante INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   cod_empleado INT NOT NULL,
