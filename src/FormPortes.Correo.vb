@@ -136,16 +136,16 @@ hle.id_empleado = '" & escapar_sql(ComboBox6.SelectedValue) & "' And hle.f_fin I
 
                 End If
             End If
-            Dim tlfsolicitante As String = Nothing
+            Dim emailsolicitante_linea As String = Nothing
 
             'subquery donde se saca el email de la persona solicitante
 
-            Dim selecttlfsolicitante As String
+            Dim selectemailsolicitante_linea As String
 
             ' Same lookup as the query above but without the f_fin IS NULL filter. It still finds
             ' the requester's address when their latest line is already closed. The Contains check
             ' keeps the same address from being added twice.
-            selecttlfsolicitante = "SELECT
+            selectemailsolicitante_linea = "SELECT
 	ez.email 
 FROM
 	historico_lineas_empleados AS hle
@@ -155,20 +155,20 @@ FROM
 WHERE
 hle.id_empleado = '" & escapar_sql(ComboBox6.SelectedValue) & "' AND hle.f_inicio = (SELECT MAX(f.f_inicio) FROM historico_lineas_empleados AS f WHERE f.id_empleado=em.cod_empleado)"
 
-            lect = cnx.consulta(selecttlfsolicitante)
+            lect = cnx.consulta(selectemailsolicitante_linea)
 
             While lect.Read = True
 
-                tlfsolicitante = IIf(IsDBNull(lect.Item("email")), Nothing, lect.Item("email"))
+                emailsolicitante_linea = IIf(IsDBNull(lect.Item("email")), Nothing, lect.Item("email"))
 
             End While
             lect.Close()
 
-            If tlfsolicitante Is Nothing Then
+            If emailsolicitante_linea Is Nothing Then
             Else
-                If (destinatarios.Contains(tlfsolicitante) = False) Then
+                If (destinatarios.Contains(emailsolicitante_linea) = False) Then
 
-                    destinatarios.Add(tlfsolicitante)
+                    destinatarios.Add(emailsolicitante_linea)
 
                 End If
             End If
@@ -241,21 +241,21 @@ GROUP BY
                 ' destination loop, so the Contains check keeps a single entry for each.
                 If z("delegacion") = "Coruña" Then
 
-                    Dim propio_coruna As String = "almacen.coruna@empresa.example"
+                    Dim buzon_almacen As String = "almacen.coruna@empresa.example"
 
-                    If (destinatarios.Contains(propio_coruna) = False) Then
+                    If (destinatarios.Contains(buzon_almacen) = False) Then
 
-                        destinatarios.Add(propio_coruna)
+                        destinatarios.Add(buzon_almacen)
 
                     End If
 
                 ElseIf z("delegacion") = "Sines" Then
 
-                    Dim propio_coruna As String = "armazem.sines@empresa-pt.example"
+                    Dim buzon_almacen As String = "armazem.sines@empresa-pt.example"
 
-                    If (destinatarios.Contains(propio_coruna) = False) Then
+                    If (destinatarios.Contains(buzon_almacen) = False) Then
 
-                        destinatarios.Add(propio_coruna)
+                        destinatarios.Add(buzon_almacen)
 
                     End If
 
@@ -264,11 +264,11 @@ GROUP BY
 
                     ' Any other delegation is mapped by lower-casing its name, for example "Vigo"
                     ' gives the local part "almacen.vigo". Accents are not changed.
-                    Dim propio_coruna1 As String = "almacen." & LCase(z("delegacion")) & "@empresa.example"
+                    Dim buzon_almacen1 As String = "almacen." & LCase(z("delegacion")) & "@empresa.example"
 
 
-                    If (destinatarios.Contains(propio_coruna1) = False) Then
-                        destinatarios.Add(propio_coruna1)
+                    If (destinatarios.Contains(buzon_almacen1) = False) Then
+                        destinatarios.Add(buzon_almacen1)
 
                     End If
 
@@ -328,32 +328,32 @@ GROUP BY
 
                 If z("delegacion") = "Coruña" Then
 
-                    Dim propio_coruna As String = "almacen.coruna@empresa.example"
+                    Dim buzon_almacen As String = "almacen.coruna@empresa.example"
 
-                    If (destinatarios.Contains(propio_coruna) = False) Then
+                    If (destinatarios.Contains(buzon_almacen) = False) Then
 
-                        destinatarios.Add(propio_coruna)
+                        destinatarios.Add(buzon_almacen)
 
                     End If
 
                 ElseIf z("delegacion") = "Sines" Then
 
-                    Dim propio_coruna1 As String = "armazem.sines@empresa-pt.example"
+                    Dim buzon_almacen1 As String = "armazem.sines@empresa-pt.example"
 
-                    If (destinatarios.Contains(propio_coruna1) = False) Then
+                    If (destinatarios.Contains(buzon_almacen1) = False) Then
 
-                        destinatarios.Add(propio_coruna1)
+                        destinatarios.Add(buzon_almacen1)
 
                     End If
 
                 Else
 
 
-                    Dim propio_coruna As String = "almacen." & LCase(z("delegacion")) & "@empresa.example"
+                    Dim buzon_almacen As String = "almacen." & LCase(z("delegacion")) & "@empresa.example"
 
-                    If (destinatarios.Contains(propio_coruna) = False) Then
+                    If (destinatarios.Contains(buzon_almacen) = False) Then
 
-                        destinatarios.Add(propio_coruna)
+                        destinatarios.Add(buzon_almacen)
 
                     End If
 
