@@ -197,8 +197,7 @@ Partial Public Class SolicitudPorteBasica
             MsgBox("Faltan datos por rellenar.")
             cnx.cerrarConexion()
         Else
-            ' Style 4 asks Yes/No, and 6 is the Yes result.
-            If MsgBox("Ha comprobado todos los datos", 4) = 6 Then
+            If MsgBox("Ha comprobado todos los datos", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 If Not TextBox8.Text.StartsWith("Carta con ") Then TextBox8.Text = "Carta con " & TextBox8.Text
                 If Not TextBox18.Text.StartsWith("Carta con ") Then TextBox18.Text = "Carta con " & TextBox18.Text
                 RadioButton12.Checked = True

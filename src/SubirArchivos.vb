@@ -129,7 +129,7 @@ Public Class SubirArchivos
         fecha_inicio = DateTimePicker1.Value
         ' The date is written as day/month/year with the invariant culture, as the server parses
         ' it. New course records get this picker date, not column 12.
-        fecha_inicio_bis = " STR_TO_DATE('" & CType("" & fecha_inicio.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "", String) & "', '%d/%m/%Y') "
+        fecha_inicio_bis = " STR_TO_DATE('" & fecha_inicio.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "', '%d/%m/%Y') "
 
         If ComboBox1.Text = "" Then
             MsgBox("Indica un curso para asignar el pdf")
