@@ -32,115 +32,114 @@ Partial Public Class FormPortes
         ' a caption other than "MRW" or "SEUR", leaves the grid empty.
         If (RB2.TabIndex = 1) And RB3.Text = "MRW" Then
             For Each fila As Object In tabla3.Rows
-                ' Val reads only a leading number and uses "." as the decimal separator, so
-                ' "12,50" gives 12 and non-numeric text gives 0. Assigning to an Integer rounds
-                ' any fraction.
-                codigo = Val(CStr(fila("orden_bulto")))
+                ' Val takes each column's number as it is, so a price of 12.50 stays 12.50.
+                ' Assigning to an Integer rounds any fraction.
+                codigo = Val(fila("orden_bulto"))
                 origen = fila("origen1")
                 destino = fila("destino1")
-                km = Val(CStr(fila("MRW_0830pb")))
+                km = Val(fila("MRW_0830pb"))
                 ' MRW sums four surcharges, for example 1.5 + 0 + 2 + 0.25 = 3.75.
-                coste = Val(CStr(fila("MRW_0830s40_60"))) + Val(CStr(fila("MRW_0830s60_80"))) + Val(CStr(fila("MRW_0830sa_m"))) + Val(CStr(fila("MRW_0830sotros")))
-                bultos = Val(CStr(fila("id_bulto")))
+                coste = Val(fila("MRW_0830s40_60")) + Val(fila("MRW_0830s60_80")) + Val(fila("MRW_0830sa_m")) + Val(fila("MRW_0830sotros"))
+                bultos = Val(fila("id_bulto"))
                 ' The values are positional and must follow the grid's column order, starting with
                 ' a fixed 0 in the first column.
                 DataGridView1.Rows.Add(0, codigo, origen, destino, km, coste, bultos)
             Next
         ElseIf RB2.TabIndex = 1 And RB3.Text = "SEUR" Then
             For Each fila As Object In tabla3.Rows
-                codigo = Val(CStr(fila("orden_bulto")))
+                codigo = Val(fila("orden_bulto"))
                 origen = fila("origen1")
                 destino = fila("destino1")
-                km = Val(CStr(fila("SEUR_0830pb")))
+                km = Val(fila("SEUR_0830pb"))
                 ' SEUR sums seven surcharge columns instead of MRW's four.
-                coste = Val(CStr(fila("SEUR_0830sfijo"))) + Val(CStr(fila("SEUR_0830scomb"))) + Val(CStr(fila("SEUR_0830sa_m"))) + Val(CStr(fila("SEUR_0830sotros"))) + Val(CStr(fila("SEUR_0830ssabado"))) + Val(CStr(fila("SEUR_0830s3000"))) + Val(CStr(fila("SEUR_0830snpal")))
-                bultos = Val(CStr(fila("id_bulto")))
+                coste = Val(fila("SEUR_0830sfijo")) + Val(fila("SEUR_0830scomb")) + Val(fila("SEUR_0830sa_m")) + Val(fila("SEUR_0830sotros")) + Val(fila("SEUR_0830ssabado")) + Val(fila("SEUR_0830s3000")) + Val(fila("SEUR_0830snpal"))
+                bultos = Val(fila("id_bulto"))
                 DataGridView1.Rows.Add(0, codigo, origen, destino, km, coste, bultos)
             Next
         End If
         If (RB2.TabIndex = 2) And RB3.Text = "MRW" Then
             For Each fila As Object In tabla3.Rows
-                codigo = Val(CStr(fila("orden_bulto")))
+                codigo = Val(fila("orden_bulto"))
                 origen = fila("origen1")
                 destino = fila("destino1")
-                km = Val(CStr(fila("MRW_1000pb")))
-                coste = Val(CStr(fila("MRW_1000s40_60"))) + Val(CStr(fila("MRW_1000s60_80"))) + Val(CStr(fila("MRW_1000sa_m"))) + Val(CStr(fila("MRW_1000sotros")))
-                bultos = Val(CStr(fila("id_bulto")))
+                km = Val(fila("MRW_1000pb"))
+                coste = Val(fila("MRW_1000s40_60")) + Val(fila("MRW_1000s60_80")) + Val(fila("MRW_1000sa_m")) + Val(fila("MRW_1000sotros"))
+                bultos = Val(fila("id_bulto"))
                 DataGridView1.Rows.Add(0, codigo, origen, destino, km, coste, bultos)
             Next
         ElseIf RB2.TabIndex = 2 And RB3.Text = "SEUR" Then
             For Each fila As Object In tabla3.Rows
-                codigo = Val(CStr(fila("orden_bulto")))
+                codigo = Val(fila("orden_bulto"))
                 origen = fila("origen1")
                 destino = fila("destino1")
-                km = Val(CStr(fila("SEUR_1000pb")))
-                coste = Val(CStr(fila("SEUR_1000sfijo"))) + Val(CStr(fila("SEUR_1000scomb"))) + Val(CStr(fila("SEUR_1000sa_m"))) + Val(CStr(fila("SEUR_1000sotros"))) + Val(CStr(fila("SEUR_1000ssabado"))) + Val(CStr(fila("SEUR_1000s3000"))) + Val(CStr(fila("SEUR_1000snpal")))
-                bultos = Val(CStr(fila("id_bulto")))
+                km = Val(fila("SEUR_1000pb"))
+                coste = Val(fila("SEUR_1000sfijo")) + Val(fila("SEUR_1000scomb")) + Val(fila("SEUR_1000sa_m")) + Val(fila("SEUR_1000sotros")) + Val(fila("SEUR_1000ssabado")) + Val(fila("SEUR_1000s3000")) + Val(fila("SEUR_1000snpal"))
+                bultos = Val(fila("id_bulto"))
                 DataGridView1.Rows.Add(0, codigo, origen, destino, km, coste, bultos)
             Next
         End If
         If (RB2.TabIndex = 3) And RB3.Text = "MRW" Then
             For Each fila As Object In tabla3.Rows
-                codigo = Val(CStr(fila("orden_bulto")))
+                codigo = Val(fila("orden_bulto"))
                 origen = fila("origen1")
                 destino = fila("destino1")
-                km = Val(CStr(fila("MRW_1200pb")))
-                coste = Val(CStr(fila("MRW_1200s40_60"))) + Val(CStr(fila("MRW_1200s60_80"))) + Val(CStr(fila("MRW_1200sa_m"))) + Val(CStr(fila("MRW_1200sotros")))
-                bultos = Val(CStr(fila("id_bulto")))
+                km = Val(fila("MRW_1200pb"))
+                coste = Val(fila("MRW_1200s40_60")) + Val(fila("MRW_1200s60_80")) + Val(fila("MRW_1200sa_m")) + Val(fila("MRW_1200sotros"))
+                bultos = Val(fila("id_bulto"))
                 DataGridView1.Rows.Add(0, codigo, origen, destino, km, coste, bultos)
             Next
         ElseIf RB2.TabIndex = 3 And RB3.Text = "SEUR" Then
             For Each fila As Object In tabla3.Rows
-                codigo = Val(CStr(fila("orden_bulto")))
+                codigo = Val(fila("orden_bulto"))
                 origen = fila("origen1")
                 destino = fila("destino1")
                 ' For SEUR, slot 3 reads the 1330 columns, the same ones used by slots 4 and 5.
-                km = Val(CStr(fila("SEUR_1330pb")))
-                coste = Val(CStr(fila("SEUR_1330sfijo"))) + Val(CStr(fila("SEUR_1330scomb"))) + Val(CStr(fila("SEUR_1330sa_m"))) + Val(CStr(fila("SEUR_1330sotros"))) + Val(CStr(fila("SEUR_1330ssabado"))) + Val(CStr(fila("SEUR_1330s3000"))) + Val(CStr(fila("SEUR_1330snpal")))
-                bultos = Val(CStr(fila("id_bulto")))
+                km = Val(fila("SEUR_1330pb"))
+                coste = Val(fila("SEUR_1330sfijo")) + Val(fila("SEUR_1330scomb")) + Val(fila("SEUR_1330sa_m")) + Val(fila("SEUR_1330sotros")) + Val(fila("SEUR_1330ssabado")) + Val(fila("SEUR_1330s3000")) + Val(fila("SEUR_1330snpal"))
+                bultos = Val(fila("id_bulto"))
                 DataGridView1.Rows.Add(0, codigo, origen, destino, km, coste, bultos)
             Next
         End If
         ' Slots 4 and 5 share pricing: MRW reads the 1400 columns and SEUR reads the 1330 columns.
         If (RB2.TabIndex = 4 Or RB2.TabIndex = 5) And RB3.Text = "MRW" Then
             For Each fila As Object In tabla3.Rows
-                codigo = Val(CStr(fila("orden_bulto")))
+                codigo = Val(fila("orden_bulto"))
                 origen = fila("origen1")
                 destino = fila("destino1")
-                km = Val(CStr(fila("MRW_1400pb")))
-                coste = Val(CStr(fila("MRW_1400s40_60"))) + Val(CStr(fila("MRW_1400s60_80"))) + Val(CStr(fila("MRW_1400sa_m"))) + Val(CStr(fila("MRW_1400sotros")))
-                bultos = Val(CStr(fila("id_bulto")))
+                km = Val(fila("MRW_1400pb"))
+                coste = Val(fila("MRW_1400s40_60")) + Val(fila("MRW_1400s60_80")) + Val(fila("MRW_1400sa_m")) + Val(fila("MRW_1400sotros"))
+                bultos = Val(fila("id_bulto"))
                 DataGridView1.Rows.Add(0, codigo, origen, destino, km, coste, bultos)
             Next
         ElseIf (RB2.TabIndex = 4 Or RB2.TabIndex = 5) And RB3.Text = "SEUR" Then
             For Each fila As Object In tabla3.Rows
-                codigo = Val(CStr(fila("orden_bulto")))
+                codigo = Val(fila("orden_bulto"))
                 origen = fila("origen1")
                 destino = fila("destino1")
-                km = Val(CStr(fila("SEUR_1330pb")))
-                coste = Val(CStr(fila("SEUR_1330sfijo"))) + Val(CStr(fila("SEUR_1330scomb"))) + Val(CStr(fila("SEUR_1330sa_m"))) + Val(CStr(fila("SEUR_1330sotros"))) + Val(CStr(fila("SEUR_1330ssabado"))) + Val(CStr(fila("SEUR_1330s3000"))) + Val(CStr(fila("SEUR_1330snpal")))
-                bultos = Val(CStr(fila("id_bulto")))
+                km = Val(fila("SEUR_1330pb"))
+                coste = Val(fila("SEUR_1330sfijo")) + Val(fila("SEUR_1330scomb")) + Val(fila("SEUR_1330sa_m")) + Val(fila("SEUR_1330sotros")) + Val(fila("SEUR_1330ssabado")) + Val(fila("SEUR_1330s3000")) + Val(fila("SEUR_1330snpal"))
+                bultos = Val(fila("id_bulto"))
                 DataGridView1.Rows.Add(0, codigo, origen, destino, km, coste, bultos)
             Next
         End If
         If (RB2.TabIndex = 6) And RB3.Text = "MRW" Then
             For Each fila As Object In tabla3.Rows
-                codigo = Val(CStr(fila("orden_bulto")))
+                codigo = Val(fila("orden_bulto"))
                 origen = fila("origen1")
                 destino = fila("destino1")
-                km = Val(CStr(fila("MRW_1900pb")))
-                coste = Val(CStr(fila("MRW_1900s40_60"))) + Val(CStr(fila("MRW_1900s60_80"))) + Val(CStr(fila("MRW_1900sa_m"))) + Val(CStr(fila("MRW_1900sotros")))
-                bultos = Val(CStr(fila("id_bulto")))
+                km = Val(fila("MRW_1900pb"))
+                coste = Val(fila("MRW_1900s40_60")) + Val(fila("MRW_1900s60_80")) + Val(fila("MRW_1900sa_m")) + Val(fila("MRW_1900sotros"))
+                bultos = Val(fila("id_bulto"))
                 DataGridView1.Rows.Add(0, codigo, origen, destino, km, coste, bultos)
             Next
         ElseIf RB2.TabIndex = 6 And RB3.Text = "SEUR" Then
             For Each fila As Object In tabla3.Rows
-                codigo = Val(CStr(fila("orden_bulto")))
+                codigo = Val(fila("orden_bulto"))
                 origen = fila("origen1")
                 destino = fila("destino1")
-                km = Val(CStr(fila("SEUR_1900pb")))
-                coste = Val(CStr(fila("SEUR_1900sfijo"))) + Val(CStr(fila("SEUR_1900scomb"))) + Val(CStr(fila("SEUR_1900sa_m"))) + Val(CStr(fila("SEUR_1900sotros"))) + Val(CStr(fila("SEUR_1900ssabado"))) + Val(CStr(fila("SEUR_1900s3000"))) + Val(CStr(fila("SEUR_1900snpal")))
-                bultos = Val(CStr(fila("id_bulto")))
+                km = Val(fila("SEUR_1900pb"))
+                coste = Val(fila("SEUR_1900sfijo")) + Val(fila("SEUR_1900scomb")) + Val(fila("SEUR_1900sa_m")) + Val(fila("SEUR_1900sotros")) + Val(fila("SEUR_1900ssabado")) + Val(fila("SEUR_1900s3000")) + Val(fila("SEUR_1900snpal"))
+                bultos = Val(fila("id_bulto"))
                 DataGridView1.Rows.Add(0, codigo, origen, destino, km, coste, bultos)
             Next
         End If

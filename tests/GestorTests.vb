@@ -137,18 +137,18 @@ Public Class GestorTests
 
     <Fact>
     Public Sub Costes_de_la_ruta_eligen_la_agencia_mas_barata()
-        ' No agency stored yet: the cheaper 19:00 courier is chosen (MRW 5 against SEUR 7).
-        Dim id = NuevoPorte(4, agencia:=DBNull.Value, mrw:=5, seur:=7)
+        ' No agency stored yet: the cheaper 19:00 courier is chosen (MRW 5,50 against SEUR 7).
+        Dim id = NuevoPorte(4, agencia:=DBNull.Value, mrw:=5.5D, seur:=7)
         Dim g = Cargado(id)
         Lanzar(g.TextBox11, "OnClick", EventArgs.Empty)
-        Assert.Equal(5D, Decimal.Parse(g.TextBox12.Text))
+        Assert.Equal(5.5D, Decimal.Parse(g.TextBox12.Text))
         Assert.Equal(7D, Decimal.Parse(g.TextBox4.Text))
         Assert.True(g.RadioButton2.Checked)
         Assert.True(g.RadioButton7.Checked)
         ' The route's packages are listed with the chosen courier's base price and surcharges.
-        Assert.Equal({4D, 1D}, {CDec(g.DataGridView1.Rows(0).Cells(4).Value), CDec(g.DataGridView1.Rows(0).Cells(5).Value)})
+        Assert.Equal({4.5D, 1D}, {CDec(g.DataGridView1.Rows(0).Cells(4).Value), CDec(g.DataGridView1.Rows(0).Cells(5).Value)})
         Lanzar(g.DataGridView1, "OnCellContentClick", New DataGridViewCellEventArgs(0, 0))
-        Assert.Equal(4D, CDec(g.DataGridView1.Rows(0).Cells(4).Value))
+        Assert.Equal(4.5D, CDec(g.DataGridView1.Rows(0).Cells(4).Value))
         Assert.Equal(1D, CDec(g.DataGridView1.Rows(0).Cells(5).Value))
         ' SEUR at 19:00, stored with the shipment: the surcharges its package has no price for
         ' count 0.
