@@ -387,7 +387,7 @@ WHERE
 
             ' Any exception ends the send with a message box. If it happens before EnvioMail, no
             ' mail goes out.
-            MsgBox("Error numero: " & Err.Description, Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & " " & Err.Description, MsgBoxStyle.Critical, Err.Description)
         End Try
     End Sub
     ''' <summary>

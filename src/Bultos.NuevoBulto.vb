@@ -65,7 +65,7 @@ Partial Public Class Bultos
 
                 revision_num = CheckBox4.Text
 
-            Else
+            ElseIf CheckBox3.Checked = False Then
 
                 revision_num = "Correcto"
             End If
@@ -86,7 +86,7 @@ Partial Public Class Bultos
 
             instruciones_bulto = "INSERT INTO prts_bultos (id_porte_cabecera, revision_porte, id_ruta, origen, destino, largo, alto, ancho, peso, dimensiones, volumen, tipo_bulto, apilable, fragil, documentacion, medios_carga, medios_descarga, aereo_maritimo, paletizado, tipo_contenedor, orden_bulto, clasificacion, MRW_0830pb, MRW_1000pb, MRW_1200pb, MRW_1400pb, MRW_1900pb, MRW_0830s40_60, MRW_1000s40_60, MRW_1200s40_60, MRW_1400s40_60, MRW_1900s40_60, MRW_0830s60_80, MRW_1000s60_80, MRW_1200s60_80, MRW_1400s60_80, MRW_1900s60_80, MRW_0830sa_m, MRW_1000sa_m, MRW_1200sa_m, MRW_1400sa_m, MRW_1900sa_m, MRW_0830sotros, MRW_1000sotros, MRW_1200sotros, MRW_1400sotros, MRW_1900sotros, SEUR_0830pb, SEUR_1000pb, SEUR_1330pb, SEUR_1900pb, SEUR_0830sfijo, SEUR_1000sfijo, SEUR_1330sfijo, SEUR_1900sfijo, SEUR_0830scomb, SEUR_1000scomb, SEUR_1330scomb, SEUR_1900scomb, SEUR_0830sa_m, SEUR_1000sa_m, SEUR_1330sa_m, SEUR_1900sa_m, SEUR_0830sotros, SEUR_1000sotros, SEUR_1330sotros, SEUR_1900sotros, SEUR_0830ssabado, SEUR_1000ssabado, SEUR_1330ssabado, SEUR_1900ssabado, SEUR_0830s3000, SEUR_1000s3000, SEUR_1330s3000, SEUR_1900s3000, SEUR_0830snpal, SEUR_1000snpal, SEUR_1330snpal, SEUR_1900snpal, Camionpb, Camions1, Camions2, Camionsa_m, PersonaDestino)
         VALUES(" & Val(TextBox45.Text) & ", " & Val(TextBox46.Text) & ", " & Val(TextBox86.Text) & ", '" & ComboBox1.SelectedValue & "', '" & ComboBox2.SelectedValue & "', " & Val(TextBox4.Text) & ", " & Val(TextBox5.Text) & ", " & Val(TextBox6.Text) & ", " & Val(TextBox8.Text) & ", " & IIf(TextBox1.Text = "", 0, TextBox1.Text.Replace(".", "").Replace(",", ".")) & ", " _
-                & IIf(TextBox10.Text = "", 0, TextBox10.Text.Replace(",", ".")) & ", '" & rb5.Text & "', '" & rb.Text & "', '" & rb2.Text & "', '" & clasi_datos_generales & "', '" & IIf(TextBox9.Text = "", "Sin especificar", TextBox9.Text) & "', '" & IIf(TextBox25.Text = "", "Sin especificar", TextBox25.Text) & "', '" & resultado & "', '" & revision_num & "', '" & resultado_2 & "', " & Val(IIf(TextBox3.Text = "", 0, TextBox3.Text) + 1) & ", '" & resultado_clas_envio & "', " & IIf(TextBox11.Text = "", 0, TextBox11.Text.Replace(",", ".")) & ", " _
+                & IIf(TextBox10.Text = "", 0, TextBox10.Text.Replace(",", ".")) & ", '" & rb5.Text & "', '" & rb.Text & "', '" & rb2.Text & "', '" & clasi_datos_generales & "', @medios_carga, @medios_descarga, '" & resultado & "', '" & revision_num & "', '" & resultado_2 & "', " & Val(IIf(TextBox3.Text = "", 0, TextBox3.Text) + 1) & ", '" & resultado_clas_envio & "', " & IIf(TextBox11.Text = "", 0, TextBox11.Text.Replace(",", ".")) & ", " _
                 & IIf(TextBox12.Text = "", 0, TextBox12.Text.Replace(",", ".")) & ", " & IIf(TextBox13.Text = "", 0, TextBox13.Text.Replace(",", ".")) & ", " & IIf(TextBox14.Text = "", 0, TextBox14.Text.Replace(",", ".")) & ", " & IIf(TextBox15.Text = "", 0, TextBox15.Text.Replace(",", ".")) & ", " & IIf(TextBox20.Text = "", 0, TextBox20.Text.Replace(",", ".")) & ", " & IIf(TextBox19.Text = "", 0, TextBox19.Text.Replace(",", ".")) & ", " _
                 & IIf(TextBox18.Text = "", 0, TextBox18.Text.Replace(",", ".")) & ", " & IIf(TextBox17.Text = "", 0, TextBox17.Text.Replace(",", ".")) & ", " & IIf(TextBox16.Text = "", 0, TextBox16.Text.Replace(",", ".")) & ", " & IIf(TextBox26.Text = "", 0, TextBox26.Text.Replace(",", ".")) & ", " & IIf(TextBox24.Text = "", 0, TextBox24.Text.Replace(",", ".")) & ", " & IIf(TextBox23.Text = "", 0, TextBox23.Text.Replace(",", ".")) & ", " & IIf(TextBox22.Text = "", 0, TextBox22.Text.Replace(",", ".")) & ", " _
                 & IIf(TextBox21.Text = "", 0, TextBox21.Text.Replace(",", ".")) & ", " & IIf(TextBox31.Text = "", 0, TextBox31.Text.Replace(",", ".")) & ", " & IIf(TextBox30.Text = "", 0, TextBox30.Text.Replace(",", ".")) & ", " & IIf(TextBox29.Text = "", 0, TextBox29.Text.Replace(",", ".")) & ", " & IIf(TextBox28.Text = "", 0, TextBox28.Text.Replace(",", ".")) & ", " & IIf(TextBox27.Text = "", 0, TextBox27.Text.Replace(",", ".")) & ", " & IIf(TextBox36.Text = "", 0, TextBox36.Text.Replace(",", ".")) & ", " _
@@ -96,11 +96,15 @@ Partial Public Class Bultos
                 & IIf(TextBox60.Text = "", 0, TextBox60.Text.Replace(",", ".")) & ", " & IIf(TextBox55.Text = "", 0, TextBox55.Text.Replace(",", ".")) & ", " & IIf(TextBox50.Text = "", 0, TextBox50.Text.Replace(",", ".")) & ", " & IIf(TextBox43.Text = "", 0, TextBox43.Text.Replace(",", ".")) & ", " & IIf(TextBox75.Text = "", 0, TextBox75.Text.Replace(",", ".")) & ", " _
                 & IIf(TextBox74.Text = "", 0, TextBox74.Text.Replace(",", ".")) & ", " & IIf(TextBox70.Text = "", 0, TextBox70.Text.Replace(",", ".")) & ", " & IIf(TextBox65.Text = "", 0, TextBox65.Text.Replace(",", ".")) & ", " & IIf(TextBox63.Text = "", 0, TextBox63.Text.Replace(",", ".")) & ", " & IIf(TextBox62.Text = "", 0, TextBox62.Text.Replace(",", ".")) & ", " & IIf(TextBox61.Text = "", 0, TextBox61.Text.Replace(",", ".")) & ", " _
                 & IIf(TextBox59.Text = "", 0, TextBox59.Text.Replace(",", ".")) & ", " & IIf(TextBox58.Text = "", 0, TextBox58.Text.Replace(",", ".")) & ", " & IIf(TextBox57.Text = "", 0, TextBox57.Text.Replace(",", ".")) & ", " & IIf(TextBox56.Text = "", 0, TextBox56.Text.Replace(",", ".")) & ", " & IIf(TextBox54.Text = "", 0, TextBox54.Text.Replace(",", ".")) & ", " _
-                & IIf(TextBox53.Text = "", 0, TextBox53.Text.Replace(",", ".")) & ", " & IIf(TextBox53.Text = "", 0, TextBox53.Text.Replace(",", ".")) & ", " _
+                & IIf(TextBox53.Text = "", 0, TextBox53.Text.Replace(",", ".")) & ", " & IIf(TextBox52.Text = "", 0, TextBox52.Text.Replace(",", ".")) & ", " _
                 & IIf(TextBox51.Text = "", 0, TextBox51.Text.Replace(",", ".")) & ", " & IIf(TextBox49.Text = "", 0, TextBox49.Text.Replace(",", ".")) & ", " _
-                & IIf(TextBox79.Text = "", 0, TextBox79.Text.Replace(",", ".")) & ", " & IIf(TextBox78.Text = "", 0, TextBox78.Text.Replace(",", ".")) & ", " & IIf(TextBox77.Text = "", 0, TextBox77.Text.Replace(",", ".")) & ", " & IIf(TextBox76.Text = "", 0, TextBox76.Text.Replace(",", ".")) & ", '" & ComboBox3.Text & "')"
+                & IIf(TextBox79.Text = "", 0, TextBox79.Text.Replace(",", ".")) & ", " & IIf(TextBox78.Text = "", 0, TextBox78.Text.Replace(",", ".")) & ", " & IIf(TextBox77.Text = "", 0, TextBox77.Text.Replace(",", ".")) & ", " & IIf(TextBox76.Text = "", 0, TextBox76.Text.Replace(",", ".")) & ", @persona_destino)"
 
-            cnx.manipuladorDatos(instruciones_bulto)
+            Dim comando_bulto As New MySqlCommand(instruciones_bulto, cnx.conexion)
+            comando_bulto.Parameters.AddWithValue("@medios_carga", IIf(TextBox9.Text = "", "Sin especificar", TextBox9.Text))
+            comando_bulto.Parameters.AddWithValue("@medios_descarga", IIf(TextBox25.Text = "", "Sin especificar", TextBox25.Text))
+            comando_bulto.Parameters.AddWithValue("@persona_destino", ComboBox3.Text)
+            comando_bulto.ExecuteNonQuery()
 
             coste_bultos(GroupBox3)
             coste_bultos(GroupBox14)
@@ -112,8 +116,8 @@ Partial Public Class Bultos
             End If
 
             Dim numero_bulto_consulta As String = "SELECT orden_bulto, COUNT(orden_bulto)
-FROM prts_bultos WHERE id_porte_cabecera=" & TextBox45.Text
-            lect = cnx.consulta(numero_bulto_consulta)
+FROM prts_bultos WHERE id_porte_cabecera=@p0"
+            lect = consultaParametros(numero_bulto_consulta, TextBox45.Text)
 
             While lect.Read()
                 TextBox3.Text = CType(lect("COUNT(orden_bulto)"), String)
@@ -121,8 +125,8 @@ FROM prts_bultos WHERE id_porte_cabecera=" & TextBox45.Text
             lect.Close()
 
             Dim n_bulto As String = "SELECT MAX(id_bulto)
-FROM prts_bultos WHERE id_porte_cabecera=" & TextBox45.Text
-            lect = cnx.consulta(n_bulto)
+FROM prts_bultos WHERE id_porte_cabecera=@p0"
+            lect = consultaParametros(n_bulto, TextBox45.Text)
 
             While lect.Read()
                 nuevobulto = lect("MAX(id_bulto)")
@@ -254,7 +258,7 @@ WHERE id_porte_propio = @id_porte_propio AND revision = @revision AND id_bulto I
 
                     instruciones_bulto_espera = "INSERT INTO prts_bultos (id_porte_cabecera, revision_porte, id_ruta, origen, destino, largo, alto, ancho, peso, dimensiones, volumen, tipo_bulto, apilable, fragil, documentacion, medios_carga, medios_descarga, aereo_maritimo, paletizado, tipo_contenedor, orden_bulto, clasificacion, MRW_0830pb, MRW_1000pb, MRW_1200pb, MRW_1400pb, MRW_1900pb, MRW_0830s40_60, MRW_1000s40_60, MRW_1200s40_60, MRW_1400s40_60, MRW_1900s40_60, MRW_0830s60_80, MRW_1000s60_80, MRW_1200s60_80, MRW_1400s60_80, MRW_1900s60_80, MRW_0830sa_m, MRW_1000sa_m, MRW_1200sa_m, MRW_1400sa_m, MRW_1900sa_m, MRW_0830sotros, MRW_1000sotros, MRW_1200sotros, MRW_1400sotros, MRW_1900sotros, SEUR_0830pb, SEUR_1000pb, SEUR_1330pb, SEUR_1900pb, SEUR_0830sfijo, SEUR_1000sfijo, SEUR_1330sfijo, SEUR_1900sfijo, SEUR_0830scomb, SEUR_1000scomb, SEUR_1330scomb, SEUR_1900scomb, SEUR_0830sa_m, SEUR_1000sa_m, SEUR_1330sa_m, SEUR_1900sa_m, SEUR_0830sotros, SEUR_1000sotros, SEUR_1330sotros, SEUR_1900sotros, SEUR_0830ssabado, SEUR_1000ssabado, SEUR_1330ssabado, SEUR_1900ssabado, SEUR_0830s3000, SEUR_1000s3000, SEUR_1330s3000, SEUR_1900s3000, SEUR_0830snpal, SEUR_1000snpal, SEUR_1330snpal, SEUR_1900snpal, Camionpb, Camions1, Camions2, Camionsa_m, PersonaDestino)
         VALUES(" & Val(TextBox45.Text) & ", " & Val(TextBox46.Text) & ", " & Val(TextBox86.Text) & ", '" & ComboBox1.SelectedValue & "', '" & ComboBox2.SelectedValue & "', " & Val(TextBox4.Text) & ", " & Val(TextBox5.Text) & ", " & Val(TextBox6.Text) & ", " & Val(TextBox8.Text) & ", " & IIf(TextBox1.Text = "", 0, TextBox1.Text.Replace(".", "").Replace(",", ".")) & ", " _
-                & IIf(TextBox10.Text = "", 0, TextBox10.Text.Replace(",", ".")) & ", '" & rb5.Text & "', '" & rb.Text & "', '" & rb2.Text & "', '" & clasi_datos_generales & "', '" & IIf(TextBox9.Text = "", "Sin especificar", TextBox9.Text) & "', '" & IIf(TextBox25.Text = "", "Sin especificar", TextBox25.Text) & "', '" & resultado & "', '" & revision_num & "', '" & resultado_2 & "', " & Val(IIf(TextBox3.Text = "", 0, TextBox3.Text) + 1) & ", '" & resultado_clas_envio & "', " & IIf(TextBox11.Text = "", 0, TextBox11.Text.Replace(",", ".")) & ", " _
+                & IIf(TextBox10.Text = "", 0, TextBox10.Text.Replace(",", ".")) & ", '" & rb5.Text & "', '" & rb.Text & "', '" & rb2.Text & "', '" & clasi_datos_generales & "', @medios_carga, @medios_descarga, '" & resultado & "', '" & revision_num & "', '" & resultado_2 & "', " & Val(IIf(TextBox3.Text = "", 0, TextBox3.Text) + 1) & ", '" & resultado_clas_envio & "', " & IIf(TextBox11.Text = "", 0, TextBox11.Text.Replace(",", ".")) & ", " _
                 & IIf(TextBox12.Text = "", 0, TextBox12.Text.Replace(",", ".")) & ", " & IIf(TextBox13.Text = "", 0, TextBox13.Text.Replace(",", ".")) & ", " & IIf(TextBox14.Text = "", 0, TextBox14.Text.Replace(",", ".")) & ", " & IIf(TextBox15.Text = "", 0, TextBox15.Text.Replace(",", ".")) & ", " & IIf(TextBox20.Text = "", 0, TextBox20.Text.Replace(",", ".")) & ", " & IIf(TextBox19.Text = "", 0, TextBox19.Text.Replace(",", ".")) & ", " _
                 & IIf(TextBox18.Text = "", 0, TextBox18.Text.Replace(",", ".")) & ", " & IIf(TextBox17.Text = "", 0, TextBox17.Text.Replace(",", ".")) & ", " & IIf(TextBox16.Text = "", 0, TextBox16.Text.Replace(",", ".")) & ", " & IIf(TextBox26.Text = "", 0, TextBox26.Text.Replace(",", ".")) & ", " & IIf(TextBox24.Text = "", 0, TextBox24.Text.Replace(",", ".")) & ", " & IIf(TextBox23.Text = "", 0, TextBox23.Text.Replace(",", ".")) & ", " & IIf(TextBox22.Text = "", 0, TextBox22.Text.Replace(",", ".")) & ", " _
                 & IIf(TextBox21.Text = "", 0, TextBox21.Text.Replace(",", ".")) & ", " & IIf(TextBox31.Text = "", 0, TextBox31.Text.Replace(",", ".")) & ", " & IIf(TextBox30.Text = "", 0, TextBox30.Text.Replace(",", ".")) & ", " & IIf(TextBox29.Text = "", 0, TextBox29.Text.Replace(",", ".")) & ", " & IIf(TextBox28.Text = "", 0, TextBox28.Text.Replace(",", ".")) & ", " & IIf(TextBox27.Text = "", 0, TextBox27.Text.Replace(",", ".")) & ", " & IIf(TextBox36.Text = "", 0, TextBox36.Text.Replace(",", ".")) & ", " _
@@ -264,11 +268,15 @@ WHERE id_porte_propio = @id_porte_propio AND revision = @revision AND id_bulto I
                 & IIf(TextBox60.Text = "", 0, TextBox60.Text.Replace(",", ".")) & ", " & IIf(TextBox55.Text = "", 0, TextBox55.Text.Replace(",", ".")) & ", " & IIf(TextBox50.Text = "", 0, TextBox50.Text.Replace(",", ".")) & ", " & IIf(TextBox43.Text = "", 0, TextBox43.Text.Replace(",", ".")) & ", " & IIf(TextBox75.Text = "", 0, TextBox75.Text.Replace(",", ".")) & ", " _
                 & IIf(TextBox74.Text = "", 0, TextBox74.Text.Replace(",", ".")) & ", " & IIf(TextBox70.Text = "", 0, TextBox70.Text.Replace(",", ".")) & ", " & IIf(TextBox65.Text = "", 0, TextBox65.Text.Replace(",", ".")) & ", " & IIf(TextBox63.Text = "", 0, TextBox63.Text.Replace(",", ".")) & ", " & IIf(TextBox62.Text = "", 0, TextBox62.Text.Replace(",", ".")) & ", " & IIf(TextBox61.Text = "", 0, TextBox61.Text.Replace(",", ".")) & ", " _
                 & IIf(TextBox59.Text = "", 0, TextBox59.Text.Replace(",", ".")) & ", " & IIf(TextBox58.Text = "", 0, TextBox58.Text.Replace(",", ".")) & ", " & IIf(TextBox57.Text = "", 0, TextBox57.Text.Replace(",", ".")) & ", " & IIf(TextBox56.Text = "", 0, TextBox56.Text.Replace(",", ".")) & ", " & IIf(TextBox54.Text = "", 0, TextBox54.Text.Replace(",", ".")) & ", " _
-                & IIf(TextBox53.Text = "", 0, TextBox53.Text.Replace(",", ".")) & ", " & IIf(TextBox53.Text = "", 0, TextBox53.Text.Replace(",", ".")) & ", " _
+                & IIf(TextBox53.Text = "", 0, TextBox53.Text.Replace(",", ".")) & ", " & IIf(TextBox52.Text = "", 0, TextBox52.Text.Replace(",", ".")) & ", " _
                 & IIf(TextBox51.Text = "", 0, TextBox51.Text.Replace(",", ".")) & ", " & IIf(TextBox49.Text = "", 0, TextBox49.Text.Replace(",", ".")) & ", " _
-                & IIf(TextBox79.Text = "", 0, TextBox79.Text.Replace(",", ".")) & ", " & IIf(TextBox78.Text = "", 0, TextBox78.Text.Replace(",", ".")) & ", " & IIf(TextBox77.Text = "", 0, TextBox77.Text.Replace(",", ".")) & ", " & IIf(TextBox76.Text = "", 0, TextBox76.Text.Replace(",", ".")) & ", '" & ComboBox3.Text & "')"
+                & IIf(TextBox79.Text = "", 0, TextBox79.Text.Replace(",", ".")) & ", " & IIf(TextBox78.Text = "", 0, TextBox78.Text.Replace(",", ".")) & ", " & IIf(TextBox77.Text = "", 0, TextBox77.Text.Replace(",", ".")) & ", " & IIf(TextBox76.Text = "", 0, TextBox76.Text.Replace(",", ".")) & ", @persona_destino)"
 
-                    cnx.manipuladorDatos(instruciones_bulto_espera)
+                    Dim comando_bulto_espera As New MySqlCommand(instruciones_bulto_espera, cnx.conexion)
+                    comando_bulto_espera.Parameters.AddWithValue("@medios_carga", IIf(TextBox9.Text = "", "Sin especificar", TextBox9.Text))
+                    comando_bulto_espera.Parameters.AddWithValue("@medios_descarga", IIf(TextBox25.Text = "", "Sin especificar", TextBox25.Text))
+                    comando_bulto_espera.Parameters.AddWithValue("@persona_destino", ComboBox3.Text)
+                    comando_bulto_espera.ExecuteNonQuery()
 
                     coste_bultos(GroupBox3)
                     coste_bultos(GroupBox14)
@@ -277,8 +285,8 @@ WHERE id_porte_propio = @id_porte_propio AND revision = @revision AND id_bulto I
                     If cnx.isOpen = False Then cnx.abrirConexion()
 
                     Dim numero_bulto_consulta_2 As String = "SELECT orden_bulto, COUNT(orden_bulto)
-FROM prts_bultos WHERE id_porte_cabecera=" & TextBox45.Text
-                    lect = cnx.consulta(numero_bulto_consulta_2)
+FROM prts_bultos WHERE id_porte_cabecera=@p0"
+                    lect = consultaParametros(numero_bulto_consulta_2, TextBox45.Text)
 
                     While lect.Read()
                         TextBox3.Text = CType(lect("COUNT(orden_bulto)"), String)
@@ -286,8 +294,8 @@ FROM prts_bultos WHERE id_porte_cabecera=" & TextBox45.Text
                     lect.Close()
 
                     Dim n_bulto_2 As String = "SELECT MAX(id_bulto)
-FROM prts_bultos WHERE id_porte_cabecera=" & TextBox45.Text
-                    lect = cnx.consulta(n_bulto_2)
+FROM prts_bultos WHERE id_porte_cabecera=@p0"
+                    lect = consultaParametros(n_bulto_2, TextBox45.Text)
 
                     While lect.Read()
                         nuevobulto = lect("MAX(id_bulto)")

@@ -483,6 +483,7 @@ Partial Public Class Bultos
                 Dim archivo As New FileStream(direc, FileMode.Open)
                 clienteSftp.BufferSize = 4096
                 clienteSftp.UploadFile(archivo, s_i & "." & ext)
+                archivo.Close()
 
                 Dim query_upload_prt = "INSERT INTO prts_uploads_portes (id_upload, id_propio) VALUES (" & s_i & ", " & idpropio & ")"
                 cnx.manipuladorDatos(query_upload_prt)
@@ -493,7 +494,10 @@ Partial Public Class Bultos
             cnx.mytrans = Nothing
             cnx.cerrarConexion()
         Catch ex As Exception
+            MsgBox(ex.Message, vbExclamation, Text)
             cnx.mytrans.Rollback()
+            cnx.mytrans = Nothing
+            cnx.cerrarConexion()
         End Try
     End Sub
 #End Region

@@ -116,8 +116,8 @@ Public Class Certificar_Agencia
                 If Not CONN.isOpen Then CONN.abrirConexion()
                 'insertar en prts_facturas_agencias (una por una)
                 Dim query As String = "INSERT INTO prts_facturas_agencias (porte_agencia, fecha_agencia, asunto_agencia, base_imp_agencia, origen_agencia, num_factura_agencia, fecha_factura_agencia, 
-empleado_registrar, fecha_registrar, archivo_excel, num_linea_excel, agencia) VALUES ('" & IIf(n_porte = "#", "Null", MySqlHelper.EscapeString(n_porte)) & "', '" & IIf(fecha_salida = "#", "Null", fecha_salida) & "',
-'" & IIf(asunto = "#", "Null", MySqlHelper.EscapeString(asunto)) & "', " & IIf(importe = "#", "Null", "'" & MySqlHelper.EscapeString(importe.Replace(",", ".")) & "'") & ", '" & IIf(origen = "#", "Null", MySqlHelper.EscapeString(origen)) & "', 
+empleado_registrar, fecha_registrar, archivo_excel, num_linea_excel, agencia) VALUES (" & IIf(n_porte = "#", "Null", "'" & MySqlHelper.EscapeString(n_porte) & "'") & ", '" & IIf(fecha_salida = "#", "Null", fecha_salida) & "',
+" & IIf(asunto = "#", "Null", "'" & MySqlHelper.EscapeString(asunto) & "'") & ", " & IIf(importe = "#", "Null", "'" & MySqlHelper.EscapeString(importe.Replace(",", ".")) & "'") & ", " & IIf(origen = "#", "Null", "'" & MySqlHelper.EscapeString(origen) & "'") & ", 
 '" & MySqlHelper.EscapeString(factura) & "', '" & fecha_casar & "', " & _auth_id & ", Now(), '" & MySqlHelper.EscapeString(archivo) & "', " & fila & ", " & agencia & ")"
                 CONN.manipuladorDatos(query)
                 CONN.cerrarConexion()
@@ -782,18 +782,19 @@ GROUP BY c.id_porte_cabecera"
         End If
     End Sub
     Private Sub Button25_Click(sender As Button, e As EventArgs) Handles Button25.Click
+        ' The flag changes first, so the filter shows the state that the button now names.
         If bt_ocultar_casados = 0 Then
+            bt_ocultar_casados = 1
             Call filtrado_ocultar_casados_solvirel()
             sender.BackColor = Color.PaleGreen
             sender.ForeColor = SystemColors.ControlText
             sender.Text = "Mostrar Casados"
-            bt_ocultar_casados = 1
         ElseIf bt_ocultar_casados = 1 Then
+            bt_ocultar_casados = 0
             Call filtrado_ocultar_casados_solvirel()
             sender.BackColor = SystemColors.Control
             sender.ForeColor = SystemColors.ControlText
             sender.Text = "Ocultar Casados"
-            bt_ocultar_casados = 0
         End If
     End Sub
     Private Sub filtrado_ocultar_casados_solvirel()

@@ -367,6 +367,8 @@ FROM
 		dp.entrega_servicio 
 	FROM
 		prts_datos_porte AS dp 
+	WHERE
+		dp.revision_porte = (SELECT MAX( d2.revision_porte ) FROM prts_datos_porte AS d2 WHERE d2.id_porte_cabecera = dp.id_porte_cabecera) 
 	GROUP BY
 		dp.id_porte_cabecera 
 	ORDER BY
@@ -476,6 +478,8 @@ ORDER BY
 
 
     Private Sub DataGridView4_CellDoubleClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView4.CellDoubleClick
+        ' A double-click on the column headers has no row.
+        If e.RowIndex < 0 Then Exit Sub
         TextBox45.Enabled = True
         ' Column 6 holds id_propio from the grid query. It becomes the id_propio written to
         ' prts_estados_porte below.

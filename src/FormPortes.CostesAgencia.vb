@@ -87,15 +87,17 @@ WHERE
             Dim idestadoporte As Integer = lect("id_estado_porte")
             Dim idpropio As Integer = lect("id_propio")
             Dim idestado As Integer = lect("id_tipo_estado")
-            Dim fechainicio As String = IIf(IsDBNull(lect("fecha_inicio")), "", lect("fecha_inicio"))
+            Dim fechainicio As Object = IIf(IsDBNull(lect("fecha_inicio")), Nothing, lect("fecha_inicio"))
             Dim fechafin As String = IIf(IsDBNull(lect("fecha_fin")), "", lect("fecha_fin"))
             Dim estado As String = IIf(IsDBNull(lect("tipo_estado")), "", lect("tipo_estado"))
             Dim revision As Integer = IIf(IsDBNull(lect("revision")), "", lect("revision"))
             Dim nombre As String = IIf(IsDBNull(lect("nombre_completo")), "", lect("nombre_completo"))
 
-            DataGridView5.Rows.Add(estado, fechainicio, nombre, revision)
-            ' Sorting after each add leaves the history newest first by start date; the date is
-            ' compared as text, so order follows its string form.
+            Dim fila_estado As Integer = DataGridView5.Rows.Add(estado, fechainicio, nombre, revision)
+            ' Mono compares a cell as a date only when the cell's own ValueType says so.
+            DataGridView5.Rows(fila_estado).Cells(1).ValueType = GetType(Date)
+            ' Sorting after each add leaves the history newest first by start date; the cell holds
+            ' the date itself, so it is compared as a date.
             DataGridView5.Sort(DataGridView5.Columns(1), System.ComponentModel.ListSortDirection.Descending)
         End While
         lect.Close()
@@ -192,7 +194,7 @@ WHERE
             cnx.cerrarConexion()
 
         Catch ex As Exception
-            MsgBox("Error numero: " + Err.Description, Err.Number, Err.Description)
+            MsgBox("Error numero: " & Err.Number & " " & Err.Description, MsgBoxStyle.Critical, Err.Description)
         End Try
 
     End Sub

@@ -55,12 +55,13 @@ Public Class Funciones
         Dim miFK As String = "destinatario@empresa.example"
         Dim swTO As Integer = 1
         Dim delimiter As String = ";"
-        ' Each ';'-separated piece of cD is handed to To.Add as its own address.
+        ' Each ';'-separated piece of cD is handed to To.Add as its own address; blank pieces are
+        ' skipped.
         Dim arTO As Array = cD.Split(delimiter)
         Select Case swTO
             Case 1 ' Nueva refacturable
                 For Each SD As String In arTO
-                    mensaje.To.Add(SD)
+                    If SD.Trim() <> "" Then mensaje.To.Add(SD)
                 Next
             Case 2 ' Material de Solvirel disponible
                 mensaje.To.Add(miFK)

@@ -14,7 +14,7 @@ Partial Public Class SolicitudPorteBasica
         ' An empty combo text maps to 0, which the insert writes as SQL Null rather than an id.
         Dim palabra_clave As Integer = CType(IIf(ComboBox7.Text = "", 0, ComboBox7.SelectedValue), Integer)
         Dim sub_asunto As Integer = CType(IIf(ComboBox8.Text = "", 0, ComboBox8.SelectedValue), Integer)
-        Dim fecha As String = Date.Now.ToString("yyyy-MM-dd hh:mm:ss")
+        Dim fecha As String = Date.Now.ToString("yyyy-MM-dd HH:mm:ss")
         Dim palabrauso As String = TextBox18.Text
         Dim clasificacion As RadioButton = GroupBoxClasificacionEnvioAsuntoDatosGenerales.Controls.OfType(Of RadioButton)().FirstOrDefault(Function(r) r.Checked)
         Dim observaciones As String = TextBox8.Text

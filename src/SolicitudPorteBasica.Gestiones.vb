@@ -242,7 +242,7 @@ ORDER BY
         Dim id_estado_porte As Integer
         Dim id_porte_cabecera As Integer
         Dim id_tipo_estado As Integer
-        Dim inicio As String
+        Dim inicio As Object
         Dim fin As String
         Dim tipo As String
         Dim revision As Integer
@@ -269,16 +269,18 @@ WHERE
             id_estado_porte = lect("id_estado_porte")
             id_porte_cabecera = lect("id_propio")
             id_tipo_estado = lect("id_tipo_estado")
-            inicio = IIf(IsDBNull(lect("fecha_inicio")), "", lect("fecha_inicio"))
+            inicio = IIf(IsDBNull(lect("fecha_inicio")), Nothing, lect("fecha_inicio"))
             fin = IIf(IsDBNull(lect("fecha_fin")), "", lect("fecha_fin"))
             tipo = IIf(IsDBNull(lect("tipo_estado")), "", lect("tipo_estado"))
             revision = IIf(IsDBNull(lect("revision")), 0, lect("revision"))
             gestion = IIf(IsDBNull(lect("nombre_completo")), "", lect("nombre_completo"))
             ' The cell order must match the column order of DataGridView3: type, start, handler,
             ' revision.
-            DataGridView3.Rows.Add(New Object() {tipo, inicio, gestion, revision})
+            Dim fila_estado As Integer = DataGridView3.Rows.Add(New Object() {tipo, inicio, gestion, revision})
+            ' Mono compares a cell as a date only when the cell's own ValueType says so.
+            DataGridView3.Rows(fila_estado).Cells(1).ValueType = GetType(Date)
 
-            ' The sort is descending on column 1, which holds the start value as text.
+            ' The sort is descending on column 1, which holds the start date as a date.
             DataGridView3.Sort(DataGridView3.Columns(1), System.ComponentModel.ListSortDirection.Descending)
             DataGridView3.AllowUserToAddRows = False
         End While

@@ -229,6 +229,7 @@ Public Class SubirArchivos
                             ' 4 * 1024 = 4096 bytes per SFTP write.
                             sftp.BufferSize = 4 * 1024
                             sftp.UploadFile(pdf, id_upload_nuevo & "." & extension_archivo)
+                            pdf.Close()
 
                             consulta = "INSERT INTO empleados_uploads_cursos (id_empleado, id_curso,f_realizacion, id_upload, id_empleado_mod, fh_ult_mod, id_empleado_creacion, fh_creacion)
                                         VALUES (" & cod_empleado & ", " & cod_curso & ", " & fecha_inicio_bis & ", " & id_upload_nuevo & ", " & _auth_id & ", Now(), " & _auth_id & ", Now())"
@@ -253,6 +254,7 @@ Public Class SubirArchivos
                                     Dim pdf As New FileStream(path_file & nombre_archivo, FileMode.Open)
                                     sftp.BufferSize = 4 * 1024
                                     sftp.UploadFile(pdf, id_upload_nuevo & "." & extension_archivo)
+                                    pdf.Close()
 
 
                                     ' Reinserting the existing id_curso_empleado hits the
@@ -286,6 +288,7 @@ Public Class SubirArchivos
                                         Dim pdf As New FileStream(path_file & nombre_archivo, FileMode.Open)
                                         sftp.BufferSize = 4 * 1024
                                         sftp.UploadFile(pdf, id_upload_nuevo & "." & extension_archivo)
+                                        pdf.Close()
 
                                         consulta = "INSERT INTO empleados_uploads_cursos (id_curso_empleado, id_upload, id_empleado_mod, fh_ult_mod) SELECT e.id_curso_empleado, " & id_upload_nuevo & " AS id_upload, " & _auth_id & " AS id_empleado_mod, '" & f_upload & "' AS fh_ult_mod  FROM empleados_uploads_cursos AS e 
                                     LEFT JOIN cursos AS c ON c.id_curso=e.id_curso WHERE e.id_empleado = " & cod_empleado & " AND e.id_curso = " & cod_curso & " AND e.f_realizacion = (select max(eu.f_realizacion) from 
@@ -313,6 +316,7 @@ Public Class SubirArchivos
                                         Dim pdf As New FileStream(path_file & nombre_archivo, FileMode.Open)
                                         sftp.BufferSize = 4 * 1024
                                         sftp.UploadFile(pdf, id_upload_nuevo & "." & extension_archivo)
+                                        pdf.Close()
 
                                         consulta = "INSERT INTO empleados_uploads_cursos (id_empleado, id_curso,f_realizacion, id_upload, id_empleado_mod, fh_ult_mod, id_empleado_creacion, fh_creacion)
                                         VALUES (" & cod_empleado & ", " & cod_curso & ", " & fecha_inicio_bis & ", " & id_upload_nuevo & ", " & _auth_id & ", Now(), " & _auth_id & ", Now())"

@@ -47,6 +47,8 @@ Public Class autenticarLDAP
             End While
             lect.Close()
             cnx.cerrarConexion()
+            ' An employee who is not active, or has no row, is refused.
+            If is_empleado_activo = 0 Then Return False
         Catch ex As Exception
             ' A database failure also returns False, although validado has already been set to
             ' True.

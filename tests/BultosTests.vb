@@ -214,13 +214,18 @@ Public Class BultosTests
             Medidas(b, "500", "400", "300", "20")
         End Using
         Assert.Equal(Num(b.TextBox11), precio)
+        ' Loading means with a quote, the first no-pallet box alone, and SEUR's 10:00 no-pallet price
+        ' of its own are saved as given.
         Using d As New Dialogos
             Medidas(b, "1200", "800", "600", "45")
+            b.TextBox9.Text = "Grúa d'obra"
+            b.CheckBox3.Checked = True
+            b.TextBox52.Text = "3,25"
             b.Button1.PerformClick()
             Assert.Empty(d.Textos)
         End Using
         Assert.Equal(3, CInt(Consulta("SELECT COUNT(*) FROM prts_bultos WHERE id_porte_cabecera = @p0", p(0))))
-        Assert.Equal(1, CInt(Consulta("SELECT COUNT(*) FROM prts_bultos WHERE id_porte_cabecera = @p0 AND peso = 45", p(0))))
+        Assert.Equal("Grúa d'obra|Grúa d'obra|No paletizado A|3.25", CStr(Consulta("SELECT CONCAT_WS('|', medios_carga, medios_descarga, paletizado, SEUR_1000snpal) FROM prts_bultos WHERE id_porte_cabecera = @p0 AND peso = 45", p(0))))
     End Sub
 
     ' ButtonSubir uploads the listed file by SFTP and records it for the shipment; the form's
@@ -230,6 +235,14 @@ Public Class BultosTests
         Dim p = NuevoPorte()
         Dim nombre = "adjunto_" & Guid.NewGuid().ToString("N")
         Dim b = Incluir(p, BultoEnEspera(nombre, "NO"))
+        ' A file that is not there is reported, and nothing is recorded.
+        b.ListBox1.Items.Add(IO.Path.Combine(IO.Path.GetTempPath(), "no_esta_" & nombre & ".txt"))
+        Using d As New Dialogos
+            b.ButtonSubir.PerformClick()
+            Assert.Contains("no_esta_" & nombre, Assert.Single(d.Textos))
+        End Using
+        Assert.Equal(0L, Consulta("SELECT COUNT(*) FROM prts_uploads_portes WHERE id_propio = @p0", p(0)))
+        b.ListBox1.Items.Clear()
         Dim ruta = IO.Path.Combine(IO.Path.GetTempPath(), nombre & ".txt")
         IO.File.WriteAllText(ruta, "contenido " & nombre)
         b.ListBox1.Items.Add(ruta)

@@ -38,7 +38,7 @@ Public Class CertificarTests
                          New Object() {"AG-2", #1/20/2031#, "Obra Hospital Norte", 7, "Madrid"},
                          New Object() {"AG-3", #1/15/2031#, "Obra Hospital Norte", 20.25, "Madrid"},
                          New Object() {"AG-4", #1/16/2031#, "Otro", 3, "Coruña"},
-                         New Object() {"AG-5", #1/17/2031#, "Otro", 4, "Coruña"}}
+                         New Object() {"AG-5", #1/17/2031#, "Otro", 4, Nothing}}
             For f = 0 To 5
                 For k = 0 To 4
                     h.Cells(f + 1, k + 1).Value = filas(f)(k)
@@ -87,6 +87,8 @@ Public Class CertificarTests
         Assert.Equal("Obra Hospital Norte|2031-01-15|20.25|2031-02-01|1001",
                      Consulta("SELECT CONCAT_WS('|', asunto_agencia, fecha_agencia, base_imp_agencia, fecha_factura_agencia, empleado_registrar) FROM prts_facturas_agencias WHERE id_linea_factura_agencia = @p0", Linea(4)))
         Assert.Equal("Varios/1", Consulta("SELECT asunto_agencia FROM prts_facturas_agencias WHERE id_linea_factura_agencia = @p0", Linea(2)))
+        ' An empty origin cell is stored as NULL.
+        Assert.Equal(1L, Consulta("SELECT origen_agencia IS NULL FROM prts_facturas_agencias WHERE id_linea_factura_agencia = @p0", Linea(6)))
         Assert.Equal(5, c.DataGridView2.Rows.Count)
         Assert.Equal("44,75 €", c.TextBox6.Text)
         Using d As New Dialogos
@@ -181,6 +183,11 @@ Public Class CertificarTests
             Assert.Contains("El porte está casado, no se puede modificar", d.Textos)
         End Using
         Assert.Equal(1D, Consulta("SELECT SUM(casado) FROM prts_facturas_agencias WHERE num_factura_agencia = @p0", factura))
+        ' "Ocultar Casados" hides the married shipment A; "Mostrar Casados" shows both again.
+        c.Button25.PerformClick()
+        Assert.Equal({CStr(porteB)}, c.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)))
+        c.Button25.PerformClick()
+        Assert.Equal(2, c.DataGridView1.Rows.Count)
     End Sub
 
     <Fact>

@@ -66,14 +66,20 @@ Public Class GestorTests
         Assert.Equal("comunicado agencia", fila.Cells(3).Value)
         Assert.Equal(Drawing.Color.Green, fila.DefaultCellStyle.BackColor)
         Assert.DoesNotContain(filas, Function(f) CStr(f.Cells(6).Value) = CStr(abierto))
+        ' A double-click on the column headers (row -1, as .NET reports it) opens nothing.
+        g.GetType().GetMethod("DataGridView4_CellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {g.DataGridView4, New DataGridViewCellEventArgs(0, -1)})
+        Assert.Equal("", g.TextBox45.Text)
     End Sub
 
     <Fact>
     Public Sub Doble_clic_toma_un_porte_solicitado_en_su_revision()
         Dim id = NuevoPorte(2, revision:=1)
         Consulta("UPDATE prts_cabecera_portes SET palabra_clave = CONCAT('Objeto rev', revision_porte) WHERE id_propio = @p0", id)
+        Consulta("UPDATE prts_datos_porte SET entrega_agencia = 'MRW' WHERE id_porte_cabecera = @p0 AND revision_porte = 1", id)
         Dim g = Gestor()
         Dim fila = g.DataGridView4.Rows.Cast(Of DataGridViewRow)().Single(Function(f) CStr(f.Cells(6).Value) = CStr(id))
+        ' The board shows the latest revision's carrier.
+        Assert.Equal("MRW", fila.Cells(8).Value)
         Dim antes = CuantosCorreos()
         Using d As New Dialogos
             Lanzar(g.DataGridView4, "OnCellDoubleClick", New DataGridViewCellEventArgs(0, fila.Index))
@@ -113,7 +119,11 @@ Public Class GestorTests
 
     <Fact>
     Public Sub Siguientes_estados_de_un_porte_recogido()
-        Dim g = Cargado(NuevoPorte(6))
+        Dim id = NuevoPorte(6)
+        Consulta("INSERT INTO prts_estados_porte (id_propio, id_tipo_estado, fecha_inicio, fecha_fin, revision, cod_empleado) VALUES (@p0, 2, '2020-12-31 10:00:00', NOW() - INTERVAL 1 DAY, 0, 1001)", id)
+        Dim g = Cargado(id)
+        ' The history is newest first by date.
+        Assert.Equal({"recogido", "solicitado"}, g.DataGridView5.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
         Dim estados = CType(g.ComboBox7.DataSource, DataTable).Rows.Cast(Of DataRow)().Select(Function(r) r("estado")).ToArray()
         Assert.Equal({"seguimiento", "entregado", "solicitado", "incidencia"}, estados)
         ' Each row carries the id of the state it shows.

@@ -79,4 +79,22 @@ Public Class LoginTests
         Assert.True(p.Visible)
         Assert.Null(Abierto(Of WindowsApp3.SolicitudPorteBasica)())
     End Sub
+
+    ' An employee marked inactive is refused though the directory accepts the password.
+    <Fact>
+    Public Sub Empleado_inactivo_no_entra()
+        Consulta("UPDATE empleados SET is_activo_doraemon = 0 WHERE cod_empleado = 5043")
+        Try
+            Dim p = Login()
+            p.email.Text = "usuario5043"
+            p.password.Text = "Usuario5043"
+            Using d As New Dialogos
+                p.btn_autenticar.PerformClick()
+                Assert.Equal({"Error de autenticación, compruebe los datos."}, d.Textos)
+            End Using
+            Assert.Null(Abierto(Of WindowsApp3.SolicitudPorteBasica)())
+        Finally
+            Consulta("UPDATE empleados SET is_activo_doraemon = 1 WHERE cod_empleado = 5043")
+        End Try
+    End Sub
 End Class

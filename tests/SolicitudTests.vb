@@ -70,7 +70,8 @@ Public Class SolicitudTests
         End Using
         Dim s = Abrir()
         Rellenar(s, m)
-        s.TextBox41.Text = "extra" & m & "@empresa.example"
+        ' The blank piece after the trailing separator is left out.
+        s.TextBox41.Text = "extra" & m & "@empresa.example; "
         Dim antes = CuantosCorreos()
         Dim textos = Guardar(s)
         Assert.Equal({"Si el porte pasa por aduana, ¿Ha rellenado el formulario correspondiente? (Si el porte no pasa por aduana pulse directamente SI)", "Su mensaje de correo ha sido enviado."}, textos)
@@ -192,6 +193,7 @@ Public Class SolicitudTests
         ' A number that does not exist loads nothing.
         Cargar(s, 9999999)
         Assert.Equal("", s.TextBox44.Text)
+        Consulta("UPDATE prts_estados_porte SET fecha_inicio = '2020-12-31 10:00:00' WHERE id_propio = @p0 AND id_tipo_estado = 1", id)
         Using d As New Dialogos
             Cargar(s, id)
             Assert.Empty(d.Textos)
@@ -208,8 +210,8 @@ Public Class SolicitudTests
         Assert.True(s.RadioButton1900.Checked)
         Assert.Equal({"400", "1200"}, s.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
         Assert.Equal("2", s.TextBox19.Text)
-        Assert.Contains("solicitado", s.DataGridView3.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
-        Assert.Contains("abierto", s.DataGridView3.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+        ' The history is newest first by date.
+        Assert.Equal({"solicitado", "abierto"}, s.DataGridView3.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
         Assert.True(s.ComboBox18.Items.Count > 0)
         ' A new form loads it whole when its destination is the first row of its list.
         Consulta("UPDATE prts_elementos_ruta SET id_direccionDelegacion = 3 WHERE odp = 'Destino' AND id_ruta = (SELECT id_ruta FROM prts_datos_porte WHERE id_porte_cabecera = @p0)", id)
