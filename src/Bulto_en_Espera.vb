@@ -84,7 +84,9 @@ Public Class Bulto_en_Espera
         While lect.Read
             Dim fechaenvio As Object = IIf(IsDBNull(lect("fecha_entrega")), Nothing, lect("fecha_entrega"))
             Dim fechaEnv As String = IIf(IsDBNull(lect("fecha_envio")), "", lect("fecha_envio"))
-            DataGridView1.Rows.Add(lect("id_bulto_espera"), lect("asunto_"), lect("origen_"), lect("destino_"), fechaenvio, lect("bulto_independiente"), lect("id_porte_propio"), lect("revision"), lect("id_ruta"), lect("id_bulto"), fechaEnv, lect("clasificacion"))
+            Dim fila_espera As Integer = DataGridView1.Rows.Add(lect("id_bulto_espera"), lect("asunto_"), lect("origen_"), lect("destino_"), fechaenvio, lect("bulto_independiente"), lect("id_porte_propio"), lect("revision"), lect("id_ruta"), lect("id_bulto"), fechaEnv, lect("clasificacion"))
+            ' Mono compares a cell as a date only when the cell's own ValueType says so.
+            DataGridView1.Rows(fila_espera).Cells(4).ValueType = GetType(Date)
             DataGridView1.Sort(DataGridView1.Columns(4), System.ComponentModel.ListSortDirection.Descending)
         End While
         lect.Close()

@@ -116,9 +116,13 @@ Public Class BultosTests
         Dim id = CInt(Consulta("SELECT id_bulto_espera FROM prts_bulto_espera WHERE medios_carga = @p0", marca))
         Assert.Equal("1|2|400|300|200|10|900.00|Paquete|Sí|Sí|1002|1004|2|2031-03-04|SI|Materiales|" & marca,
                      CStr(Consulta("SELECT CONCAT_WS('|', origen, destino, largo, alto, ancho, peso, dimensiones, tipo_bulto, apilable, fragil, persona_contacto_origen, persona_contacto_destino, asunto, fecha_entrega, bulto_independiente, clasificacion, medios_descarga) FROM prts_bulto_espera WHERE id_bulto_espera = @p0", id)))
+        BultoEnEspera(marca & " antes", "SI")
         Abierto(Of FormPortes)().Button10.PerformClick()
         Dim be = Abierto(Of Bulto_en_Espera)()
         Dim fila = be.DataGridView1.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = CStr(id))
+        ' The latest delivery date comes first.
+        Dim fechas = be.DataGridView1.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CDate(r.Cells(4).Value)).ToList()
+        Assert.Equal(fechas.OrderByDescending(Function(x) x), fechas)
         Assert.Equal({"Obra Hospital Norte", "Delegación Madrid", "Delegación Coruña", "SI"}, {fila.Cells(1).Value, fila.Cells(2).Value, fila.Cells(3).Value, fila.Cells(5).Value})
     End Sub
 
