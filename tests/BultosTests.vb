@@ -229,6 +229,7 @@ Public Class BultosTests
             Assert.Empty(d.Textos)
         End Using
         Assert.Equal(3, CInt(Consulta("SELECT COUNT(*) FROM prts_bultos WHERE id_porte_cabecera = @p0", p(0))))
+        Assert.Equal(1, CInt(Consulta("SELECT COUNT(*) FROM prts_bultos WHERE id_porte_cabecera = @p0 AND peso = 45", p(0))))
         Assert.Equal("Grúa d'obra|Grúa d'obra|No paletizado A|3.25", CStr(Consulta("SELECT CONCAT_WS('|', medios_carga, medios_descarga, paletizado, SEUR_1000snpal) FROM prts_bultos WHERE id_porte_cabecera = @p0 AND peso = 45", p(0))))
     End Sub
 
