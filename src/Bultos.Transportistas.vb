@@ -105,7 +105,8 @@ Partial Public Class Bultos
 
             cnx.cerrarConexion()
         Catch Exception As Exception
-            MsgBox("Error numero: " & Err().Description, Err().Number, Err().Description)
+            MsgBox("Error numero: " & Err.Number & " " & Err.Description, MsgBoxStyle.Critical, Err.Description)
+            cnx.cerrarConexion()
         End Try
     End Sub
 
@@ -134,11 +135,12 @@ Partial Public Class Bultos
         For Each tran In dt.Rows
             j = j
             Dim drn As String = Val(tran.Item("id_agencia"))
-            Dim precio As String = Val(tran.Item("precio_base"))
-            Dim disp As String = Val(tran.Item("disponibilidad"))
-            Dim suplemento As String = Val(tran.Item("suplemento"))
-            Dim aereo As String = Val(tran.Item("aereo_maritimo"))
-            Dim total As String = Val(tran.Item("total"))
+            ' The amounts are kept as the text Button8 saved ("450,50"), which Val would cut at the comma.
+            Dim precio As String = tran.Item("precio_base").ToString
+            Dim disp As String = tran.Item("disponibilidad").ToString
+            Dim suplemento As String = tran.Item("suplemento").ToString
+            Dim aereo As String = tran.Item("aereo_maritimo").ToString
+            Dim total As String = tran.Item("total").ToString
 
             For Each txt As Control In GroupBox7.Controls
                 If TypeOf txt Is ComboBox Then

@@ -70,13 +70,13 @@ Public Class Certificar_Agencia
         Dim APP, libro, hoja As Object
 
         ' This is the first sheet row to read, and the loop includes both ends. An empty box gives
-        ' 0.
-        Dim linea_inicio As Integer = IIf(TextBox17.Text = "", 0, TextBox17.Text)
+        ' 1, the sheet's first row.
+        Dim linea_inicio As Integer = IIf(TextBox17.Text = "", 1, TextBox17.Text)
         Dim linea_fin As Integer
         Dim n_porte, asunto, fecha_salida, origen, importe As String
         If opcion = 1 Then
             ' Each box holds a single column letter (MaxLength 1), so only columns A to Z can be
-            ' used. "#" marks a box left empty.
+            ' used. "#" marks a box left empty, whose value is stored as NULL.
             Dim lin_prt As String = IIf(TextBox2.Text = "", "#", TextBox2.Text)
             Dim lin_fch_sal As String = IIf(TextBox4.Text = "", "#", TextBox4.Text)
             ' Going by how they are used below, lin_n_fact is the subject column and lin_fch_fct
@@ -93,35 +93,44 @@ Public Class Certificar_Agencia
 
             'abre una ventana de diálogo para seleccionar el archivo
             With OpenFileDialog1
-                .ShowDialog()
+                If .ShowDialog() <> DialogResult.OK Then
+                    APP.Quit()
+                    Return table4_0
+                End If
             End With
             Dim archivo As String = OpenFileDialog1.FileName
 
-            libro = APP.Workbooks.Open(archivo, True, True, , "")
-            hoja = libro.Worksheets("Hoja1")
-            ' The last row is found by moving up from B60000, so the final data line must have a
-            ' value in column B. Rows past 60000 are not read.
-            linea_fin = hoja.Range("B60000").End(Excel.XlDirection.xlUp).Row
-            For fila As Integer = linea_inicio To linea_fin
-                n_porte = IIf(IsNothing(hoja.Cells(fila, lin_prt).Value), "#", hoja.Cells(fila, lin_prt).Value)
-                ' Each row in range needs a date that parses. A failure stops the loop, and the
-                ' rows inserted before it stay in the table.
-                fecha_salida = IIf(IsNothing(Format(DateTime.Parse(hoja.Cells(fila, lin_fch_sal).Value), "yyyy-MM-dd")), "#", Format(DateTime.Parse(hoja.Cells(fila, lin_fch_sal).Value), "yyyy-MM-dd"))
-                ' Dashes become slashes before storing. Subject matching later compares this text
-                ' exactly.
-                asunto = If(IsNothing(hoja.Cells(fila, lin_n_fact).Value), "#", hoja.Cells(fila, lin_n_fact).Value.ToString().Replace("-", "/"))
-                importe = IIf(IsNothing(hoja.Cells(fila, lin_fch_fct).Value), "#", hoja.Cells(fila, lin_fch_fct).Value)
-                origen = IIf(IsNothing(hoja.Cells(fila, lin_origen).Value), "#", hoja.Cells(fila, lin_origen).Value)
+            ' A failure while reading is shown, and Excel is still closed below.
+            Try
+                libro = APP.Workbooks.Open(archivo, True, True, , "")
+                hoja = libro.Worksheets("Hoja1")
+                ' The last row is found by moving up from B60000, so the final data line must have a
+                ' value in column B. Rows past 60000 are not read.
+                linea_fin = hoja.Range("B60000").End(Excel.XlDirection.xlUp).Row
+                For fila As Integer = linea_inicio To linea_fin
+                    n_porte = If(lin_prt = "#" OrElse IsNothing(hoja.Cells(fila, lin_prt).Value), "#", hoja.Cells(fila, lin_prt).Value)
+                    ' An empty date cell is stored as NULL. A date that does not parse stops the loop,
+                    ' and the rows inserted before it stay in the table.
+                    fecha_salida = If(lin_fch_sal = "#" OrElse IsNothing(hoja.Cells(fila, lin_fch_sal).Value), "#", Format(DateTime.Parse(hoja.Cells(fila, lin_fch_sal).Value), "yyyy-MM-dd"))
+                    ' Dashes become slashes before storing. Subject matching later compares this text
+                    ' exactly.
+                    asunto = If(lin_n_fact = "#" OrElse IsNothing(hoja.Cells(fila, lin_n_fact).Value), "#", hoja.Cells(fila, lin_n_fact).Value.ToString().Replace("-", "/"))
+                    importe = If(lin_fch_fct = "#" OrElse IsNothing(hoja.Cells(fila, lin_fch_fct).Value), "#", hoja.Cells(fila, lin_fch_fct).Value)
+                    origen = If(lin_origen = "#" OrElse IsNothing(hoja.Cells(fila, lin_origen).Value), "#", hoja.Cells(fila, lin_origen).Value)
 
-                If Not CONN.isOpen Then CONN.abrirConexion()
-                'insertar en prts_facturas_agencias (una por una)
-                Dim query As String = "INSERT INTO prts_facturas_agencias (porte_agencia, fecha_agencia, asunto_agencia, base_imp_agencia, origen_agencia, num_factura_agencia, fecha_factura_agencia, 
-empleado_registrar, fecha_registrar, archivo_excel, num_linea_excel, agencia) VALUES (" & IIf(n_porte = "#", "Null", "'" & MySqlHelper.EscapeString(n_porte) & "'") & ", '" & IIf(fecha_salida = "#", "Null", fecha_salida) & "',
+                    If Not CONN.isOpen Then CONN.abrirConexion()
+                    'insertar en prts_facturas_agencias (una por una)
+                    Dim query As String = "INSERT INTO prts_facturas_agencias (porte_agencia, fecha_agencia, asunto_agencia, base_imp_agencia, origen_agencia, num_factura_agencia, fecha_factura_agencia, 
+empleado_registrar, fecha_registrar, archivo_excel, num_linea_excel, agencia) VALUES (" & IIf(n_porte = "#", "Null", "'" & MySqlHelper.EscapeString(n_porte) & "'") & ", " & IIf(fecha_salida = "#", "Null", "'" & fecha_salida & "'") & ",
 " & IIf(asunto = "#", "Null", "'" & MySqlHelper.EscapeString(asunto) & "'") & ", " & IIf(importe = "#", "Null", "'" & MySqlHelper.EscapeString(importe.Replace(",", ".")) & "'") & ", " & IIf(origen = "#", "Null", "'" & MySqlHelper.EscapeString(origen) & "'") & ", 
 '" & MySqlHelper.EscapeString(factura) & "', '" & fecha_casar & "', " & _auth_id & ", Now(), '" & MySqlHelper.EscapeString(archivo) & "', " & fila & ", " & agencia & ")"
-                CONN.manipuladorDatos(query)
+                    CONN.manipuladorDatos(query)
+                    CONN.cerrarConexion()
+                Next
+            Catch ex As Exception
+                MsgBox("Error: " & ex.Message)
                 CONN.cerrarConexion()
-            Next
+            End Try
         End If
 
         'INFORME
@@ -414,14 +423,16 @@ GROUP BY c.id_porte_cabecera"
             ' num_porte, 2 asunto, 3 Fecha_salida, 16 importe, 17 casado. Adding or moving a
             ' column in that SELECT changes what every index here points to.
             cruz_m_porte = fila_m.Cells(1).Value 'linea_porte
-            cruz_m_asunto = fila_m.Cells(2).Value
-            cruz_m_fecha = fila_m.Cells(3).Value
+            ' A shipment without subject or route date has "" there, which no carrier line matches.
+            cruz_m_asunto = If(IsDBNull(fila_m.Cells(2).Value), "", fila_m.Cells(2).Value)
+            cruz_m_fecha = If(IsDBNull(fila_m.Cells(3).Value), "", fila_m.Cells(3).Value)
 
             For Each fila_a As DataGridViewRow In DataGridView2.Rows
                 'recupera solo la parte importante
-                If Not IsDBNull(fila_a.Cells(1).Value) Then c_porte_mirar_a = fila_a.Cells(1).Value
-                If Not IsDBNull(fila_a.Cells(2).Value) Then c_a_mirar_a = fila_a.Cells(2).Value
-                If Not IsDBNull(fila_a.Cells(3).Value) Then f_mirar_a = fila_a.Cells(3).Value
+                ' An empty cell gives "#", so no value of the line before is kept.
+                c_porte_mirar_a = If(IsDBNull(fila_a.Cells(1).Value), "#", fila_a.Cells(1).Value)
+                c_a_mirar_a = If(IsDBNull(fila_a.Cells(2).Value), "#", fila_a.Cells(2).Value)
+                f_mirar_a = If(IsDBNull(fila_a.Cells(3).Value), "#", fila_a.Cells(3).Value)
 
                 If x_cruz = "1_0_0" Then '(Por Nº Porte)
                     ' The shipment number is compared as text with the carrier's cell, so the two
@@ -690,7 +701,8 @@ GROUP BY c.id_porte_cabecera"
             If IsDBNull(row.cells(0).value) OrElse row.cells(0).value = "" Then
                 Continue For
             End If
-            Dim importe_f_dec As Decimal = Decimal.Parse(row.cells(16).value.ToString())
+            ' A carrier line without an amount leaves the invoice amount NULL.
+            Dim importe_f_dec As Object = If(row.cells(16).value.ToString() = "", "Null", Decimal.Parse(row.cells(16).value.ToString()))
             Dim query = "UPDATE prts_cabecera_portes SET casado= 1, factura = '" & MySqlHelper.EscapeString(factura) & "', fecha_factura = '" & fecha_casar & "', importe_factura = " & importe_f_dec.ToString().Replace(",", ".") & ", 
                 empleado_casar = " & _auth_id & ", fecha_casar= Now() WHERE id_propio= " & id_pte_ver & " and revision_porte = 0"
             CONN.manipuladorDatos(query)

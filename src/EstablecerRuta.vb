@@ -657,7 +657,7 @@ WHERE
         End If
 
         Dim direccionid As Integer
-        direccionid = Val(ComboBox1.SelectedValue.ToString)
+        direccionid = Val(ComboBox1.SelectedValue?.ToString)
 
         Dim tabla As New DataTable
         Dim consulta As String = "SELECT 

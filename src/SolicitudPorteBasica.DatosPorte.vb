@@ -250,8 +250,10 @@ WHERE
     End Sub
 
     Private Sub Label7_DoubleClick(sender As Object, e As EventArgs) Handles Label7.DoubleClick
+        ' With no shipment loaded there is nothing to change.
+        If TextBox45.Text = "" Or TextBox46.Text = "" Then Exit Sub
         ' Both boxes must hold whole numbers, because the implicit String-to-Integer conversion
-        ' throws on empty or non-numeric text, unlike the Val calls in the other handlers.
+        ' throws on non-numeric text, unlike the Val calls in the other handlers.
         Dim id_porte As Integer = TextBox45.Text
         Dim revision_porte As Integer = TextBox46.Text
         If Not cnx.isOpen Then cnx.abrirConexion()
@@ -336,7 +338,8 @@ FROM
 	LEFT JOIN prts_elementos_ruta as er ON er.id_ruta=dp.id_ruta
 	LEFT JOIN prts_estados_porte as e ON e.id_propio=dp.id_porte_cabecera AND e.fecha_fin IS NULL 
 	WHERE
-		(er.Persona_contacto IN (" & ids_empleado & ") AND (e.id_tipo_estado < 8 or e.id_tipo_estado = 9)) OR (cp.solicitante IN (" & ids_empleado & ") AND (e.id_tipo_estado < 8 or e.id_tipo_estado = 9))
+		dp.revision_porte = (SELECT MAX( d2.revision_porte ) FROM prts_datos_porte AS d2 WHERE d2.id_porte_cabecera = dp.id_porte_cabecera) AND
+		((er.Persona_contacto IN (" & ids_empleado & ") AND (e.id_tipo_estado < 8 or e.id_tipo_estado = 9)) OR (cp.solicitante IN (" & ids_empleado & ") AND (e.id_tipo_estado < 8 or e.id_tipo_estado = 9)))
 	GROUP BY
 		dp.id_porte_cabecera 
 	ORDER BY

@@ -266,10 +266,9 @@ WHERE bl.fecha_elimina IS NULL AND bl.id_porte_cabecera = " & CInt(ID)
         ' Verificar si el ComboBox15 no está seleccionado
         If Me.ComboBox15.Text = "" Then
             Dim mensaje As MsgBoxResult
-            ' Only "No" stops here. "Yes" and "Cancel" both go on to change the state without
-            ' saving agency or transport data.
+            ' Only "Yes" goes on to change the state without saving agency or transport data.
             mensaje = MsgBox("No ha seleccionado ninguna agencia de transporte, desea continuar cambiando el estado", MsgBoxStyle.YesNoCancel)
-            If mensaje = MsgBoxResult.No Then
+            If mensaje <> MsgBoxResult.Yes Then
                 ' No hagas nothing si el usuario elige "No" y sale del evento
                 Exit Sub
             End If

@@ -44,6 +44,11 @@ Partial Public Class SolicitudPorteBasica
             cnx.abrirConexion()
         End If
         Try
+            ' The delivery time is read below, after the header: with none chosen nothing is written.
+            If GroupBox4.Controls.OfType(Of RadioButton)().FirstOrDefault(Function(r) r.Checked) Is Nothing Then
+                MsgBox("Es necesario indicar la prioridad de entrega")
+                Exit Sub
+            End If
             ' An empty TextBox45 means a new request. The mandatory-field checks below run only on
             ' this path, so editing an existing request skips them.
             If TextBox45.Text = "" Then
@@ -156,9 +161,7 @@ id_propio= " & CInt(TextBox45.Text)
                 End If
             Next
             Dim horario_seleccionado As RadioButton = GroupBox4.Controls.OfType(Of RadioButton)().FirstOrDefault(Function(r) r.Checked)
-            ' If no radio button in GroupBox4 is checked, horario_seleccionado is Nothing and
-            ' reading Text throws, ending in the generic error message. By then añadir_cabecera
-            ' has already run.
+            ' One is checked: the save stops before the header when none is.
             hora_entrega = horario_seleccionado.Text & " " & horario
 
             Dim otros_dest As Integer = IIf(TextBox28.Text = "", -1, TextBox28.Text)

@@ -65,9 +65,9 @@ ErrorHandler:
                     If sender.Text = "" Then
                         DTP.Value = Now()
                     Else
-                        ' The text is converted to a number of days, so text that is not numeric
-                        ' throws here.
-                        DTP.Value = Now.AddDays(sender.Text)
+                        ' The text is read as a number of days; text that is not numeric, such as
+                        ' a lone "-", counts as 0.
+                        DTP.Value = Now.AddDays(Val(sender.Text))
                     End If
 
                     AddHandler DTP.CloseUp, AddressOf modificar_plazo_presupuesto_timepicker

@@ -260,7 +260,7 @@ Public Class SubirArchivos
                                     ' Reinserting the existing id_curso_empleado hits the
                                     ' duplicate key, so MySQL updates that row instead of adding
                                     ' one. This relies on id_curso_empleado being a unique key.
-                                    consulta = "INSERT INTO empleados_uploads_cursos (id_curso_empleado, f_realizacion, id_upload, id_empleado_mod, fh_ult_mod) SELECT e.id_curso_empleado, '" & fecha_realizacion & "' AS f_realizacion, " & id_upload_nuevo & " 
+                                    consulta = "INSERT INTO empleados_uploads_cursos (id_curso_empleado, f_realizacion, id_upload, id_empleado_mod, fh_ult_mod) SELECT e.id_curso_empleado, '" & DateValue(fecha_realizacion).ToString("yyyy-MM-dd") & "' AS f_realizacion, " & id_upload_nuevo & " 
                                     AS id_upload, " & _auth_id & " AS id_empleado_mod, '" & f_upload & "' AS fh_ult_mod FROM empleados_uploads_cursos AS e 
                                     LEFT JOIN cursos AS c ON c.id_curso=e.id_curso WHERE e.id_empleado = " & cod_empleado & " AND e.id_curso = " & cod_curso & " AND e.f_realizacion = (select max(eu.f_realizacion) from 
                                     empleados_uploads_cursos as eu WHERE eu.id_empleado = " & cod_empleado & " AND eu.id_curso = " & cod_curso & ") ON DUPLICATE KEY UPDATE f_realizacion = VALUES (f_realizacion), id_upload = VALUES (id_upload), id_empleado_mod = VALUES (id_empleado_mod), fh_ult_mod = VALUES (fh_ult_mod)"

@@ -409,12 +409,21 @@ Public Class BultosTests
             b.ComboBox4.SelectedIndex = b.ComboBox4.FindStringExact("TNT")
             b.Button4.PerformClick()
             b.ComboBox6.SelectedIndex = b.ComboBox6.FindStringExact("TNT")
+            ' A price that is not a number is reported and nothing is saved.
+            b.TextBox79.Text = "abc"
+            b.Button8.PerformClick()
             b.TextBox79.Text = "450,5"
             b.TextBox78.Text = "20"
             b.TextBox77.Text = "30"
             b.Button8.PerformClick()
+            ' Loaded again, the saved price keeps its decimals.
+            b.TextBox79.Text = ""
+            b.GetType().GetMethod("recuperar_costes_transportistas", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(b, Nothing)
+            Assert.Equal("450,50", b.TextBox79.Text)
             b.Button4.PerformClick()
-            Assert.Equal({"grabar primero los costes de transportista", "Su mensaje de correo ha sido enviado."}, d.Textos)
+            Assert.Equal(3, d.Textos.Count)
+            Assert.StartsWith("Error numero: 13 ", d.Textos(1))
+            Assert.Equal({"grabar primero los costes de transportista", "Su mensaje de correo ha sido enviado."}, {d.Textos(0), d.Textos(2)})
         End Using
         Assert.Equal("3|450,50|20,00|30,00", CStr(Consulta("SELECT CONCAT_WS('|', id_agencia, precio_base, disponibilidad, suplemento) FROM prts_coste_transportistas WHERE id_propio = @p0", p(0))))
         Assert.Equal("TNT|19:00", CStr(Consulta("SELECT CONCAT_WS('|', entrega_agencia, entrega_servicio) FROM prts_datos_porte WHERE id_porte_cabecera = @p0", p(0))))

@@ -98,6 +98,33 @@ Public Class CertificarTests
         Assert.Equal(5L, Consulta("SELECT COUNT(*) FROM prts_facturas_agencias WHERE num_factura_agencia = @p0", factura))
     End Sub
 
+    ' A sheet with no header row, read from its first row when the start box is empty, with the
+    ' origin column box empty and a line without date; the file dialog cancelled first.
+    <Fact>
+    Public Sub Importa_sin_fila_de_inicio_ni_columna_de_origen()
+        Preparar()
+        Dim xlsx As String = Path.Combine(Path.GetTempPath(), factura & "-b.xlsx")
+        Using pq As New ExcelPackage()
+            Dim h = pq.Workbook.Worksheets.Add("Hoja1")
+            h.Cells("A1").LoadFromArrays({New Object() {"AG-7", Nothing, "Otro", 5}, New Object() {"AG-8", #1/18/2031#, "Otro", 6}})
+            h.Cells("B2").Style.Numberformat.Format = "dd/mm/yyyy"
+            pq.SaveAs(New FileInfo(xlsx))
+        End Using
+        c.TextBox1.Text = factura & "-b"
+        c.TextBox17.Text = ""
+        c.TextBox18.Text = ""
+        c.OpenFileDialog1.FileName = xlsx
+        Using d As New Dialogos With {.Respuesta = DialogResult.Cancel}
+            c.Button4.PerformClick()
+        End Using
+        Assert.Equal(0L, Consulta("SELECT COUNT(*) FROM prts_facturas_agencias WHERE num_factura_agencia = @p0", factura & "-b"))
+        Using d As New Dialogos
+            c.Button4.PerformClick()
+            Assert.Empty(d.Textos.Where(Function(t) t.StartsWith("Error")))
+        End Using
+        Assert.Equal("1 AG-7 NULL NULL|2 AG-8 2031-01-18 NULL", Consulta("SELECT GROUP_CONCAT(CONCAT_WS(' ', num_linea_excel, porte_agencia, IFNULL(fecha_agencia, 'NULL'), IFNULL(origen_agencia, 'NULL')) ORDER BY num_linea_excel SEPARATOR '|') FROM prts_facturas_agencias WHERE num_factura_agencia = @p0", factura & "-b"))
+    End Sub
+
     <Fact>
     Public Sub Recupera_la_factura_guardada()
         Preparar()
@@ -139,6 +166,8 @@ Public Class CertificarTests
     <Fact>
     Public Sub Cruza_por_asunto_y_fecha()
         Preparar()
+        ' Shipment A has no subject.
+        Consulta("UPDATE prts_cabecera_portes SET id_asunto = NULL WHERE id_propio = @p0", porteA)
         Cruzar(c.Button6)
         Dim b = c.DataGridView1.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells(1).Value = porteB)
         Assert.Equal(CStr(Linea(4)), CStr(b.Cells(0).Value))
@@ -188,6 +217,17 @@ Public Class CertificarTests
         Assert.Equal({CStr(porteB)}, c.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(1).Value)))
         c.Button25.PerformClick()
         Assert.Equal(2, c.DataGridView1.Rows.Count)
+    End Sub
+
+    ' A matched carrier line without amount marries its shipment with no invoice amount.
+    <Fact>
+    Public Sub Casa_una_linea_sin_importe()
+        Preparar()
+        Consulta("UPDATE prts_facturas_agencias SET base_imp_agencia = NULL WHERE id_linea_factura_agencia = @p0", Linea(2))
+        c.Button24.PerformClick()
+        Cruzar(c.Button5)
+        c.Button22.PerformClick()
+        Assert.Equal("1|" & factura & "|NULL", Consulta("SELECT CONCAT_WS('|', c.casado, c.factura, IFNULL(c.importe_factura, 'NULL')) FROM prts_facturas_agencias AS fa, prts_cabecera_portes AS c WHERE c.id_propio = @p0 AND fa.id_linea_factura_agencia = @p1", porteA, Linea(2)))
     End Sub
 
     <Fact>

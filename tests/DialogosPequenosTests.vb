@@ -110,6 +110,8 @@ Public Class DialogosPequenosTests
         Dim s = Entrar("usuario5647@empresa.example", "Usuario5647")
         Assert.Equal("5647", s._auth_id)
         Dim curso As Integer = Consulta("INSERT INTO cursos (curso, id_tipo_curso, siglas, id_periodo_validez) VALUES (@p0, 1, 'CP', 1); SELECT LAST_INSERT_ID()", "Curso prueba " & Date.Now.Ticks)
+        Dim curso3 As Integer = Consulta("INSERT INTO cursos (curso, id_tipo_curso, siglas, id_periodo_validez) VALUES (@p0, 11, 'CP', 1); SELECT LAST_INSERT_ID()", "Curso prueba 3 " & Date.Now.Ticks)
+        Dim registro = Consulta("INSERT INTO empleados_uploads_cursos (id_empleado, id_curso, f_realizacion) VALUES (5647, @p0, '2023-01-01'); SELECT LAST_INSERT_ID()", curso3)
         Dim carpeta = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "cursos" & Date.Now.Ticks, "Curso [" & curso & "] (12-03-2024)")).FullName
         ' 99999999 is nobody's DNI: its row is not "Correcto" and is left out.
         For Each dni In {"33333333", "44444444", "99999999"}
@@ -143,5 +145,10 @@ Public Class DialogosPequenosTests
         File.WriteAllText(Path.Combine(otra, "33333333.pdf"), "%PDF-1.4 otro certificado " & curso2)
         subir(otra)
         Assert.Equal(1L, Consulta("SELECT COUNT(*) FROM empleados_uploads_cursos WHERE id_empleado = 5647 AND id_curso = @p0", curso2))
+        ' A course of type 11 keeps its record without document, which gets the file and the folder's date.
+        Dim tercera = Directory.CreateDirectory(Path.Combine(Path.GetDirectoryName(carpeta), "Curso [" & curso3 & "] (12-03-2024)")).FullName
+        File.WriteAllText(Path.Combine(tercera, "33333333.pdf"), "%PDF-1.4 curso " & curso3)
+        subir(tercera)
+        Assert.Equal("2024-03-12 1", Consulta("SELECT CONCAT_WS(' ', f_realizacion, id_upload IS NOT NULL) FROM empleados_uploads_cursos WHERE id_curso_empleado = @p0", registro))
     End Sub
 End Class

@@ -21,7 +21,12 @@ Public Class Dialogos
             If f.Modal AndAlso f.GetType().Assembly Is GetType(Form).Assembly Then
                 Dim campo As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Textos.Add(If(campo Is Nothing, f.Text, CStr(campo.GetValue(f))))
-                f.DialogResult = Respuesta
+                ' Mono's file dialog answers OK only through its own "Open" button.
+                If Respuesta = DialogResult.OK AndAlso f.Text = "Open" Then
+                    f.AcceptButton.PerformClick()
+                Else
+                    f.DialogResult = Respuesta
+                End If
             End If
         Next
     End Sub

@@ -93,6 +93,13 @@ Public Class SolicitudGestionTests
         ' The same agency as the shipment before is shown again.
         Assert.Equal("SEUR", s.ComboBox15.Text)
         s.ComboBox18.SelectedValue = 5
+        ' With no agency chosen, "Cancel" changes nothing.
+        s.ComboBox15.SelectedIndex = -1
+        s.ComboBox15.Text = ""
+        Using d As New Dialogos With {.Respuesta = DialogResult.Cancel}
+            s.Button24.PerformClick()
+        End Using
+        Assert.Equal("4", Estados(id))
         s.ComboBox15.SelectedValue = 1
         s.ComboBox19.SelectedValue = 2
         s.RadioButton12.Checked = True
@@ -187,6 +194,9 @@ Public Class SolicitudGestionTests
         s.Button27.PerformClick()
         Dim tnt = Ofertas(s)(0), mrw = Ofertas(s)(1)
         En(Of TextBox)(tnt, "Textbox_importe").Text = "125,50"
+        ' A lone "-", as typed before a number, counts as today.
+        En(Of TextBox)(tnt, "Textbox_plazo").Text = "-"
+        Assert.Equal(Date.Today, En(Of DateTimePicker)(tnt, "DateTimePicker_fecha").Value.Date)
         En(Of TextBox)(tnt, "Textbox_plazo").Text = "5"
         Assert.Equal(Date.Today.AddDays(5), En(Of DateTimePicker)(tnt, "DateTimePicker_fecha").Value.Date)
         En(Of TextBox)(tnt, "Textbox_observaciones").Text = "urgente"

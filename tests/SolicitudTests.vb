@@ -70,6 +70,11 @@ Public Class SolicitudTests
         End Using
         Dim s = Abrir()
         Rellenar(s, m)
+        ' With no delivery time chosen nothing is saved, and the request can be saved after.
+        s.RadioButton1900.Checked = False
+        Assert.Contains("Es necesario indicar la prioridad de entrega", Guardar(s))
+        Assert.Equal(0L, Consulta("SELECT COUNT(*) FROM prts_cabecera_portes WHERE palabra_clave=@p0", "Objeto " & m))
+        s.RadioButton1900.Checked = True
         ' The blank piece after the trailing separator is left out.
         s.TextBox41.Text = "extra" & m & "@empresa.example; "
         Dim antes = CuantosCorreos()
@@ -130,8 +135,12 @@ Public Class SolicitudTests
     <Fact>
     Public Sub Abrir_muestra_la_lista_del_grupo_y_al_solicitante()
         Dim id = NuevoPorte(Marca())
+        ' A shipment whose revision 1 names another carrier is listed with that one.
+        Dim otro = GestorTests.NuevoPorte(2, revision:=1)
+        Consulta("UPDATE prts_datos_porte SET entrega_agencia = 'MRW' WHERE id_porte_cabecera = @p0 AND revision_porte = 1", otro)
         Dim s = Abrir()
         Assert.Contains(s.DataGridView2.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("id_propio").Value) = id.ToString() AndAlso CStr(r.Cells("tipo_estado").Value) = "solicitado")
+        Assert.Contains(s.DataGridView2.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("id_propio").Value) = otro.ToString() AndAlso CStr(r.Cells("entrega_agencia").Value) = "MRW")
         Assert.Equal(1001, s.ComboBox4.SelectedValue)
         Assert.Equal(1001, s.ComboBox2.SelectedValue)
         Assert.Equal("solicitante@empresa.example", s.TextBox6.Text)
@@ -228,6 +237,12 @@ Public Class SolicitudTests
     Public Sub Cambiar_el_asunto_de_una_revision()
         Dim id = NuevoPorte(Marca())
         Dim s = Abrir()
+        ' With no shipment loaded there is nothing to change.
+        s.ComboBox3.SelectedValue = 3
+        Using d As New Dialogos
+            Evento(s.Label7, "OnDoubleClick", EventArgs.Empty)
+            Assert.Empty(d.Textos)
+        End Using
         Cargar(s, id)
         s.ComboBox3.SelectedValue = 3
         Assert.Equal("", s.ComboBox21.Text)
