@@ -65,8 +65,8 @@ ErrorHandler:
                     If sender.Text = "" Then
                         DTP.Value = Now()
                     Else
-                        ' The text is read as a number of days; text that is not numeric, such as
-                        ' a lone "-", counts as 0.
+                        ' The number of days is read from the start of the text, so a lone "-",
+                        ' as typed before a number, counts as 0.
                         DTP.Value = Now.AddDays(Val(sender.Text))
                     End If
 
