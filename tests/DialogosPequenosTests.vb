@@ -110,6 +110,7 @@ Public Class DialogosPequenosTests
         Dim s = Entrar("usuario5647@empresa.example", "Usuario5647")
         Assert.Equal("5647", s._auth_id)
         Dim curso As Integer = Consulta("INSERT INTO cursos (curso, id_tipo_curso, siglas, id_periodo_validez) VALUES (@p0, 1, 'CP', 1); SELECT LAST_INSERT_ID()", "Curso prueba " & Date.Now.Ticks)
+        ' A type-11 course with a record without document, made before the window loads its course list.
         Dim curso3 As Integer = Consulta("INSERT INTO cursos (curso, id_tipo_curso, siglas, id_periodo_validez) VALUES (@p0, 11, 'CP', 1); SELECT LAST_INSERT_ID()", "Curso prueba 3 " & Date.Now.Ticks)
         Dim registro = Consulta("INSERT INTO empleados_uploads_cursos (id_empleado, id_curso, f_realizacion) VALUES (5647, @p0, '2023-01-01'); SELECT LAST_INSERT_ID()", curso3)
         Dim carpeta = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "cursos" & Date.Now.Ticks, "Curso [" & curso & "] (12-03-2024)")).FullName
